@@ -1,0 +1,208 @@
+Imports GarvaNex.common
+
+
+Partial Public Class D_EditConfig
+    Inherits System.Windows.Forms.Form
+
+    ''' <summary>
+    ''' Imports one fixed password from encrypted clipboard text, adds it to the saved list and
+    ''' rebinds the grid. Every failure is reported by message box, and nothing is saved unless
+    ''' decryption and parsing both succeed.
+    ''' </summary>
+    Private Sub btnInportFixPass_Click(sender As Object, e As EventArgs)
+        Try
+            '鍵選択用ダイアログを表示
+            Dim fm2F As New D_GroupKeySelect(False)
+
+            fm2F.StartPosition = FormStartPosition.CenterParent
+            fm2F.ShowDialog(Me)
+
+            '操作権限なしなら終了
+            If fm2F.DialogResult <> Windows.Forms.DialogResult.OK Then
+                Exit Sub
+            End If
+
+            Dim tmpStr As String
+            ' Wrapped Base64 text may carry line breaks, spaces, tabs or full-width spaces.
+            ' Removing them lets FromBase64String parse it.
+            tmpStr = Clipboard.GetText.Trim()
+            ''改行、スペースを除去する()
+            tmpStr = tmpStr.Replace(vbCrLf, "")
+            tmpStr = tmpStr.Replace(" ", "")
+            tmpStr = tmpStr.Replace(Chr(9), "")
+            tmpStr = tmpStr.Replace(ChrW(&H3000), "")
+
+            If tmpStr.Length > 0 Then
+                Dim BK() As Byte
+                Dim arr As ArrayList
+                Dim RSA As New System.Security.Cryptography.RSACryptoServiceProvider(_config.CRYPTKEYLENGTH)
+                If fm2F.cbxIsUsePersonalKey.Checked Then
+                    '個人キー使用の場合
+
+                    RSA.FromXmlString(_config.STR_PER_PRVKEY)
+
+                Else
+                    Dim clsKeyL As New C_keylist()
+                    ' Stored group keys are encrypted. Entries that hold a private key also need
+                    ' the license key in the password.
+                    If clsKeyL.IsWithPrivateKey(CStr(fm2F.ecmbGroupKey.SelectedValue)) Then
+                        RSA.FromXmlString(C_EncDec.DecryptString(CStr(fm2F.ecmbGroupKey.SelectedValue), SECRET_PASSWORD & _config.LICENSEKEY, C_EncDec.EDMODE.NORMAL))
+                    Else
+                        RSA.FromXmlString(C_EncDec.DecryptString(CStr(fm2F.ecmbGroupKey.SelectedValue), SECRET_PASSWORD, C_EncDec.EDMODE.NORMAL))
+                    End If
+                End If
+                Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
+
+                ' The payload is Base64 RSA blocks joined by a separator. A single part may be the
+                ' whole payload wrapped in a symmetric layer, so it is unwrapped and split again.
+                ' If unwrapping fails, t stays as that one part.
+                Dim t() As String = Split(tmpStr, "_THIS_IS_SEPARATE_")
+                If t.Count = 1 Then
+                    Try
+                        Dim sb As New Text.StringBuilder()
+                        sb.Length = 0
+
+                        sb.Append(C_EncDec.DecryptString(tmpStr, DEF_PASS_RSA, C_EncDec.EDMODE.NORMAL))
+                        t = Split(sb.ToString, "_THIS_IS_SEPARATE_")
+
+                    Catch ex As Exception
+
+                    End Try
+                End If
+
+
+                arr = New ArrayList()
+
+                Dim s As String
+                Try
+                    For Each s In t
+                        If s <> "" Then
+                            BK = Convert.FromBase64String(s)
+                            ' The second argument selects OAEP padding. Each block is decrypted
+                            ' separately and the results are joined in order below.
+                            Dim r() As Byte = RSA.Decrypt(BK, True)
+                            arr.Add(CType(r, Byte()))
+                        End If
+                    Next
+                Catch decEx As Exception
+                    ' Each group key is tried on each block, and decrypt failures are ignored. The
+                    ' message below appears only if no key decrypted any block.
+                    If _config.IS_AUTOKEYSELECT = True Then
+                        Dim dec() As Byte = Nothing
+                        Dim comLst As New C_GrpKeyManager
+                        comLst.LICENSEKEY = _config.LICENSEKEY
+
+                        For Each s In t
+                            If s <> "" Then
+                                BK = Convert.FromBase64String(s)
+
+                                '各グループキーを起動呼び出ししてないと、キーファイルにないため、TAbleを使います。
+                                For Each gdRow As DataRow In comLst.GRRPKEYLIST.Tables(0).Rows
+                                    '一旦、鍵IDを取得して、すべてのPvtキーを特定する（なにもやっていないようで、そういうことではない
+                                    comLst.GetGrpKeyId(CStr(gdRow.Item(2)))
+                                    RSA.FromXmlString(comLst.GrpPrivateKey)
+                                    Try
+                                        dec = RSA.Decrypt(BK, True)
+                                    Catch
+                                    End Try
+                                Next
+                                arr.Add(CType(dec, Byte()))
+                            End If
+                        Next
+                        If dec Is Nothing Then
+                            ''デコードできなかった場合
+                            MessageBox.Show("復号化に失敗しました(不明鍵)", "処理確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                            Exit Sub
+                        End If
+
+                    Else
+                        Throw decEx
+                    End If
+
+
+                End Try
+
+                '配列結果を返す
+                Dim clData() As Byte
+                Dim clStr As String
+                ' The blocks are concatenated in order before UTF-8 decoding, so a multi-byte
+                ' character may span two blocks.
+                clData = C_StringUtility.JoinByte(arr)
+                arr = Nothing
+                clStr = ""
+                clStr = System.Text.Encoding.UTF8.GetString(clData)
+
+                ''固定パスワードListに書込
+                Dim F2F As New F_AutoCloseMessage()
+                Dim FixKey As New C_FixPassList()
+                ' The decoded text must contain the separator. Without it, index (1) throws and
+                ' the outer handler shows the failure message.
+                If Not FixKey.AddFixPassword(Split(clStr, "_THIS_IS_PSEPARATE_")(0), Split(clStr, "_THIS_IS_PSEPARATE_")(1)) Then
+                    ''読込失敗の場合
+                    F2F.StartPosition = FormStartPosition.CenterParent
+                    F2F.lblMessage.Text = "登録済パスワードにつき" & vbCrLf & "取り込みませんでした。"
+                    F2F.ShowDialog(Me)
+
+                    ' This exit skips the cursor reset below; the Finally block restores it.
+                    Exit Sub
+                End If
+
+                Me.Cursor = System.Windows.Forms.Cursors.Default
+                '終了メッセージ
+                F2F.StartPosition = FormStartPosition.CenterParent
+                F2F.lblMessage.Text = "パスワード取込完了。"
+                F2F.ShowDialog(Me)
+
+                ' A fresh list is loaded so the grid shows the newly added entry.
+                Dim clFixList As New C_FixPassList()
+                '登録キー情報リスト更新
+                Me.dgvFixKeyList.DataSource = clFixList.TABLE
+
+            Else
+                MessageBox.Show("クリップボードが空です。" & vbCrLf _
+                                & "パスワードを暗号化したテキストをコピーしてください。", _
+                                "処理確認", _
+                                MessageBoxButtons.OK, _
+                                MessageBoxIcon.Exclamation, _
+                                MessageBoxDefaultButton.Button1)
+                Exit Sub
+            End If
+
+        Catch ex As Exception
+            MessageBox.Show("取込に失敗しました。(鍵種？)" & vbCrLf _
+                            & ex.Message, _
+                            "システムエラー", _
+                            MessageBoxButtons.OK, _
+                            MessageBoxIcon.Error, _
+                            MessageBoxDefaultButton.Button1)
+            Exit Sub
+        Finally
+            ' Runs on every exit path, including the Exit Sub calls above.
+            Me.Cursor = System.Windows.Forms.Cursors.Default
+        End Try
+
+    End Sub
+
+    Private Sub dgvFixKeyList_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles dgvFixKeyList.KeyDown
+        Dim dt As DataTable
+
+        Try
+            ' With no current row, CurrentRow is Nothing. The resulting exception is swallowed, so
+            ' the key press is ignored.
+            If dgvFixKeyList.CurrentRow.Index >= 0 And dgvFixKeyList.CurrentRow.Index <= dgvFixKeyList.Rows.Count - 1 Then
+                Select Case e.KeyCode
+                    Case Keys.Escape
+                        '編集破棄
+                        dt = dgvFixKeyList.DataSource
+                        ' Only the selected row is reverted, back to its last accepted values.
+                        dt.Rows(dgvFixKeyList.CurrentRow.Index).RejectChanges()
+                End Select
+            End If
+        Catch ex As Exception
+
+        End Try
+
+    End Sub
+
+
+End Class

@@ -1,0 +1,29 @@
+Imports System.Windows.Forms
+Public Class F_AutoCloseMessage
+    Public WriteOnly Property DURATION_TIME() As Integer
+        Set(ByVal value As Integer)
+            tmSleep.Interval = value
+        End Set
+    End Property
+    Private Sub F_AutoCloseMessage_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        Try
+            ' The notice closes about two seconds after it loads.
+            tmSleep.Interval = 2000
+
+            tmSleep.Start()
+
+        Catch ex As Exception
+
+        End Try
+    End Sub
+    Private Sub tmSleep_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles tmSleep.Tick
+        Try
+            ' Stop first so the timer cannot tick again while the form closes.
+            tmSleep.Stop()
+
+            Me.Close()
+        Catch ex As Exception
+
+        End Try
+    End Sub
+End Class

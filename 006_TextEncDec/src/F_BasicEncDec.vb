@@ -1,0 +1,3 @@
+''' <summary>全般</summary>
+Public Class F_BasicEncDec
+End Class

@@ -1,0 +1,4 @@
+''' <summary>はじめに</summary>
+Public Class F_FirstImpression
+
+End Class

@@ -1,0 +1,3 @@
+''' <summary>ヘルプ</summary>
+Public Class F_HelpMain
+End Class
