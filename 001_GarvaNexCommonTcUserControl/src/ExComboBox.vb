@@ -141,7 +141,7 @@ Public Class ExComboBox
             ' The display column must come first and the value column second, because the loop
             ' reads r(0) as display and r(1) as value. The where text is appended after a space,
             ' so it must carry its own WHERE keyword.
-            ds = dbc.SelectData("SELECT " & displayName & "," & valueName & " FROM " & tblName & " " & where, TcDbClass.FILETYPE.NONE)
+            ds = dbc.SelectData("SELECT " & displayName & "," & valueName & " FROM " & tblName & " " & where, TcDbClass.FILETYPE.SDF)
 
             ' When the result is Nothing or empty, _list has already been cleared before the
             ' exception.

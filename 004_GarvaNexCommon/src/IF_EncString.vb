@@ -9,6 +9,6 @@ Public Interface IF_EncString
 
     Function EncString(ByVal src As String) As String
 
-    Function EncString(ByVal src As String, ByVal mode As C_Encrypter.EncModeType, Optional ByVal key As String = "YOUR_ENC_KEY") As String
+    Function EncString(ByVal src As String, ByVal mode As C_Encrypter.EncModeType, Optional ByVal key As String = C_Encrypter.DEFAULTKEY) As String
 
 End Interface
