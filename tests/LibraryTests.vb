@@ -1,0 +1,105 @@
+''' <summary>Jobs of the library GarvaNex.Common and the rules they rest on.</summary>
+Public Class LibraryTests
+
+    <Fact>
+    Public Sub ZipListAndUnzipGiveBackFilesAndFolders()
+        Dim d As String = NewTempDir()
+        Dim src As String = Path.Combine(d, "src")
+        Directory.CreateDirectory(Path.Combine(src, "sub"))
+        File.WriteAllText(Path.Combine(src, "a.txt"), "alpha")
+        Dim big(200000) As Byte
+        For i As Integer = 0 To big.Length - 1 : big(i) = CByte(i Mod 251) : Next
+        File.WriteAllBytes(Path.Combine(src, "sub", "b.bin"), big)
+        Dim zipPath As String = Path.Combine(d, "out.zip")
+
+        Dim files As String() = {Path.Combine(src, "a.txt"), Path.Combine(src, "sub", "b.bin")}
+        Assert.True(C_ZipUtil.Zip(files, zipPath, True, src & Path.DirectorySeparatorChar))
+
+        Dim list As ArrayList = C_ZipUtil.ReadZipList(zipPath)
+        Assert.Equal(2, list.Count)
+        Dim sizes As New List(Of Long)
+        For Each a As C_FileAtributeInZipFile In list : sizes.Add(a.Size) : Next
+        Assert.Contains(5L, sizes)
+        Assert.Contains(CLng(big.Length), sizes)
+
+        Dim outDir As String = Path.Combine(d, "out")
+        Directory.CreateDirectory(outDir)
+        Assert.True(C_ZipUtil.UnZip(zipPath, outDir))
+        Dim unpacked As String() = Directory.GetFiles(outDir, "*", SearchOption.AllDirectories)
+        Assert.Equal(2, unpacked.Length)
+        Assert.Contains(unpacked, Function(f) File.ReadAllBytes(f).SequenceEqual(big))
+        Assert.Contains(unpacked, Function(f) Path.GetFileName(f) = "a.txt" AndAlso File.ReadAllText(f) = "alpha")
+    End Sub
+
+    <Fact>
+    Public Sub EncDecStringAndBinaryRoundTripInEachMode()
+        Dim data As Byte() = System.Text.Encoding.UTF8.GetBytes("バイナリ data 0123456789")
+        For Each m As C_EncDec.EDMODE In {C_EncDec.EDMODE.AES, C_EncDec.EDMODE.DES, C_EncDec.EDMODE.TRPLDES, C_EncDec.EDMODE.DPAPI}
+            Dim enc As String = C_EncDec.EncryptString("秘密のテキスト", "key-1 of twenty bytes", m)
+            Assert.NotEqual("秘密のテキスト", enc)
+            Assert.Equal("秘密のテキスト", C_EncDec.DecryptString(enc, "key-1 of twenty bytes", m))
+            Dim encB As Byte() = C_EncDec.EncryptBinary(data, "key-1 of twenty bytes", m)
+            Assert.Equal(data, C_EncDec.DecryptBinary(encB, "key-1 of twenty bytes", m))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub EncDecWithWrongKeyDoesNotGiveThePlainText()
+        Dim enc As String = C_EncDec.EncryptString("plain text here", "right", C_EncDec.EDMODE.AES)
+        Dim got As String = Nothing
+        Try
+            got = C_EncDec.DecryptString(enc, "wrong", C_EncDec.EDMODE.AES)
+        Catch ex As Exception
+        End Try
+        Assert.NotEqual("plain text here", got)
+    End Sub
+
+    <Fact>
+    Public Sub RsaKeyPairRoundTrip()
+        Dim rsa As New System.Security.Cryptography.RSACryptoServiceProvider(1024)
+        Dim enc As String = C_EncDec.EncryptWithPublicKey(rsa.ToXmlString(False), "pass")
+        Assert.Equal("pass", C_EncDec.DecryptWithPrivateKey(rsa.ToXmlString(True), enc))
+    End Sub
+
+    <Fact>
+    Public Sub EncrypterHashes()
+        Dim e As New C_Encrypter()
+        Assert.Equal("900150983cd24fb0d6963f7d28e17f72", e.EncString("abc", C_Encrypter.EncModeType.MD5))
+        Assert.Equal("a9993e364706816aba3e25717850c26c9cd0d89d", e.EncString("abc", C_Encrypter.EncModeType.SHA1))
+        Assert.NotEqual(e.EncString("abc", C_Encrypter.EncModeType.HMACSHA256, "k1"), e.EncString("abc", C_Encrypter.EncModeType.HMACSHA256, "k2"))
+        ' The interface's default key is the class's.
+        Dim i As IF_EncString = e
+        Assert.Equal(e.EncString("abc", C_Encrypter.EncModeType.HMACSHA1), i.EncString("abc", C_Encrypter.EncModeType.HMACSHA1))
+    End Sub
+
+    <Fact>
+    Public Sub EpochConversionRoundTripsInMilliseconds()
+        Dim t As New DateTime(2020, 5, 17, 10, 30, 15, 250, DateTimeKind.Local)
+        Dim epo As Long = C_ZipUtil.toEpochTime(t)
+        Assert.Equal(CLng((t.ToUniversalTime() - New DateTime(1970, 1, 1, 0, 0, 0, DateTimeKind.Utc)).TotalMilliseconds), epo)
+        Assert.Equal(t, C_ZipUtil.fromEpochTime(epo))
+        Assert.Equal(New DateTime(1970, 1, 1, 0, 0, 1, DateTimeKind.Utc).ToLocalTime(), C_ZipUtil.fromEpochTime(1000))
+    End Sub
+
+    <Fact>
+    Public Sub StringUtilityCutsAndJoinsBytes()
+        Dim src As Byte() = Enumerable.Range(0, 10).Select(Function(i) CByte(i)).ToArray()
+        Dim parts As List(Of Byte()) = C_StringUtility.CutByteAsSize(src, 4)
+        Assert.Equal({4, 4, 2}, parts.Select(Function(p) p.Length).ToArray())
+        Assert.Equal(src, C_StringUtility.JoinByte(New ArrayList(parts)))
+        Assert.Empty(C_StringUtility.CutByteAsSize(New Byte() {}, 4))
+        Assert.Empty(C_StringUtility.JoinByte(New ArrayList()))
+        Dim pieces As ArrayList = C_StringUtility.SeparateByCharSize("あいうえおかきくけこ", 4)
+        Assert.Equal({"あいうえ", "おかきく", "けこ"}, pieces.Cast(Of String)().ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub ByteLengthCountsShiftJisAndUtf8()
+        Assert.Equal(2, C_ByteLength.GetByteLength("あ", C_ByteLength.CHAR_CODE.SJIS))
+        Assert.Equal(3, C_ByteLength.GetByteLength("あ", C_ByteLength.CHAR_CODE.UTF8))
+        Assert.Equal(-1, C_ByteLength.GetByteLength("あ", C_ByteLength.CHAR_CODE.JIS))
+        Assert.True(C_ByteLength.CheckByteLength("あいa", 5))
+        Assert.False(C_ByteLength.CheckByteLength("あいa", 4))
+    End Sub
+
+End Class
