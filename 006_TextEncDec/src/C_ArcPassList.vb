@@ -221,7 +221,7 @@ Public Class C_ArcPassList
                 For Each dr As DataRow In _ds.Tables(0).Rows
                     drdec = _dtDec.NewRow()
                     drdec(0) = dr(0)
-                    drdec(1) = GarvaNex.common.C_EncDec.DecryptString(CStr(dr(1)), DEF_PASS, GarvaNex.common.C_EncDec.EDMODE.NORMAL)
+                    drdec(1) = GarvaNex.common.C_EncDec.DecryptString(CStr(dr(1)), DEF_PASS, GarvaNex.common.C_EncDec.EDMODE.AES)
                     drdec(2) = dr(2)
                     _dtDec.Rows.Add(drdec)
                 Next
@@ -305,7 +305,7 @@ Public Class C_ArcPassList
                     newrow(0) = dr(0)
                     ' Callers pass plain passwords, as TABLE returns them. They are encrypted here
                     ' before storing.
-                    newrow(1) = GarvaNex.common.C_EncDec.EncryptString(CStr(dr(1)), DEF_PASS, GarvaNex.common.C_EncDec.EDMODE.NORMAL)
+                    newrow(1) = GarvaNex.common.C_EncDec.EncryptString(CStr(dr(1)), DEF_PASS, GarvaNex.common.C_EncDec.EDMODE.AES)
                     newrow(2) = dr(2)
                     _ds.Tables(0).Rows.Add(newrow)
                 Next
@@ -335,7 +335,7 @@ Public Class C_ArcPassList
             End If
             Dim newrow As DataRow = _ds.Tables(0).NewRow()
             newrow(0) = _dbc.GetNewId("T_ARCPASSLIST", "AP_ID")
-            newrow(1) = GarvaNex.common.C_EncDec.EncryptString(pass, DEF_PASS, GarvaNex.common.C_EncDec.EDMODE.NORMAL)
+            newrow(1) = GarvaNex.common.C_EncDec.EncryptString(pass, DEF_PASS, GarvaNex.common.C_EncDec.EDMODE.AES)
             ' An empty comment becomes the current time as 14 digits, yyyyMMddHHmmss.
             newrow(2) = IIf(coment = "", Date.Now.ToString(("yyyyMMddHHmmss")), coment)
             _ds.Tables(0).Rows.Add(newrow)

@@ -9,7 +9,7 @@ Partial Public Class D_EditConfig
     ''' rebinds the grid. Every failure is reported by message box, and nothing is saved unless
     ''' decryption and parsing both succeed.
     ''' </summary>
-    Private Sub btnInportFixPass_Click(sender As Object, e As EventArgs)
+    Private Sub btnInportFixPass_Click(sender As Object, e As EventArgs) Handles btnInportFixPass.Click
         Try
             '鍵選択用ダイアログを表示
             Dim fm2F As New D_GroupKeySelect(False)
@@ -46,9 +46,9 @@ Partial Public Class D_EditConfig
                     ' Stored group keys are encrypted. Entries that hold a private key also need
                     ' the license key in the password.
                     If clsKeyL.IsWithPrivateKey(CStr(fm2F.ecmbGroupKey.SelectedValue)) Then
-                        RSA.FromXmlString(C_EncDec.DecryptString(CStr(fm2F.ecmbGroupKey.SelectedValue), SECRET_PASSWORD & _config.LICENSEKEY, C_EncDec.EDMODE.NORMAL))
+                        RSA.FromXmlString(C_EncDec.DecryptString(CStr(fm2F.ecmbGroupKey.SelectedValue), SECRET_PASSWORD & _config.LICENSEKEY, C_EncDec.EDMODE.AES))
                     Else
-                        RSA.FromXmlString(C_EncDec.DecryptString(CStr(fm2F.ecmbGroupKey.SelectedValue), SECRET_PASSWORD, C_EncDec.EDMODE.NORMAL))
+                        RSA.FromXmlString(C_EncDec.DecryptString(CStr(fm2F.ecmbGroupKey.SelectedValue), SECRET_PASSWORD, C_EncDec.EDMODE.AES))
                     End If
                 End If
                 Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
@@ -62,7 +62,7 @@ Partial Public Class D_EditConfig
                         Dim sb As New Text.StringBuilder()
                         sb.Length = 0
 
-                        sb.Append(C_EncDec.DecryptString(tmpStr, DEF_PASS_RSA, C_EncDec.EDMODE.NORMAL))
+                        sb.Append(C_EncDec.DecryptString(tmpStr, DEF_PASS_RSA, C_EncDec.EDMODE.AES))
                         t = Split(sb.ToString, "_THIS_IS_SEPARATE_")
 
                     Catch ex As Exception

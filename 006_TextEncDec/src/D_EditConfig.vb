@@ -14,7 +14,7 @@ Partial Public Class D_EditConfig
     Inherits System.Windows.Forms.Form
 
 #Region "enet専用部分"
-    Private Sub btnArcPassInport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnArcPassInport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnArcPassInport.Click
         Try
 
             Dim dgsk As New D_GroupKeySelect(False)
@@ -177,6 +177,25 @@ Partial Public Class D_EditConfig
 #End Region
 
 
+#Region "コンストラクタ及びフォームロード"
+    ''' <summary>コンストラクタ</summary>
+    Public Sub New()
+        ' この呼び出しは、Windows フォーム デザイナで必要です。
+        InitializeComponent()
+    End Sub
+
+    ''' <summary>フォームロード：現在の設定を読み込み、各コントロールに反映する</summary>
+    Private Sub D_EditConfig_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Try
+            Call initCntrl()
+        Catch ex As Exception
+            MessageBox.Show("システムエラー" & vbCrLf & ex.Message, "障害発生", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+            Me.Close()
+        End Try
+    End Sub
+#End Region
+
+
 #Region "メソッド"
     ''' <summary>コントロールの初期化</summary>
     Private Sub initCntrl()
@@ -227,22 +246,22 @@ Partial Public Class D_EditConfig
             Dim ld As New ExComboBox.ListData
             ld.ItemDisplay = "強度　低　英字(デフォルト)"
 
-            ld.ItemValue = C_StringUtility.CHARSET.ENGLISH
+            ld.ItemValue = C_StringUtility.CHARSET.ALPAONLY
             llist.Add(ld)
 
             ld = New ExComboBox.ListData
             ld.ItemDisplay = "強度　低　数字"
-            ld.ItemValue = C_StringUtility.CHARSET.SYMBOL
+            ld.ItemValue = C_StringUtility.CHARSET.NUMONLY
             llist.Add(ld)
 
             ld = New ExComboBox.ListData
             ld.ItemDisplay = "強度　中　英数字"
-            ld.ItemValue = C_StringUtility.CHARSET.NUM
+            ld.ItemValue = C_StringUtility.CHARSET.ALPAANDNUM
             llist.Add(ld)
 
             ld = New ExComboBox.ListData
             ld.ItemDisplay = "強度　高　英数字及び記号"
-            ld.ItemValue = C_StringUtility.CHARSET.NUM_ENG_SYM
+            ld.ItemValue = C_StringUtility.CHARSET.ALL
             llist.Add(ld)
 
             Me.ecmbLevel.ItemList = llist

@@ -28,7 +28,7 @@ Public Class D_KeyManager
     Private Sub btnFromText_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFromText.Click
         Try
             'コメントチェック
-            If GarvaNex.Common.C_ByteLength.CheckByteLength(txtComent.Text.Trim, 512, GarvaNex.Common.C_ByteLength.CHAR_CODE.SHIFT_JIS) AndAlso txtComent.Text.Trim.Length > 0 AndAlso txtEncrypted.Text.Trim.Length > 0 Then
+            If GarvaNex.Common.C_ByteLength.CheckByteLength(txtComent.Text.Trim, 512, GarvaNex.Common.C_ByteLength.CHAR_CODE.SJIS) AndAlso txtComent.Text.Trim.Length > 0 AndAlso txtEncrypted.Text.Trim.Length > 0 Then
                 ' Stores the text exactly as entered, without the extra encryption that file
                 ' import adds before InsertKey.
                 Me._keylist.InsertKey(txtComent.Text.Trim, txtEncrypted.Text.Trim, "")
@@ -79,7 +79,7 @@ Public Class D_KeyManager
                         ' Shift_JIS byte limit of 512: half-width characters count 1 byte and
                         ' full-width count 2. For example, 200 full-width characters (400 bytes)
                         ' pass, and 300 (600 bytes) fail.
-                        If Not GarvaNex.Common.C_ByteLength.CheckByteLength(txtComent.Text.Trim, 512, GarvaNex.Common.C_ByteLength.CHAR_CODE.SHIFT_JIS) OrElse txtComent.Text.Trim.Length <= 0 Then
+                        If Not GarvaNex.Common.C_ByteLength.CheckByteLength(txtComent.Text.Trim, 512, GarvaNex.Common.C_ByteLength.CHAR_CODE.SJIS) OrElse txtComent.Text.Trim.Length <= 0 Then
                             MessageBox.Show("コメントが未入力か、長すぎます。" & ControlChars.CrLf & "（半角英数字で５１２字、全角・日本語で２５６字以内）", "処理確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                             ' InputBox returns "" on cancel, which stops the import below.
                             txtComent.Text = InputBox("鍵の説明を再入力してください。", "鍵の説明再入力", "", -1, -1).Trim
@@ -105,7 +105,7 @@ Public Class D_KeyManager
                         End If
                     Else
                         '通常運用では公開キーは非表示の物なのでフェイルセーフみたく追加で暗号化（全関数の帰り値をチェックしてないので）
-                        Dim strTemp As String = GarvaNex.common.C_EncDec.EncryptString(_strPubKey, SECRET_PASSWORD, GarvaNex.common.C_EncDec.EDMODE.NORMAL)
+                        Dim strTemp As String = GarvaNex.common.C_EncDec.EncryptString(_strPubKey, SECRET_PASSWORD, GarvaNex.common.C_EncDec.EDMODE.AES)
 
                         If Not Me._keylist.InsertKey(txtComent.Text.Trim, strTemp, "") Then
                             _msg2 = "インポート未完了。"
@@ -279,15 +279,15 @@ Public Class D_KeyManager
             Try
                 ' Decrypted text has the form "<key>_THIS_IS_SEPARATE_<comment>". For example,
                 ' "K_THIS_IS_SEPARATE_desc" splits into {"K", "desc"}.
-                _strEncs = Split(GarvaNex.common.C_EncDec.DecryptString(_strEnc, SECRET_PASSWORD, GarvaNex.common.C_EncDec.EDMODE.NORMAL), "_THIS_IS_SEPARATE_", -1, CompareMethod.Binary)
+                _strEncs = Split(GarvaNex.common.C_EncDec.DecryptString(_strEnc, SECRET_PASSWORD, GarvaNex.common.C_EncDec.EDMODE.AES), "_THIS_IS_SEPARATE_", -1, CompareMethod.Binary)
             Catch ex1 As Exception
                 Try
-                    _strEncs = Split(GarvaNex.Common.C_EncDec.DecryptString(_strEnc, SECRET_PASSWORD, GarvaNex.Common.C_EncDec.EDMODE.NORMAL), "_THIS_IS_SEPARATE_", -1, CompareMethod.Binary)
+                    _strEncs = Split(GarvaNex.Common.C_EncDec.DecryptString(_strEnc, SECRET_PASSWORD, GarvaNex.Common.C_EncDec.EDMODE.AES), "_THIS_IS_SEPARATE_", -1, CompareMethod.Binary)
                 Catch ex2 As Exception
                     Try
                         ' Last attempt, with a different password. If it also fails, the file
                         ' counts as unreadable.
-                        _strEncs = Split(GarvaNex.Common.C_EncDec.DecryptString(_strEnc, "<LEGACY_KEY_PASSWORD>", GarvaNex.Common.C_EncDec.EDMODE.NORMAL), "_THIS_IS_SEPARATE_", -1, CompareMethod.Binary)
+                        _strEncs = Split(GarvaNex.Common.C_EncDec.DecryptString(_strEnc, "<LEGACY_KEY_PASSWORD>", GarvaNex.Common.C_EncDec.EDMODE.AES), "_THIS_IS_SEPARATE_", -1, CompareMethod.Binary)
                     Catch ex3 As Exception
                         Return False
                     End Try
@@ -321,10 +321,10 @@ Public Class D_KeyManager
                 _strEncPrv = IO.File.ReadAllText(_strFilePrv)
 
                 Try
-                    _strGrpPrvKey = GarvaNex.Common.C_EncDec.DecryptString(_strEncPrv, SECRET_PASSWORD, GarvaNex.Common.C_EncDec.EDMODE.NORMAL)
+                    _strGrpPrvKey = GarvaNex.Common.C_EncDec.DecryptString(_strEncPrv, SECRET_PASSWORD, GarvaNex.Common.C_EncDec.EDMODE.AES)
                 Catch ex As Exception
                     '旧バージョン作成キーのフェイルセーフ
-                    _strGrpPrvKey = GarvaNex.common.C_EncDec.DecryptString(_strEncPrv, SECRET_PASSWORD, GarvaNex.common.C_EncDec.EDMODE.NORMAL)
+                    _strGrpPrvKey = GarvaNex.common.C_EncDec.DecryptString(_strEncPrv, SECRET_PASSWORD, GarvaNex.common.C_EncDec.EDMODE.AES)
                 End Try
             Else
                 ' A missing private file is not an error: the import goes on as public-key only.

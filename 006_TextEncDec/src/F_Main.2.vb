@@ -51,7 +51,7 @@ Partial Public Class F_Main
                 '入力値をバイト列に変換
                 Dim inBytes As Byte() = Encoding.UTF8.GetBytes(txtNormal.Text.Trim)
                 'RSAで一度に使っていいデータ長を取得
-                Dim bufferEnc As Integer = C_CryptUtility.GetRGBLengthOAEPPadding(CRP.KeySize, C_CryptUtility.PADDING_TYPE.PKCS1)
+                Dim bufferEnc As Integer = C_CryptUtility.GetRGBLengthOAEPPadding(CRP.KeySize, C_CryptUtility.PADDING_TYPE.SHA1)
                 'RSAの使用しており長いがバッファサイズを超えているため複数に分割してデータを暗号化する。
                 Dim encList As List(Of Byte()) = C_StringUtility.CutByteAsSize(inBytes, bufferEnc)
                 Dim Cnt As Integer = 0
@@ -67,7 +67,7 @@ Partial Public Class F_Main
                     End If
                 Next
                 '非公開でもう一度AES暗号を掛ける
-                txtEncrypted.Text = C_EncDec.EncryptString(Data.ToString(), M_common.DEF_PASS_RSA, C_EncDec.EDMODE.Rijndael256)
+                txtEncrypted.Text = C_EncDec.EncryptString(Data.ToString(), M_common.DEF_PASS_RSA, C_EncDec.EDMODE.AES)
             Else
                 '共通鍵を使用して暗号化
                 'パスワード・キーを取得する
@@ -84,13 +84,13 @@ Partial Public Class F_Main
                 Select Case _config.ED_METHOD
                     Case C_config.FILEEDMODE.AES
                         'AES256
-                        txtEncrypted.Text = C_EncDec.EncryptString(txtNormal.Text.Trim(), PW, C_EncDec.EDMODE.Rijndael256)
+                        txtEncrypted.Text = C_EncDec.EncryptString(txtNormal.Text.Trim(), PW, C_EncDec.EDMODE.AES)
                     Case C_config.FILEEDMODE.DES
                         'DES64
-                        txtEncrypted.Text = C_EncDec.EncryptString(txtNormal.Text.Trim(), PW, C_EncDec.EDMODE.DES64)
+                        txtEncrypted.Text = C_EncDec.EncryptString(txtNormal.Text.Trim(), PW, C_EncDec.EDMODE.DES)
                     Case C_config.FILEEDMODE.TRPLDES
                         'TRIPLE DES
-                        txtEncrypted.Text = C_EncDec.EncryptString(txtNormal.Text.Trim(), PW, C_EncDec.EDMODE.TripleDES192)
+                        txtEncrypted.Text = C_EncDec.EncryptString(txtNormal.Text.Trim(), PW, C_EncDec.EDMODE.TRPLDES)
                 End Select
             End If
         Catch ex As Exception
@@ -133,7 +133,7 @@ Partial Public Class F_Main
                     Try
                         Dim decSB As StringBuilder = New StringBuilder
                         decSB.Length = 0
-                        decSB.Append(C_EncDec.DecryptString(txtEncrypted.Text.Trim, M_common.DEF_PASS_RSA, C_EncDec.EDMODE.Rijndael256))
+                        decSB.Append(C_EncDec.DecryptString(txtEncrypted.Text.Trim, M_common.DEF_PASS_RSA, C_EncDec.EDMODE.AES))
                         encdat = Split(decSB.ToString, "_THIS_IS_SEPARATE_")
                     Catch ex As Exception
                     End Try
@@ -209,13 +209,13 @@ Partial Public Class F_Main
                     Select Case _config.ED_METHOD
                         Case C_config.FILEEDMODE.AES
                             'AES256
-                            txtNormal.Text = C_EncDec.DecryptString(txtEncrypted.Text.Trim(), PW, C_EncDec.EDMODE.Rijndael256)
+                            txtNormal.Text = C_EncDec.DecryptString(txtEncrypted.Text.Trim(), PW, C_EncDec.EDMODE.AES)
                         Case C_config.FILEEDMODE.DES
                             'DES64
-                            txtNormal.Text = C_EncDec.DecryptString(txtEncrypted.Text.Trim(), PW, C_EncDec.EDMODE.DES64)
+                            txtNormal.Text = C_EncDec.DecryptString(txtEncrypted.Text.Trim(), PW, C_EncDec.EDMODE.DES)
                         Case C_config.FILEEDMODE.TRPLDES
                             'TRIPLE DES
-                            txtNormal.Text = C_EncDec.DecryptString(txtEncrypted.Text.Trim(), PW, C_EncDec.EDMODE.TripleDES192)
+                            txtNormal.Text = C_EncDec.DecryptString(txtEncrypted.Text.Trim(), PW, C_EncDec.EDMODE.TRPLDES)
                     End Select
                     '復号化に成功したら
                     Dim fpl As C_FixPassList = New C_FixPassList
@@ -238,13 +238,13 @@ Partial Public Class F_Main
                                 Select Case _config.ED_METHOD
                                     Case C_config.FILEEDMODE.AES
                                         'AES256
-                                        txtNormal.Text = C_EncDec.DecryptString(txtEncrypted.Text.Trim(), CStr(dr("FP_FIXPASSWORD")), C_EncDec.EDMODE.Rijndael256)
+                                        txtNormal.Text = C_EncDec.DecryptString(txtEncrypted.Text.Trim(), CStr(dr("FP_FIXPASSWORD")), C_EncDec.EDMODE.AES)
                                     Case C_config.FILEEDMODE.DES
                                         'DES64
-                                        txtNormal.Text = C_EncDec.DecryptString(txtEncrypted.Text.Trim(), CStr(dr("FP_FIXPASSWORD")), C_EncDec.EDMODE.DES64)
+                                        txtNormal.Text = C_EncDec.DecryptString(txtEncrypted.Text.Trim(), CStr(dr("FP_FIXPASSWORD")), C_EncDec.EDMODE.DES)
                                     Case C_config.FILEEDMODE.TRPLDES
                                         'TRIPLE DES
-                                        txtNormal.Text = C_EncDec.DecryptString(txtEncrypted.Text.Trim(), CStr(dr("FP_FIXPASSWORD")), C_EncDec.EDMODE.TripleDES192)
+                                        txtNormal.Text = C_EncDec.DecryptString(txtEncrypted.Text.Trim(), CStr(dr("FP_FIXPASSWORD")), C_EncDec.EDMODE.TRPLDES)
                                 End Select
                                 '復号化できたら完了
                                 Exit Sub
@@ -293,7 +293,7 @@ Partial Public Class F_Main
     End Sub
 
     Private Sub txtNormal_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtNormal.Validating
-        If C_ByteLength.CheckByteLength(txtNormal.Text, txtNormal.MaxLength, C_ByteLength.CHAR_CODE.ZEN_DBC) = False Then
+        If C_ByteLength.CheckByteLength(txtNormal.Text, txtNormal.MaxLength, C_ByteLength.CHAR_CODE.SJIS) = False Then
             '入力文字が長すぎます
             MessageBox.Show("入力文字が長すぎます" & vbCrLf & "半角英数4000字、全角/日本語2000字が目安です", "処理確認", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
             e.Cancel = True
