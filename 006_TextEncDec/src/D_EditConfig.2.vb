@@ -367,8 +367,11 @@ Partial Public Class D_EditConfig
         ' to the executable.
         shcut.IconLocation = System.IO.Path.Combine(System.Windows.Forms.Application.StartupPath, iconfilename)
         shcut.Save()
-        ' The shortcut COM object is released right after Save.
-        System.Runtime.InteropServices.Marshal.ReleaseComObject(shcut)
+        ' The shortcut COM object is released right after Save. The stand-in for IWshRuntimeLibrary
+        ' gives no COM object (there is no COM here), and ReleaseComObject throws on one that is not.
+        If System.Runtime.InteropServices.Marshal.IsComObject(shcut) Then
+            System.Runtime.InteropServices.Marshal.ReleaseComObject(shcut)
+        End If
     End Sub
 
     Private Sub DeleteShortcut()
@@ -494,7 +497,7 @@ Partial Public Class D_EditConfig
         End If
     End Sub
 
-    Private Sub btnExportFixPass_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnExportFixPass_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExportFixPass.Click
         Try
             If Me.dgvFixKeyList.SelectedRows.Count > 0 Then
                 Dim dr As DataGridViewRow

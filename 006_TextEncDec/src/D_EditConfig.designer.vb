@@ -1,5 +1,21 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class D_EditConfig
     Inherits System.Windows.Forms.Form
+
+    'フォームがコンポーネントの一覧をクリーンアップするために dispose をオーバーライドします。
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Windows フォーム デザイナーで必要です。
+    Private components As System.ComponentModel.IContainer
 
     'メモ: 以下のプロシージャは Windows フォーム デザイナーで必要です。
     'Windows フォーム デザイナーを使用して変更できます。  
@@ -2778,5 +2794,77 @@ Partial Class D_EditConfig
         Me.PerformLayout()
 
     End Sub
-
+    Friend WithEvents Cancel_Button As System.Windows.Forms.Button
+    Friend WithEvents tabKeys As System.Windows.Forms.TabControl
+    Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
+    Friend WithEvents btnSecret As System.Windows.Forms.Button
+    Friend WithEvents lblPublic As System.Windows.Forms.Label
+    Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
+    Friend WithEvents cbxUsePersonal As System.Windows.Forms.CheckBox
+    Friend WithEvents pnlPrivate As System.Windows.Forms.Panel
+    Friend WithEvents btnMakeSecKey As System.Windows.Forms.Button
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents btnExport As System.Windows.Forms.Button
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents TabPage3 As System.Windows.Forms.TabPage
+    Friend WithEvents btnCreat As System.Windows.Forms.Button
+    Friend WithEvents rtxLog As System.Windows.Forms.RichTextBox
+    Friend WithEvents btnReExport As System.Windows.Forms.Button
+    Friend WithEvents ecmbGrpPrivate As GarvaNex.Common.TcUserControl.ExComboBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents cbxPrvExport As System.Windows.Forms.CheckBox
+    Friend WithEvents dlgFileSave As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents btnCopyToClip As System.Windows.Forms.Button
+    Friend WithEvents fbdFolder As System.Windows.Forms.FolderBrowserDialog
+    Friend WithEvents tabConfig As System.Windows.Forms.TabControl
+    Friend WithEvents tpKey As System.Windows.Forms.TabPage
+    Friend WithEvents tpPassword As System.Windows.Forms.TabPage
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents ecmbLevel As GarvaNex.Common.TcUserControl.ExComboBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents txtPassword As System.Windows.Forms.TextBox
+    Friend WithEvents btnSet As System.Windows.Forms.Button
+    Friend WithEvents tpDBMentenance As System.Windows.Forms.TabPage
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents btnSelect As System.Windows.Forms.Button
+    Friend WithEvents btnImport As System.Windows.Forms.Button
+    Friend WithEvents tpCustom As System.Windows.Forms.TabPage
+    Friend WithEvents tabCustom As System.Windows.Forms.TabControl
+    Friend WithEvents btnInportFixPass As System.Windows.Forms.Button
+    Friend WithEvents btnExportFixPass As System.Windows.Forms.Button
+    Friend WithEvents tpOperation As System.Windows.Forms.TabPage
+    Friend WithEvents txtTempDirPath As System.Windows.Forms.TextBox
+    Friend WithEvents btnTempPathGet As System.Windows.Forms.Button
+    Friend WithEvents Label76 As System.Windows.Forms.Label
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents txtEncFilePath As System.Windows.Forms.TextBox
+    Friend WithEvents btnEncDecSamePath As System.Windows.Forms.Button
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents txtDecFilePath As System.Windows.Forms.TextBox
+    Friend WithEvents btnDecPathGet As System.Windows.Forms.Button
+    Friend WithEvents btnEncPathGet As System.Windows.Forms.Button
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents cbxIsUseSendTo As System.Windows.Forms.CheckBox
+    Friend WithEvents tpLO3 As System.Windows.Forms.TabPage
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents numFileSizeThreashhold As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents lblProcesserNum As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents grpThreadSelect As System.Windows.Forms.GroupBox
+    Friend WithEvents rdo4 As System.Windows.Forms.RadioButton
+    Friend WithEvents Label75 As System.Windows.Forms.Label
+    Friend WithEvents ttpConfig As System.Windows.Forms.ToolTip
+    Friend WithEvents OK_Button As System.Windows.Forms.Button
+    Friend WithEvents ofdFileSelect As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents btnArcPassInport As System.Windows.Forms.Button
+    Friend WithEvents btnArcPassExport As System.Windows.Forms.Button
 End Class
