@@ -5,4 +5,9 @@ Public Module TestUtil
         Directory.CreateDirectory(d)
         Return d
     End Function
+
+    ''' <summary>The folder of the test assembly, where the program's DATA folder is copied too.</summary>
+    Public Function TestBinDir() As String
+        Return Path.GetDirectoryName(GetType(TestUtil).Assembly.Location)
+    End Function
 End Module

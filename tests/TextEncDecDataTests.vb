@@ -156,7 +156,7 @@ Namespace Global.TextEncDec
 
         ''' <summary>DATA/TEDDB_0005.sdf beside the tests, or in the source tree above them.</summary>
         Private Shared Function TemplatePath() As String
-            Dim dir As String = System.AppDomain.CurrentDomain.BaseDirectory
+            Dim dir As String = Global.Tests.TestUtil.TestBinDir()
             Do While Not String.IsNullOrEmpty(dir)
                 For Each cand As String In New String() {
                         System.IO.Path.Combine(dir, "DATA", DBFILE),

@@ -296,7 +296,7 @@ Public Class C_Crypter
                 End Select
 
                 Dim dstFile As String = ""
-                Dim EncFileName() As String = strFile.Split("\")
+                Dim EncFileName() As String = strFile.Split("\"c, Path.DirectorySeparatorChar)
                 If mode = VIEW_MODE.OUTPUT Then
                     If _config.FILEOUTPUTTYPE = C_config.OUTPUTTYPE.FIX Then
                         If _config.DECFILEEXPORTPATH <> "" Then

@@ -15,10 +15,9 @@ Public Class D_DataBaseCreate
             Dim strOrgDBName As String
             Dim strCopyDBName As String
 
-            ' The template is found relative to the current working directory, not the
-            ' executable's folder. If it is missing, File.Copy throws and the catch block keeps
-            ' the dialog open.
-            strOrgDBName = Path.Combine(Directory.GetCurrentDirectory, "DATA\TEDDB_0005.sdf")
+            ' The template is found beside the program, whatever the working directory. If it is
+            ' missing, File.Copy throws and the catch block keeps the dialog open.
+            strOrgDBName = Path.Combine(Application.StartupPath, "DATA\TEDDB_0005.sdf")
             ' An empty text box yields a bare file name, which resolves against the current
             ' directory.
             strCopyDBName = Path.Combine(txtDatabasePath.Text.Trim, "TEDDB_0005.sdf")

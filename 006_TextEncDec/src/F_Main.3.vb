@@ -19,6 +19,59 @@ Partial Public Class F_Main
         NORMAL = 3
     End Enum
 
+    ''' <summary>ライセンス機能の制限</summary>
+    ''' <remarks>
+    ''' What the main window offers only with a licence key is the licensed options of the settings
+    ''' dialog (auto key select, compression, folders, packing, random names, the archiver), which a
+    ''' database can still hold after the key is uninstalled. Without a key they are switched off in
+    ''' this window's settings, as D_EditConfig's setLicenseGurd disables their panels.
+    ''' </remarks>
+    Private Sub SetLicenseGurd()
+        If _config.LICENSEKEY <> "" Then
+            Exit Sub
+        End If
+        _config.IS_AUTOKEYSELECT = False
+        _config.IS_COMPRESS = False
+        _config.IS_DECOMPRESS = False
+        _config.IS_FOLDERCOMPRESS = False
+        _config.IS_RANDOMFILENAME = False
+        _config.EDFILES_TYPE = C_config.ED_FILES_TYPE.SELFFILE
+        _config.SELECTARCNAME = ""
+    End Sub
+
+    ''' <summary>共通鍵の暗号方式を表示</summary>
+    ''' <remarks>The radio's tooltip and the tray's common-key item name ED_METHOD.</remarks>
+    Private Sub SetSelectedCryptMethod()
+        Dim method As String
+        Select Case _config.ED_METHOD
+            Case C_config.FILEEDMODE.DES
+                method = "DES"
+            Case C_config.FILEEDMODE.TRPLDES
+                method = "3DES"
+            Case Else
+                method = "AES"
+        End Select
+        ttpText.SetToolTip(rdoCommon, "共通鍵暗号方式(" & method & ")を使用します")
+        tsmTTCommon.Text = "共通鍵(パスワード)暗号方式(" & method & ")"
+        tsmTTComAES.Checked = (method = "AES")
+        tsmTTCom3DES.Checked = (method = "3DES")
+        tsmTTComDES.Checked = (method = "DES")
+    End Sub
+
+    ''' <summary>トレイメニューの暗号方式のチェックを切替</summary>
+    ''' <param name="id">使用する鍵</param>
+    Private Sub SetCheckCryptChange(ByVal id As CRYPT_ID)
+        tsmTTRSAPublic.Checked = (id = CRYPT_ID.OPN_PUB)
+        tsmTTRSAPersonal.Checked = (id = CRYPT_ID.OPN_PER)
+        tsmTTRSAGroup.Checked = (id = CRYPT_ID.OPN_GRP)
+        tsmTTComAES.Checked = (id = CRYPT_ID.COM_AES)
+        tsmTTCom3DES.Checked = (id = CRYPT_ID.COM_TDES)
+        tsmTTComDES.Checked = (id = CRYPT_ID.COM_DES)
+        '親メニュー
+        tsmTTRSA.Checked = (id = CRYPT_ID.OPN_PUB Or id = CRYPT_ID.OPN_PER Or id = CRYPT_ID.OPN_GRP)
+        tsmTTCommon.Checked = Not tsmTTRSA.Checked
+    End Sub
+
     ''' <summary>暗号/圧縮フォルダーを監視</summary>
     Private Sub btnOpenView_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOpenView.Click
 
@@ -63,7 +116,7 @@ Partial Public Class F_Main
     End Sub
 
     Private Sub tsmMainHelp_Guid_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmMainHelp_Guid.Click
-        Dim _F_Hint As F_Hint = New F_Hint
+        Dim _F_Hint As F_HelpMain = New F_HelpMain
         ' The hint window goes one pixel right of this window's outer edge, level with its top.
         ' For example, X=100 and Width=400 give X=501.
         Dim P As Point = New Point(Me.Location.X + Me.Width + 1, Me.Location.Y)

@@ -56,6 +56,12 @@ Partial Public Class F_Main
     ''' <summary>クリップボード直接処理ファイル一時作業領域パス</summary>
     Private _CBTempFolderPath As String
 
+    ''' <summary>非表示のまま保つ(起動時にトレイへ隠した場合)</summary>
+    Private _IsStayHidden As Boolean
+
+    ''' <summary>フォームロード済み</summary>
+    Private _IsLoaded As Boolean
+
 #End Region
 
 #Region " コンストラクタ及び終了処理  "
@@ -91,6 +97,19 @@ Partial Public Class F_Main
         ' The tray icon has no exit event of its own, so ending the application is done here once
         ' the form has actually closed.
         Application.Exit()
+    End Sub
+
+    ''' <summary>ウィンドウ破棄時にタスクトレイのアイコンを外す</summary>
+    ''' <remarks>
+    ''' Under Mono an icon still in the tray when the program ends is removed by its finalizer after
+    ''' the display connection is closed, which crashes or hangs the exit (Application.Exit raises
+    ''' no FormClosed there).
+    ''' </remarks>
+    Protected Overrides Sub OnHandleDestroyed(ByVal e As System.EventArgs)
+        If Not Me.RecreatingHandle Then
+            nfiTaskTray.Visible = False
+        End If
+        MyBase.OnHandleDestroyed(e)
     End Sub
 
     ''' <summary>フォームクロージングイベント</summary>
@@ -157,6 +176,12 @@ Partial Public Class F_Main
     ''' <param name="sender">オブジェクト送信元</param>
     ''' <param name="e">イベント</param>
     Private Sub F_Main_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' Mono raises Load again when the handle is recreated inside Load (ShowInTaskbar below):
+        ' the window loads once.
+        If _IsLoaded Then
+            Exit Sub
+        End If
+        _IsLoaded = True
         Try
             ' LOADING keeps FormClosing from asking about the typed text if loading fails.
             _TaskStatus = TASK_STATUSID.LOADING
@@ -181,6 +206,7 @@ Partial Public Class F_Main
                         ' cancel the exit into the tray.
                         _IsFourceExit = True
                         Application.Exit()
+                        Exit Sub
                     End If
                     _TaskStatus = TASK_STATUSID.NORMAL
                     Me.VisibleChange(True)
@@ -196,19 +222,24 @@ Partial Public Class F_Main
                             If Me.subLoginCheck(False) = False Then
                                 _IsFourceExit = True
                                 Application.Exit()
+                                Exit Sub
                             End If
                             Dim targetFileList As New List(Of String)
                             targetFileList.Add(args(1))
                             _TaskStatus = TASK_STATUSID.MINIMUM
-                            Me.VisibleChange(False)
                             ' Batch runs stay out of the taskbar while the files are processed.
+                            ' Set before hiding: the change recreates the window, which Mono
+                            ' would show again.
                             Me.ShowInTaskbar = False
+                            Me.VisibleChange(False)
                             Me.Decrypt(targetFileList.ToArray, False, True)
                             _IsFourceExit = True
                             Application.Exit()
+                            Exit Sub
                         Else
                             _IsFourceExit = True
                             Application.Exit()
+                            Exit Sub
                         End If
                     End If
                     _TaskStatus = TASK_STATUSID.MINIMUM
@@ -223,6 +254,7 @@ Partial Public Class F_Main
                         Else
                             _IsFourceExit = True
                             Application.Exit()
+                            Exit Sub
                         End If
                     Next
 
@@ -230,11 +262,12 @@ Partial Public Class F_Main
                         If Me.subLoginCheck(False) = False Then
                             _IsFourceExit = True
                             Application.Exit()
+                            Exit Sub
                         End If
 
                         _TaskStatus = TASK_STATUSID.MINIMUM
-                        Me.VisibleChange(False)
                         Me.ShowInTaskbar = False
+                        Me.VisibleChange(False)
 
                         ' "/encp" and "/decp" differ from "/enc" and "/dec" only in passing True
                         ' as the second argument. Any other switch processes nothing and goes
@@ -252,6 +285,7 @@ Partial Public Class F_Main
 
                         _IsFourceExit = True
                         Application.Exit()
+                        Exit Sub
                     End If
             End Select
 
@@ -261,6 +295,557 @@ Partial Public Class F_Main
             MessageBox.Show("システムエラー" & vbCrLf & ex.Message, "障害発生", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
             _IsFourceExit = True
             Application.Exit()
+        End Try
+    End Sub
+
+#End Region
+
+#Region " 認証・表示切替 "
+
+    ''' <summary>起動パスワードの確認</summary>
+    ''' <param name="isInteractive">画面を開く起動か(False:コマンドライン等の変換のみ)</param>
+    ''' <returns>使用してよければTrue</returns>
+    ''' <remarks>
+    ''' Without a startup password there is nothing to ask. NOTREQUESTPASS spares only the
+    ''' non-interactive runs the prompt. C_config gives PASSWORD in clear (it is stored encrypted),
+    ''' so the typed password is compared with it as it is.
+    ''' </remarks>
+    Private Function subLoginCheck(ByVal isInteractive As Boolean) As Boolean
+        If _config.PASSWORD = "" Then
+            Return True
+        End If
+        If isInteractive = False AndAlso _config.NOTREQUESTPASS = True Then
+            Return True
+        End If
+
+        Dim dlg As D_RequestPassword = New D_RequestPassword
+        dlg.FILENAME = "起動パスワード"
+        dlg.StartPosition = FormStartPosition.CenterScreen
+        dlg.TopMost = True
+        If dlg.ShowDialog() <> Windows.Forms.DialogResult.OK Then
+            Return False
+        End If
+        If dlg.PASSWORD <> _config.PASSWORD Then
+            MessageBox.Show("起動パスワードが違います。", "認証エラー", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+            Return False
+        End If
+        Return True
+    End Function
+
+    ''' <summary>メイン画面の表示/トレイへの格納</summary>
+    ''' <param name="show">True:表示して前面へ False:隠す(トレイのアイコンのみ)</param>
+    Private Sub VisibleChange(ByVal show As Boolean)
+        ' The flag keeps the window hidden when Application.Run shows the main form after Load.
+        _IsStayHidden = Not show
+        If show Then
+            Me.Visible = True
+            If Me.WindowState = FormWindowState.Minimized Then
+                Me.WindowState = FormWindowState.Normal
+            End If
+            Me.Activate()
+        Else
+            Me.Visible = False
+        End If
+    End Sub
+
+    ''' <summary>表示要求の制御</summary>
+    ''' <remarks>A window hidden inside Load is shown again by Application.Run: hide it at once.</remarks>
+    Protected Overrides Sub SetVisibleCore(ByVal value As Boolean)
+        MyBase.SetVisibleCore(value)
+        If value = True AndAlso _IsStayHidden = True Then
+            MyBase.SetVisibleCore(False)
+        End If
+    End Sub
+
+    ''' <summary>タスクトレイアイコンのダブルクリック(メイン画面の開閉)</summary>
+    ''' <remarks>FormClosing calls it to send the window to the tray.</remarks>
+    Private Sub nfiTaskTray_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles nfiTaskTray.DoubleClick
+        If Me.Visible = True Then
+            Me.VisibleChange(False)
+            nfiTaskTray.ShowBalloonTip(3000)
+        Else
+            '開く前に起動パスワードを確認する
+            If Me.subLoginCheck(False) = False Then
+                Exit Sub
+            End If
+            _TaskStatus = TASK_STATUSID.NORMAL
+            Me.VisibleChange(True)
+        End If
+    End Sub
+
+#End Region
+
+#Region " ファイル暗号化・復号化 "
+
+    ''' <summary>ファイル・フォルダの暗号化</summary>
+    ''' <param name="paths">対象のファイル・フォルダ</param>
+    ''' <param name="askPassword">共通鍵のパスワードを固定パスワードに関わらず要求する</param>
+    ''' <param name="isBatch">画面を使わない処理(コマンドライン・クリップボード)</param>
+    ''' <returns>一つ以上暗号化したらTrue</returns>
+    ''' <remarks>
+    ''' Writes what C_Crypter.Decrypt reads. Common key: C_EncDec.EncryptBinary of the data with the
+    ''' password in ED_METHOD. RSA key: the data cut into blocks of the OAEP size, each encrypted by
+    ''' D_BackgroundEncoding, joined with "_THIS_IS_SEPARATE_" and wrapped by C_EncDec's AES with
+    ''' DEF_PASS_RSA. The file is the source's name and ".enc" (".zip.enc" when compressed), so the
+    ''' decrypted file takes the name back. Compression, folders, packing and random names act
+    ''' only with a licence key.
+    ''' </remarks>
+    Private Function Encrypt(ByVal paths() As String, ByVal askPassword As Boolean, ByVal isBatch As Boolean) As Boolean
+        If paths Is Nothing OrElse paths.Length = 0 Then
+            Return False
+        End If
+        Dim stDate As Date = Now
+        Dim lngCount As Integer = 0
+
+        'ライセンス機能
+        Dim isLicensed As Boolean = (_config.LICENSEKEY <> "")
+        Dim isCompress As Boolean = isLicensed AndAlso _config.IS_COMPRESS
+        Dim isFolder As Boolean = isLicensed AndAlso _config.IS_FOLDERCOMPRESS
+        Dim isRandomName As Boolean = isLicensed AndAlso _config.IS_RANDOMFILENAME
+        'フォルダ単位・まとめは要圧縮オプション
+        Dim filesType As C_config.ED_FILES_TYPE = C_config.ED_FILES_TYPE.SELFFILE
+        If isCompress Then
+            filesType = _config.EDFILES_TYPE
+        End If
+
+        _IsDoingEncDec = True
+        If Not isBatch Then
+            Me.Cursor = Cursors.WaitCursor
+        End If
+        Try
+            '対象の振り分け(フォルダはライセンス機能)
+            Dim files As New List(Of String)
+            Dim folders As New List(Of String)
+            Dim isSkipFolder As Boolean = False
+            For Each item As String In paths
+                Dim target As String = item.TrimEnd(Path.DirectorySeparatorChar, Path.AltDirectorySeparatorChar)
+                If File.Exists(target) Then
+                    files.Add(target)
+                ElseIf Directory.Exists(target) Then
+                    If isFolder Then
+                        folders.Add(target)
+                    Else
+                        isSkipFolder = True
+                    End If
+                End If
+            Next
+            If isSkipFolder Then
+                MessageBox.Show("フォルダは暗号化の対象外です。(ファイルのみ処理します)", "処理確認", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            End If
+            If files.Count = 0 AndAlso folders.Count = 0 Then
+                Return False
+            End If
+
+            '鍵の準備(公開鍵はbtnEncと同じ選択)
+            Dim rsa As RSACryptoServiceProvider = Nothing
+            Dim PW As String = Nothing
+            If My.Settings.LastUsedKey <> 0 Then
+                rsa = New RSACryptoServiceProvider(_config.CRYPTKEYLENGTH)
+                If My.Settings.LastUsedKey = 1 Then
+                    rsa.FromXmlString(_config.STR_SYS_PUBKEY)
+                ElseIf My.Settings.LastUsedKey = 2 Then
+                    rsa.FromXmlString(_config.STR_PER_PUBKEY)
+                Else
+                    rsa.FromXmlString(_keyList.SELECTED_KEY)
+                End If
+            Else
+                Dim _sec As C_Security = New C_Security
+                PW = _sec.GetPasswordKey(askPassword, CStr(IIf(paths.Length = 1, paths(0), "ファイル暗号化")), Me)
+                If PW Is Nothing OrElse PW = "" Then
+                    MessageBox.Show("処理をキャンセルします。", "処理確認", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Return False
+                End If
+            End If
+
+            Dim stamp As String = Now.ToString("yyyyMMddHHmmss")
+            Select Case filesType
+                Case C_config.ED_FILES_TYPE.PACKING
+                    '全てを一つに(TPACK_yyyyMMddHHmmss.zip.enc)
+                    Dim items As New List(Of String)(files)
+                    items.AddRange(folders)
+                    If EncryptFile(items.ToArray, "TPACK_" & stamp & ".zip", True, "", rsa, PW) Then lngCount += 1
+                Case C_config.ED_FILES_TYPE.SELFFOLDER
+                    'フォルダごとに(TPACK_yyyyMMddHHmmss_フォルダ名.zip.enc)、ファイルはファイルごと
+                    For Each f As String In files
+                        If EncryptFile(New String() {f}, GetEncName(f, isCompress, isRandomName, stamp), isCompress Or isRandomName, "", rsa, PW) Then lngCount += 1
+                    Next
+                    For Each d As String In folders
+                        If EncryptFile(New String() {d}, "TPACK_" & stamp & "_" & Path.GetFileName(d) & ".zip", True, "", rsa, PW) Then lngCount += 1
+                    Next
+                Case Else
+                    'ファイルごとに(フォルダは中のファイル全て、固定出力先ではフォルダ構成を残す)
+                    For Each f As String In files
+                        If EncryptFile(New String() {f}, GetEncName(f, isCompress, isRandomName, stamp), isCompress Or isRandomName, "", rsa, PW) Then lngCount += 1
+                    Next
+                    For Each d As String In folders
+                        Dim fm As C_FolderManager = New C_FolderManager(New String() {d})
+                        If fm.ALL_FULLPATHLIST Is Nothing Then Continue For
+                        Dim baseLength As Integer = Path.GetDirectoryName(d).Length
+                        For Each f As String In fm.ALL_FULLPATHLIST
+                            Dim subFolder As String = Path.GetDirectoryName(f).Substring(baseLength).TrimStart(Path.DirectorySeparatorChar, Path.AltDirectorySeparatorChar)
+                            If EncryptFile(New String() {f}, GetEncName(f, isCompress, isRandomName, stamp), isCompress Or isRandomName, subFolder, rsa, PW) Then lngCount += 1
+                        Next
+                    Next
+            End Select
+
+            If lngCount > 0 Then
+                If PW IsNot Nothing Then
+                    '使用したパスワードを保管(復号失敗時に試す)
+                    Try
+                        Dim fpl As C_FixPassList = New C_FixPassList
+                        fpl.AddFixPassword(PW, "FE:" & Path.GetFileName(paths(0)) & "_" & _config.ED_METHOD.ToString)
+                    Catch ex As Exception
+                    End Try
+                End If
+                Dim stTime As String = Now.Subtract(stDate).TotalSeconds.ToString("#,##0.00")
+                Dim frm As F_AutoCloseMessage = New F_AutoCloseMessage
+                frm.lblMessage.Text = "暗号化処理完了(" & stTime & "秒)"
+                If Me.Visible Then
+                    frm.StartPosition = FormStartPosition.CenterParent
+                    frm.ShowDialog(Me)
+                Else
+                    frm.StartPosition = FormStartPosition.CenterScreen
+                    frm.ShowDialog()
+                End If
+            End If
+            Return lngCount > 0
+        Catch ex As Exception
+            MessageBox.Show("暗号化できません。" & vbCrLf & ex.Message, "処理確認", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+            Return False
+        Finally
+            _IsDoingEncDec = False
+            Me.Cursor = Cursors.Default
+        End Try
+    End Function
+
+    ''' <summary>ファイルごとの暗号化ファイル名(.encの前まで)</summary>
+    ''' <remarks>A random name (TFILE_yyyyMMddHHmmss_XXXX) needs the zip, which keeps the real name.</remarks>
+    Private Function GetEncName(ByVal filePath As String, ByVal isCompress As Boolean, ByVal isRandomName As Boolean, ByVal stamp As String) As String
+        If isRandomName Then
+            Return "TFILE_" & stamp & "_" & C_RandomString.Create(4) & ".zip"
+        ElseIf isCompress Then
+            Return Path.GetFileName(filePath) & ".zip"
+        Else
+            Return Path.GetFileName(filePath)
+        End If
+    End Function
+
+    ''' <summary>一つの暗号化ファイルを作る</summary>
+    ''' <param name="items">元のファイル・フォルダ(ZIPにしない場合はファイル一つ)</param>
+    ''' <param name="outName">出力名(.encの前まで)</param>
+    ''' <param name="isZip">ZIPにまとめてから暗号化する</param>
+    ''' <param name="subFolder">固定出力先の下に作るフォルダ</param>
+    ''' <param name="rsa">公開鍵(共通鍵の場合はNothing)</param>
+    ''' <param name="password">共通鍵のパスワード</param>
+    Private Function EncryptFile(ByVal items() As String, ByVal outName As String, ByVal isZip As Boolean, ByVal subFolder As String, ByVal rsa As RSACryptoServiceProvider, ByVal password As String) As Boolean
+        Dim zipFile As String = ""
+        Try
+            '出力先(FILEOUTPUTTYPE)
+            Dim dstFile As String
+            Select Case _config.FILEOUTPUTTYPE
+                Case C_config.OUTPUTTYPE.FIX
+                    Dim dstDir As String = _config.ENCFILEEXPORTPATH
+                    If dstDir = "" Then
+                        dstDir = Path.Combine(Application.StartupPath, "FILES")
+                    End If
+                    dstDir = Path.Combine(dstDir, subFolder)
+                    If Not Directory.Exists(dstDir) Then
+                        Directory.CreateDirectory(dstDir)
+                    End If
+                    dstFile = Path.Combine(dstDir, outName & ".enc")
+                Case C_config.OUTPUTTYPE.SAME
+                    dstFile = Path.Combine(Path.GetDirectoryName(items(0)), outName & ".enc")
+                Case Else
+                    dlgFileSave.Title = "暗号化ファイルの出力先選択"
+                    dlgFileSave.DefaultExt = "enc"
+                    dlgFileSave.OverwritePrompt = True
+                    dlgFileSave.InitialDirectory = Path.GetDirectoryName(items(0))
+                    dlgFileSave.FileName = outName & ".enc"
+                    If dlgFileSave.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                        dstFile = dlgFileSave.FileName
+                    Else
+                        MessageBox.Show("このファイルの暗号化を中止します。", "処理確認", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+                        Return False
+                    End If
+            End Select
+
+            '元データ(圧縮する場合は作業領域にZIPを作る)
+            Dim srcFile As String = items(0)
+            If isZip Then
+                Dim fm As C_FolderManager = New C_FolderManager(items)
+                If fm.ALL_FULLPATHLIST Is Nothing Then
+                    Return False
+                End If
+                'ZIP内のパスは共通の親フォルダから(フォルダ名を残す)
+                Dim cutName As String = Path.GetDirectoryName(items(0))
+                For Each item As String In items
+                    Do While cutName IsNot Nothing AndAlso Not item.StartsWith(cutName.TrimEnd(Path.DirectorySeparatorChar) & Path.DirectorySeparatorChar)
+                        cutName = Path.GetDirectoryName(cutName)
+                    Loop
+                Next
+                If cutName Is Nothing OrElse cutName = Path.GetPathRoot(cutName) Then
+                    cutName = ""
+                Else
+                    cutName = cutName.TrimEnd(Path.DirectorySeparatorChar) & Path.DirectorySeparatorChar
+                End If
+
+                Dim tempDir As String = _config.TEMPDIRPATH
+                If tempDir = "" Then
+                    tempDir = Path.Combine(Application.StartupPath, "TEMP")
+                End If
+                If Not Directory.Exists(tempDir) Then
+                    Directory.CreateDirectory(tempDir)
+                End If
+                zipFile = Path.Combine(tempDir, Guid.NewGuid.ToString("N") & ".zip")
+
+                Dim isZipped As Boolean
+                If _config.LICENSEKEY <> "" AndAlso _config.SELECTARCNAME <> "" Then
+                    '選択されたアーカイバ(既定の解凍パスワード付き)
+                    Dim arcInfo As New C_ZipUtil.ArciveInfo
+                    arcInfo.path = _config.SELECTARCNAME
+                    arcInfo.apiName = New C_ArcList().GetAPIName(_config.SELECTARCNAME)
+                    arcInfo.defPassword = _config.ARCPASSWORD
+                    isZipped = C_ZipUtil.Zip(fm.ALL_FULLPATHLIST, zipFile, True, cutName, arcInfo)
+                Else
+                    isZipped = C_ZipUtil.Zip(fm.ALL_FULLPATHLIST, zipFile, True, cutName)
+                End If
+                If Not isZipped Then
+                    MessageBox.Show("圧縮に失敗しました。" & vbCrLf & outName, "処理確認", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+                    Return False
+                End If
+                srcFile = zipFile
+            End If
+
+            Dim srcBytes As Byte() = File.ReadAllBytes(srcFile)
+            Dim encBytes As Byte()
+            If rsa IsNot Nothing Then
+                'RSAで一度に暗号化できる長さに分割(空のファイルも一ブロック)
+                Dim blockSize As Integer = C_CryptUtility.GetRGBLengthOAEPPadding(rsa.KeySize, C_CryptUtility.PADDING_TYPE.SHA1)
+                Dim srcList As List(Of Byte()) = C_StringUtility.CutByteAsSize(srcBytes, blockSize)
+                If srcList.Count = 0 Then
+                    srcList.Add(New Byte() {})
+                End If
+                Dim frm As D_BackgroundEncoding = New D_BackgroundEncoding
+                frm.ObjectName = Path.GetFileName(dstFile)
+                frm.SRCLIST = srcList
+                frm.EncodeProvider = rsa
+                frm.ShowInTaskbar = False
+                If Me.Visible AndAlso Me.WindowState = FormWindowState.Normal Then
+                    frm.StartPosition = FormStartPosition.CenterParent
+                Else
+                    frm.StartPosition = FormStartPosition.CenterScreen
+                End If
+                frm.ShowDialog(Me)
+                ' A failed worker leaves CUTLIST Nothing even when the dialog ends OK.
+                If frm.DialogResult <> Windows.Forms.DialogResult.OK OrElse frm.CUTLIST Is Nothing Then
+                    frm.Dispose()
+                    MessageBox.Show("暗号化を中止しました。" & vbCrLf & Path.GetFileName(dstFile), "処理確認", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                    Return False
+                End If
+                '区切り込みで連結し、固定キーのAESで包む
+                encBytes = C_EncDec.EncryptBinary(C_StringUtility.JoinByte(frm.CUTLIST), M_common.DEF_PASS_RSA, C_EncDec.EDMODE.AES)
+                frm.Dispose()
+            Else
+                Select Case _config.ED_METHOD
+                    Case C_config.FILEEDMODE.DES
+                        encBytes = C_EncDec.EncryptBinary(srcBytes, password, C_EncDec.EDMODE.DES)
+                    Case C_config.FILEEDMODE.TRPLDES
+                        encBytes = C_EncDec.EncryptBinary(srcBytes, password, C_EncDec.EDMODE.TRPLDES)
+                    Case Else
+                        encBytes = C_EncDec.EncryptBinary(srcBytes, password, C_EncDec.EDMODE.AES)
+                End Select
+            End If
+            File.WriteAllBytes(dstFile, encBytes)
+
+            '元ファイルの削除
+            If _config.IS_DELETESOURCEFILE Then
+                For Each item As String In items
+                    If File.Exists(item) Then
+                        File.Delete(item)
+                    ElseIf Directory.Exists(item) Then
+                        Directory.Delete(item, True)
+                    End If
+                Next
+            End If
+
+            'クリップボードへ戻す一覧
+            If _CBOutFileDropList IsNot Nothing Then
+                _CBOutFileDropList.Add(dstFile)
+            End If
+            Return True
+        Finally
+            If zipFile <> "" AndAlso File.Exists(zipFile) Then
+                File.Delete(zipFile)
+            End If
+        End Try
+    End Function
+
+    ''' <summary>暗号化ファイルの復号化</summary>
+    ''' <param name="paths">対象の .enc ファイル</param>
+    ''' <param name="askPassword">共通鍵のパスワードを固定パスワードに関わらず要求する</param>
+    ''' <param name="isBatch">画面を使わない処理(コマンドライン・クリップボード)</param>
+    ''' <remarks>C_Crypter.Decrypt with the key chosen as btnDec chooses it.</remarks>
+    Private Function Decrypt(ByVal paths() As String, ByVal askPassword As Boolean, ByVal isBatch As Boolean) As Boolean
+        If paths Is Nothing OrElse paths.Length = 0 Then
+            Return False
+        End If
+        Dim crypter As C_Crypter = New C_Crypter
+        crypter.OWNER = Me
+        crypter.DLG_FILESAVE = dlgFileSave
+        crypter.FileDropList = _CBOutFileDropList
+
+        Dim rsa As RSACryptoServiceProvider = Nothing
+        If My.Settings.LastUsedKey <> 0 Then
+            crypter.CRYPT_TYPE = C_Crypter.CRYPTTYPEID.PUBLICKEY
+            rsa = New RSACryptoServiceProvider(_config.CRYPTKEYLENGTH)
+            If My.Settings.LastUsedKey = 1 Then
+                'システムの秘密鍵を使う
+                rsa.FromXmlString(_config.STR_SYS_PRVKEY)
+            ElseIf My.Settings.LastUsedKey = 2 Then
+                '個人用の秘密鍵を使う
+                rsa.FromXmlString(_config.STR_PER_PRVKEY)
+            ElseIf _config.STR_GRP_PRVKEY <> "" Then
+                'グループの秘密鍵を使う
+                rsa.FromXmlString(_config.STR_GRP_PRVKEY)
+            Else
+                MessageBox.Show("この鍵は復号に対応していません。", "処理確認", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
+                Return False
+            End If
+        Else
+            crypter.CRYPT_TYPE = C_Crypter.CRYPTTYPEID.COMMONKEY
+        End If
+
+        _IsDoingEncDec = True
+        If Not isBatch Then
+            Me.Cursor = Cursors.WaitCursor
+        End If
+        Try
+            Return crypter.Decrypt(paths, rsa, askPassword)
+        Finally
+            _IsDoingEncDec = False
+            Me.Cursor = Cursors.Default
+        End Try
+    End Function
+
+#End Region
+
+#Region " クリップボード監視 "
+
+    ''' <summary>クリップボード変更時の自動暗号化・復号化</summary>
+    ''' <remarks>
+    ''' Text is processed with the common key and the fixed password (ED_METHOD) and put back between
+    ''' the markers that btnEnc/btnDec strip. Files go through Encrypt/Decrypt; with
+    ''' ISCBDIRECT_FILECRYPT the results go back on the clipboard as a file drop list. Text already
+    ''' marked and files already in the target form are left alone, so the program's own writes are
+    ''' not processed again.
+    ''' </remarks>
+    Private Sub OnClipBoardChanged(ByVal sender As Object, ByVal ev As ClipboardEventArgs)
+        Try
+            '設定読込前・処理中・自動変換なしの場合は何もしない
+            If _config Is Nothing OrElse _IsDoingEncDec Then
+                Exit Sub
+            End If
+            If _config.CLIPBOADDIRECTEX_MODE = C_config.CLIP_DIRECTEX_MODE.NONE Then
+                Exit Sub
+            End If
+            '自動変換は固定パスワードを使う機能
+            If _config.ED_FIXEDPASSWORD = "" AndAlso _IsPassRequest = False Then
+                Exit Sub
+            End If
+            Dim isEnc As Boolean = (_config.CLIPBOADDIRECTEX_MODE = C_config.CLIP_DIRECTEX_MODE.AUTOENC)
+
+            If ev.FileDropList IsNot Nothing AndAlso ev.FileDropList.Count > 0 Then
+                '暗号化は .enc 以外、復号化は .enc のみ
+                Dim targets As New List(Of String)
+                For Each item As String In ev.FileDropList
+                    If (Path.GetExtension(item) = ".enc") <> isEnc Then
+                        targets.Add(item)
+                    End If
+                Next
+                If targets.Count = 0 Then
+                    Exit Sub
+                End If
+                '常駐中の変換の都度、起動パスワードを確認する(NOTREQUESTPASS_CB で省略)
+                If _config.NOTREQUESTPASS_CB = False AndAlso Me.subLoginCheck(True) = False Then
+                    Exit Sub
+                End If
+                _CBFileDropList = ev.FileDropList
+                If _config.ISCBDIRECT_FILECRYPT Then
+                    _CBOutFileDropList = New System.Collections.Specialized.StringCollection
+                End If
+                If isEnc Then
+                    Me.Encrypt(targets.ToArray, _IsPassRequest, True)
+                Else
+                    Me.Decrypt(targets.ToArray, _IsPassRequest, True)
+                End If
+                If _CBOutFileDropList IsNot Nothing AndAlso _CBOutFileDropList.Count > 0 Then
+                    Clipboard.SetFileDropList(_CBOutFileDropList)
+                End If
+            ElseIf ev.Text IsNot Nothing AndAlso ev.Text.Trim <> "" Then
+                Dim text As String = ev.Text
+                If isEnc Then
+                    If text.StartsWith("---ここから暗号文---") Then
+                        Exit Sub
+                    End If
+                    text = text.Replace("---ここから復号文---" & vbCrLf, "").Replace(vbCrLf & "---ここまで復号文---", "")
+                Else
+                    If text.StartsWith("---ここから復号文---") Then
+                        Exit Sub
+                    End If
+                    text = text.Replace("---ここから暗号文---" & vbCrLf, "").Replace(vbCrLf & "---ここまで暗号文---", "").Trim
+                End If
+                If _config.NOTREQUESTPASS_CB = False AndAlso Me.subLoginCheck(True) = False Then
+                    Exit Sub
+                End If
+                Dim _sec As C_Security = New C_Security
+                Dim PW As String = _sec.GetPasswordKey(_IsPassRequest, "クリップボード", Me)
+                If PW Is Nothing OrElse PW = "" Then
+                    Exit Sub
+                End If
+                Dim mode As C_EncDec.EDMODE
+                Select Case _config.ED_METHOD
+                    Case C_config.FILEEDMODE.DES
+                        mode = C_EncDec.EDMODE.DES
+                    Case C_config.FILEEDMODE.TRPLDES
+                        mode = C_EncDec.EDMODE.TRPLDES
+                    Case Else
+                        mode = C_EncDec.EDMODE.AES
+                End Select
+
+                _IsDoingEncDec = True
+                Try
+                    If isEnc Then
+                        Clipboard.SetText("---ここから暗号文---" & vbCrLf & C_EncDec.EncryptString(text, PW, mode) & vbCrLf & "---ここまで暗号文---")
+                    Else
+                        Dim plain As String = Nothing
+                        Try
+                            plain = C_EncDec.DecryptString(text, PW, mode)
+                        Catch ex As Exception
+                            '保管パスワードで試す
+                            Dim fpl As C_FixPassList = New C_FixPassList
+                            For Each dr As DataRow In fpl.TABLE.Rows
+                                Try
+                                    plain = C_EncDec.DecryptString(text, CStr(dr("FP_FIXPASSWORD")), mode)
+                                    Exit For
+                                Catch ex2 As Exception
+                                End Try
+                            Next
+                        End Try
+                        If plain Is Nothing Then
+                            MessageBox.Show("クリップボードのテキストを復号化できません。", "処理確認", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                            Exit Sub
+                        End If
+                        Clipboard.SetText("---ここから復号文---" & vbCrLf & plain & vbCrLf & "---ここまで復号文---")
+                    End If
+                Finally
+                    _IsDoingEncDec = False
+                End Try
+            End If
+        Catch ex As Exception
+            MessageBox.Show("クリップボードの処理に失敗しました。" & vbCrLf & ex.Message, "処理確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        Finally
+            _CBFileDropList = Nothing
+            _CBOutFileDropList = Nothing
         End Try
     End Sub
 
