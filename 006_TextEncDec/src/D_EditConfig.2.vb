@@ -328,7 +328,7 @@ Partial Public Class D_EditConfig
 
     Private Sub CreateShortcut()
         Try
-            Dim shdir As String = Environment.GetFolderPath(Environment.SpecialFolder.SendTo)
+            Dim shdir As String = GetShortcutFolder(Environment.SpecialFolder.SendTo)
 
             ' The four shortcuts are handled as a set, decided by whether the first one exists.
             ' When it exists, only the attributes are reset to Normal and nothing is rewritten.
@@ -376,7 +376,7 @@ Partial Public Class D_EditConfig
 
     Private Sub DeleteShortcut()
         Try
-            Dim shdir As String = Environment.GetFolderPath(Environment.SpecialFolder.SendTo)
+            Dim shdir As String = GetShortcutFolder(Environment.SpecialFolder.SendTo)
 
             ' Deletion is gated on the first shortcut in the same way as creation.
             If File.Exists(Path.Combine(shdir, "暗号化.lnk")) Then
@@ -497,16 +497,18 @@ Partial Public Class D_EditConfig
         End If
     End Sub
 
-    Private Sub btnExportFixPass_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExportFixPass.Click
+    Private Sub btnExportFixPass_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExportFixPass.Click, btnArcPassExport.Click
         Try
-            If Me.dgvFixKeyList.SelectedRows.Count > 0 Then
+            ' The archive password tab's 発行 issues its own list in the same way.
+            Dim dgv As DataGridView = If(sender Is btnArcPassExport, dgvArcPassList, dgvFixKeyList)
+            If dgv.SelectedRows.Count > 0 Then
                 Dim dr As DataGridViewRow
-                dr = Me.dgvFixKeyList.SelectedRows(0)
+                dr = dgv.SelectedRows(0)
 
                 ' The password (column 1) and column 2 are joined with a marker. If the password
                 ' itself contains "_THIS_IS_PSEPARATE_", the two parts can no longer be told apart
                 ' when split.
-                Dim targettext As String = CType(dr.Cells(1).Value, String) + "_THIS_IS_PSEPARATE_" + CType(dr.Cells(2).Value, String)
+                Dim targettext As String = CType(dr.Cells(1).Value, String) + "_THIS_IS_PSEPARATE_" + C_StringConverter.Null2Space(dr.Cells(2).Value)
 
                 Dim sdg As D_GroupKeySelect
                 sdg = New D_GroupKeySelect(True)
@@ -597,5 +599,585 @@ Partial Public Class D_EditConfig
 
         End Try
     End Sub
+
+#Region "保存して終了"
+    ''' <summary>
+    ''' 保存して終了: every setting on the tabs goes back into C_config and is saved. The password,
+    ''' the licence key and the lists have their own buttons and are saved there.
+    ''' </summary>
+    Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
+        Try
+            '自分の鍵(鍵そのものは生成・削除時に _config へ)
+            If rdoAES.Checked Then
+                _config.PRVKEY_SAVEMODE = C_config.SAVE_MODE.AES
+            Else
+                _config.PRVKEY_SAVEMODE = C_config.SAVE_MODE.DPAPI
+            End If
+
+            '暗号方式と強度
+            If rdoDesMethod.Checked Then
+                _config.ED_METHOD = C_config.FILEEDMODE.DES
+            ElseIf rdo3DesMethod.Checked Then
+                _config.ED_METHOD = C_config.FILEEDMODE.TRPLDES
+            Else
+                _config.ED_METHOD = C_config.FILEEDMODE.AES
+            End If
+            _config.CRYPTKEYLENGTH = trbKeyLength.Value
+            _config.ED_FIXEDPASSWORD = txtFixFilePassword.Text.Trim
+
+            '基本
+            _config.TEMPDIRPATH = txtTempDirPath.Text.Trim
+            If rdoFixOutput.Checked Then
+                _config.FILEOUTPUTTYPE = C_config.OUTPUTTYPE.FIX
+            ElseIf rdoSameOutput.Checked Then
+                _config.FILEOUTPUTTYPE = C_config.OUTPUTTYPE.SAME
+            Else
+                _config.FILEOUTPUTTYPE = C_config.OUTPUTTYPE.EVERYTIME
+            End If
+            _config.ENCFILEEXPORTPATH = txtEncFilePath.Text.Trim
+            _config.DECFILEEXPORTPATH = txtDecFilePath.Text.Trim
+            _config.NOTREQUESTPASS = cbxNotRequestPass.Checked
+            _config.IS_DELETESOURCEFILE = cbxIsdelSrcFile.Checked
+            _config.IS_USESENDTO = cbxIsUseSendTo.Checked
+
+            '便利
+            _config.IS_INTASKTRAY = cbxOnTaskTray.Checked
+            _config.NOTREQUESTPASS_CB = cbxNotRequestPassCB.Checked
+            If rdoModeIdle.Checked Then
+                _config.CLIPBOADDIRECTEX_MODE = C_config.CLIP_DIRECTEX_MODE.NONE
+            ElseIf rdoModeAutoEnc.Checked Then
+                _config.CLIPBOADDIRECTEX_MODE = C_config.CLIP_DIRECTEX_MODE.AUTOENC
+            Else
+                _config.CLIPBOADDIRECTEX_MODE = C_config.CLIP_DIRECTEX_MODE.AUTODEC
+            End If
+            _config.ISCBDIRECT_FILECRYPT = cbxIsCBDirect_FileCopy.Checked
+
+            '更に便利・暗号化対象・単位の拡張
+            _config.IS_AUTOKEYSELECT = cbxAutoKeySelect.Checked
+            _config.IS_COMPRESS = cbxCompress.Checked
+            _config.IS_RANDOMFILENAME = cbxRandomFileName.Checked
+            _config.IS_DECOMPRESS = cbxDeCompress.Checked
+            _config.IS_FOLDERCOMPRESS = cbxFolderProc.Checked
+            If rdoPackFile.Checked Then
+                _config.EDFILES_TYPE = C_config.ED_FILES_TYPE.PACKING
+            ElseIf rdoSelfFolder.Checked Then
+                _config.EDFILES_TYPE = C_config.ED_FILES_TYPE.SELFFOLDER
+            Else
+                _config.EDFILES_TYPE = C_config.ED_FILES_TYPE.SELFFILE
+            End If
+
+            '公開鍵暗号方式の利便性向上
+            If rdoAuto.Checked Then
+                _config.THREADMODE = C_config.THREAD_MODE.AUTO
+            ElseIf rdo2.Checked Then
+                _config.THREADMODE = C_config.THREAD_MODE.TWO_FIX
+            ElseIf rdo4.Checked Then
+                _config.THREADMODE = C_config.THREAD_MODE.FOUR_FIX
+            Else
+                _config.THREADMODE = C_config.THREAD_MODE.ONE_FIX
+            End If
+            _config.FILESIZETHRESHOLD = CLng(numFileSizeThreashhold.Value)
+
+            'アーカイバ(選択したアーカイバは【選択・保存】で _config へ)
+            _config.ARCPASSWORD = txtArcPassword.Text.Trim
+
+            'データベース管理
+            _config.DBBACKUPPATH = txtBackupFolder.Text.Trim
+
+            _config.SetConfigToTable()
+
+            '送るメニュー
+            If cbxIsUseSendTo.Checked Then
+                CreateShortcut()
+            Else
+                DeleteShortcut()
+            End If
+
+            Me.DialogResult = Windows.Forms.DialogResult.OK
+            Me.Close()
+        Catch ex As Exception
+            MessageBox.Show("システムエラー" + vbCrLf + ex.Message, "処理確認", _
+                MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+        End Try
+    End Sub
+#End Region
+
+#Region "自分の鍵の設定"
+    Private Sub cbxUsePersonal_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbxUsePersonal.CheckedChanged
+        If cbxUsePersonal.Checked Then
+            pnlPrivate.Enabled = True
+        Else
+            ' The key is deleted; 保存して終了 makes it final.
+            _config.STR_PER_PUBKEY = ""
+            _config.STR_PER_PRVKEY = ""
+            pnlPrivate.Enabled = False
+            btnExport.Enabled = False
+        End If
+    End Sub
+
+    Private Sub btnMakeSecKey_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMakeSecKey.Click
+        Try
+            Me.Cursor = Cursors.WaitCursor
+            ' The pair has the key length chosen on the 暗号方式と強度 tab and is kept by 保存して終了.
+            Dim rsa As New RSACryptoServiceProvider(trbKeyLength.Value)
+            _config.STR_PER_PUBKEY = rsa.ToXmlString(False)
+            _config.STR_PER_PRVKEY = rsa.ToXmlString(True)
+            btnExport.Enabled = True
+            Me.Cursor = Cursors.Default
+
+            showMessage("鍵を生成しました。" & vbCrLf & "【保存して終了】で確定します。")
+        Catch ex As Exception
+            MessageBox.Show("システムエラー" + vbCrLf + ex.Message, "処理確認", _
+                MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+        Finally
+            Me.Cursor = Cursors.Default
+        End Try
+    End Sub
+
+    Private Sub btnExport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExport.Click
+        Try
+            Dim prvKey As String = ""
+            '秘密鍵はチェック時のみ
+            If cbxSecretExport.Checked Then prvKey = _config.STR_PER_PRVKEY
+            If ExportKey(_config.STR_PER_PUBKEY, prvKey, "") Then
+                showMessage("エクスポートしました。")
+            End If
+        Catch ex As Exception
+            MessageBox.Show("システムエラー" + vbCrLf + ex.Message, "処理確認", _
+                MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+        End Try
+    End Sub
+
+    Private Sub btnCreat_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCreat.Click
+        Try
+            Dim coment As String = InputBox("鍵の説明を入力してください。", "鍵の説明入力", "", -1, -1).Trim
+            If coment = "" Then
+                MessageBox.Show("生成を中止しました。", "処理確認", _
+                    MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+                Return
+            End If
+
+            Me.Cursor = Cursors.WaitCursor
+            ' The group key is saved at once, whichever button closes the dialog.
+            Dim rsa As New RSACryptoServiceProvider(trbKeyLength.Value)
+            Dim pubKey As String = rsa.ToXmlString(False)
+            Dim prvKey As String = rsa.ToXmlString(True)
+            If Not _config.SaveGroupKey(coment, pubKey, prvKey) Then
+                MessageBox.Show("DB更新エラー", "処理確認", _
+                    MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+                Return
+            End If
+            Me.setGrpKeyList()
+            Me.Cursor = Cursors.Default
+
+            If ExportKey(pubKey, prvKey, coment) Then
+                showMessage("生成・エクスポートしました。")
+            End If
+        Catch ex As Exception
+            MessageBox.Show("システムエラー" + vbCrLf + ex.Message, "処理確認", _
+                MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+        Finally
+            Me.Cursor = Cursors.Default
+        End Try
+    End Sub
+
+    Private Sub btnReExport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnReExport.Click
+        Try
+            Dim plId As String = CStr(ecmbGrpPrivate.SelectedValue)
+            If plId Is Nothing OrElse plId = "" Then
+                MessageBox.Show("エクスポートする鍵を選択してください。", "処理確認", _
+                    MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+                Return
+            End If
+
+            Dim kl As New C_keylist
+            kl.LICENSEKEY = _config.LICENSEKEY
+            kl.SELECTID = CInt(plId)
+            _grpMan.GetGrpKeyId(plId)
+            If ExportKey(kl.SELECTED_KEY, _grpMan.GrpPrivateKey, kl.SELECTKEY_COMMENT) Then
+                showMessage("エクスポートしました。")
+            End If
+        Catch ex As Exception
+            MessageBox.Show("システムエラー" + vbCrLf + ex.Message, "処理確認", _
+                MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+        End Try
+    End Sub
+#End Region
+
+#Region "起動パスワード設定"
+    Private Sub btnSet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSet.Click
+        Try
+            ' A blank entry clears the password; any other has to fit the chosen strength.
+            Dim reason As C_StringUtility.CPA_REASON
+            If txtPassword.Text <> "" AndAlso Not C_StringUtility.CheckPasswordAppropriate(txtPassword.Text, 6, CType(ecmbLevel.SelectedValue, C_StringUtility.CHARSET), reason) Then
+                If reason = C_StringUtility.CPA_REASON.LENGTH_ERR Then
+                    MessageBox.Show("パスワードは6文字以上で入力してください。", "処理確認", _
+                        MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+                Else
+                    MessageBox.Show("選択した強度に適合しないパスワードです。", "処理確認", _
+                        MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+                End If
+                Return
+            End If
+
+            ' Saved at once, without the other changes of the dialog.
+            Dim conf As New C_config
+            conf.PASSWORD = txtPassword.Text
+            conf.SetConfigToTable()
+            _config.PASSWORD = conf.PASSWORD
+            txtPassword.Text = ""
+
+            If _config.PASSWORD = "" Then
+                showMessage("パスワードを消去しました。")
+            Else
+                showMessage("パスワードを設定しました。")
+            End If
+        Catch ex As Exception
+            MessageBox.Show("システムエラー" + vbCrLf + ex.Message, "処理確認", _
+                MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+        End Try
+    End Sub
+#End Region
+
+#Region "データベース管理"
+    Private Sub btnOpenBackupFolder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOpenBackupFolder.Click
+        selectFolder(txtBackupFolder, "バックアップ先のフォルダを選択")
+    End Sub
+
+    Private Sub btnDBBackup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDBBackup.Click
+        Try
+            If Not Directory.Exists(txtBackupFolder.Text.Trim) Then
+                MessageBox.Show("バックアップ先のフォルダを選択してください。", "処理確認", _
+                    MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+                Return
+            End If
+
+            Me.Cursor = Cursors.WaitCursor
+            '上書き保存
+            Dim bkFile As String = Path.Combine(txtBackupFolder.Text.Trim, Path.GetFileName(NOWDBFILE))
+            File.Copy(NOWDBFILE, bkFile, True)
+            ' The copy is left as an uninstall leaves it: no licence key, no group key in use.
+            Dim bkConfig As New C_config(bkFile)
+            bkConfig.LICENSEKEY = ""
+            bkConfig.SetConfigToTable()
+            bkConfig.ClearGroupKey()
+            Me.Cursor = Cursors.Default
+
+            showMessage("バックアップしました。")
+        Catch ex As Exception
+            MessageBox.Show("バックアップに失敗しました。" + vbCrLf + ex.Message, "システムエラー", _
+                MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+        Finally
+            Me.Cursor = Cursors.Default
+        End Try
+    End Sub
+
+    Private Sub btnSelect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelect.Click
+        Try
+            ofdFileSelect.Title = "取込データベースの選択"
+            ofdFileSelect.Filter = "データベースファイル|TEDDB_*.sdf"
+            ofdFileSelect.FileName = txtDBFile.Text.Trim
+            If ofdFileSelect.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                txtDBFile.Text = ofdFileSelect.FileName
+            End If
+        Catch ex As Exception
+            MessageBox.Show("システムエラー" + vbCrLf + ex.Message, "処理確認", _
+                MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+        End Try
+    End Sub
+
+    Private Sub btnImport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnImport.Click
+        Try
+            If Not File.Exists(txtDBFile.Text.Trim) Then
+                MessageBox.Show("取込元のデータベースファイルを選択してください。", "処理確認", _
+                    MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+                Return
+            End If
+
+            Me.Cursor = Cursors.WaitCursor
+            Dim oldConfig As New C_config(txtDBFile.Text.Trim)
+            ' The version is the XXXX of TEDDB_XXXX.sdf.
+            Select Case Path.GetFileNameWithoutExtension(txtDBFile.Text.Trim).ToUpper()
+                Case "TEDDB_0001" : Copy0001toNow(oldConfig)
+                Case "TEDDB_0002" : Copy0002toNow(oldConfig)
+                Case "TEDDB_0003" : Copy0003toNow(oldConfig)
+                Case "TEDDB_0004" : Copy0004toNow(oldConfig)
+                Case "TEDDB_0005" : Copy0005toNow(oldConfig)
+                Case Else
+                    Me.Cursor = Cursors.Default
+                    MessageBox.Show("取込できないファイルです。" & vbCrLf & "TEDDB_XXXX.sdfというファイルを指定します。", "処理確認", _
+                        MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+                    Return
+            End Select
+
+            '取込んだ設定を表示
+            Me.initCntrl()
+            Me.Cursor = Cursors.Default
+            showMessage("取込完了。")
+        Catch ex As Exception
+            MessageBox.Show("取込に失敗しました。" + vbCrLf + ex.Message, "システムエラー", _
+                MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+        Finally
+            Me.Cursor = Cursors.Default
+        End Try
+    End Sub
+#End Region
+
+#Region "カスタマイズ"
+    Private Sub trbKeyLength_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles trbKeyLength.Validating
+        ' Key lengths go in steps of 256, from 1024 to 4096.
+        trbKeyLength.Value = ((trbKeyLength.Value + 128) \ 256) * 256
+        lblKeyLength.Text = trbKeyLength.Value.ToString()
+        lblKeyLengthP.Text = lblKeyLength.Text
+        lblKeyLengthG.Text = lblKeyLength.Text
+    End Sub
+
+    Private Sub txtFixFilePassword_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtFixFilePassword.Validating
+        If C_ByteLength.CheckByteLength(txtFixFilePassword.Text, txtFixFilePassword.MaxLength, C_ByteLength.CHAR_CODE.SJIS) = False Then
+            '入力文字が長すぎます
+            MessageBox.Show("入力文字が長すぎます" & vbCrLf & "半角64字、全角/日本語32字までです", "処理確認", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
+            e.Cancel = True
+        End If
+    End Sub
+
+    Private Sub btnGeneratePassword_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGeneratePassword.Click
+        txtFixFilePassword.Text = C_RandomString.Create(CInt(nudGenerateNum.Value))
+    End Sub
+
+    Private Sub btnTempPathGet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTempPathGet.Click
+        selectFolder(txtTempDirPath, "テンポラリ作業フォルダを選択")
+    End Sub
+
+    Private Sub btnEncPathGet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEncPathGet.Click
+        selectFolder(txtEncFilePath, "暗号化したファイルの出力先を選択")
+    End Sub
+
+    Private Sub btnDecPathGet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDecPathGet.Click
+        selectFolder(txtDecFilePath, "復号化したファイルの出力先を選択")
+    End Sub
+
+    Private Sub btnEncDecSamePath_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEncDecSamePath.Click
+        txtDecFilePath.Text = txtEncFilePath.Text
+    End Sub
+
+    Private Sub btnRegStartup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRegStartup.Click
+        Try
+            ' The startup shortcut starts the program in the tray (/stup).
+            WriteShortcut(Path.Combine(GetShortcutFolder(Environment.SpecialFolder.Startup), "Ｑクリプト.lnk"), "/stup", "Ｑクリプトを常駐で起動します", _
+                          Path.GetFileName(System.Windows.Forms.Application.ExecutablePath))
+            showMessage("スタートアップに登録しました。")
+        Catch ex As Exception
+            MessageBox.Show("登録に失敗しました。" + vbCrLf + ex.Message, "システムエラー", _
+                MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+        End Try
+    End Sub
+
+    Private Sub btnDelStartup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelStartup.Click
+        Try
+            Dim stup As String = Path.Combine(GetShortcutFolder(Environment.SpecialFolder.Startup), "Ｑクリプト.lnk")
+            If File.Exists(stup) Then File.Delete(stup)
+            showMessage("スタートアップから削除しました。")
+        Catch ex As Exception
+            MessageBox.Show("削除に失敗しました。" + vbCrLf + ex.Message, "システムエラー", _
+                MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+        End Try
+    End Sub
+
+    Private Sub cbxCompress_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbxCompress.CheckedChanged
+        ' ② and ③ need compression; without it only ① is left.
+        rdoSelfFolder.Enabled = cbxCompress.Checked
+        rdoPackFile.Enabled = cbxCompress.Checked
+        If Not cbxCompress.Checked Then rdoSelfFile.Checked = True
+    End Sub
+#End Region
+
+#Region "アーカイバ管理"
+    Private Sub btnArcAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnArcAdd.Click
+        Try
+            ofdFileSelect.Title = "統合アーカイバDLLの選択"
+            ofdFileSelect.Filter = "統合アーカイバDLL|*.dll"
+            ofdFileSelect.FileName = ""
+            If ofdFileSelect.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                Dim dt As DataTable = CType(dgvArcList.DataSource, DataTable)
+                Dim newrow As DataRow = dt.NewRow
+                ' The next ID is the current maximum plus one; [0] stands for none selected.
+                Dim seldr() As DataRow = dt.Select("AC_ID = MAX(AC_ID)")
+                If seldr.Length > 0 Then
+                    newrow(0) = CType(seldr(0)(0), Integer) + 1
+                Else
+                    newrow(0) = 1
+                End If
+                ' The API name starts as the DLL's name and can be edited in the list.
+                newrow(1) = Path.GetFileNameWithoutExtension(ofdFileSelect.FileName)
+                newrow(2) = Path.GetFileNameWithoutExtension(ofdFileSelect.FileName)
+                newrow(3) = ofdFileSelect.FileName
+                dt.Rows.Add(newrow)
+            End If
+        Catch ex As Exception
+            MessageBox.Show("システムエラー" + vbCrLf + ex.Message, "処理確認", _
+                MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+        End Try
+    End Sub
+
+    Private Sub btnArcSelect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnArcSelect.Click
+        Try
+            Dim arcm As New C_ArcList
+            If Not arcm.UpdateList(CType(dgvArcList.DataSource, DataTable)) Then
+                MessageBox.Show("DB更新エラー", "処理確認", _
+                    MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+                Return
+            End If
+            ' The choice is saved by 保存して終了.
+            If dgvArcList.SelectedRows.Count > 0 Then
+                Dim dr As DataGridViewRow = dgvArcList.SelectedRows(0)
+                _config.SELECTARCNAME = CStr(dr.Cells(3).Value)
+                lblSelectArcName.Text = "[" & CStr(dr.Cells(0).Value) & "] " & Path.GetFileNameWithoutExtension(_config.SELECTARCNAME)
+            End If
+        Catch ex As Exception
+            MessageBox.Show("システムエラー" + vbCrLf + ex.Message, "処理確認", _
+                MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+        End Try
+    End Sub
+
+    Private Sub btnJSUse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnJSUse.Click
+        ' Back to the built-in zip; saved by 保存して終了.
+        _config.SELECTARCNAME = ""
+        lblSelectArcName.Text = "[0] "
+    End Sub
+
+    Private Sub btnAddArcPass_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddArcPass.Click
+        Try
+            If txtArcPassword.Text.Trim <> "" Then
+                Dim dt As DataTable = CType(dgvArcPassList.DataSource, DataTable)
+                Dim newrow As DataRow = dt.NewRow
+                Dim seldr() As DataRow = dt.Select("AP_ID = MAX(AP_ID)")
+                If seldr.Length > 0 Then
+                    newrow(0) = CType(seldr(0)(0), Integer) + 1
+                Else
+                    newrow(0) = 0
+                End If
+                newrow(1) = txtArcPassword.Text.Trim
+                ' Saved to the database by btnSaveArcPass.
+                dt.Rows.Add(newrow)
+            Else
+                MessageBox.Show("パスワードを入力してください。", "処理確認", _
+                    MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+            End If
+        Catch ex As Exception
+            MessageBox.Show("システムエラー" + vbCrLf + ex.Message, "処理確認", _
+                MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+        End Try
+    End Sub
+
+    Private Sub btnSaveArcPass_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSaveArcPass.Click
+        Try
+            Dim arcpm As New C_ArcPassList
+            If Not arcpm.UpdateList(CType(dgvArcPassList.DataSource, DataTable)) Then
+                MessageBox.Show("DB更新エラー", "処理確認", _
+                    MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+            Else
+                showMessage("保存しました。")
+            End If
+        Catch ex As Exception
+            MessageBox.Show("システムエラー" + vbCrLf + ex.Message, "処理確認", _
+                MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+        End Try
+    End Sub
+
+    Private Sub btnUseArcPass_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUseArcPass.Click
+        If Me.dgvArcPassList.SelectedRows.Count > 0 Then
+            ' This only fills the text box; 保存して終了 stores it.
+            txtArcPassword.Text = CType(Me.dgvArcPassList.SelectedRows(0).Cells(1).Value, String)
+        End If
+    End Sub
+
+    Private Sub btnMakeArcPAss_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMakeArcPAss.Click
+        txtArcPassword.Text = C_RandomString.Create(CInt(nudArcPassLength.Value))
+    End Sub
+#End Region
+
+#Region "ライセンス管理"
+    Private Sub btnLicenseInstall_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLicenseInstall.Click
+        Try
+            Dim conf As C_config
+            If txtLicense.Text.Trim = "" Then
+                'アンインストール
+                _config.LICENSEKEY = ""
+                Me.ClearGroupKey()
+                conf = New C_config
+                conf.LICENSEKEY = ""
+                conf.SetConfigToTable()
+                _grpMan.LICENSEKEY = ""
+                Me.setLicenseGurd()
+                showMessage("ライセンスキーを" & vbCrLf & "アンインストールしました。")
+            ElseIf LicenseCheck.LicenseServer.Check(txtLicense.Text.Trim) Then
+                ' Only a key the vendor's check accepts is installed.
+                _config.LICENSEKEY = txtLicense.Text.Trim
+                conf = New C_config
+                conf.LICENSEKEY = _config.LICENSEKEY
+                conf.SetConfigToTable()
+                _grpMan.LICENSEKEY = _config.LICENSEKEY
+                Me.setLicenseGurd()
+                showMessage("ライセンスキーを" & vbCrLf & "インストールしました。")
+            Else
+                MessageBox.Show("ライセンスキーが正しくありません。", "処理確認", _
+                    MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+            End If
+        Catch ex As Exception
+            MessageBox.Show("システムエラー" + vbCrLf + ex.Message, "処理確認", _
+                MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+        End Try
+    End Sub
+
+    Private Sub pbxLinkShareRegLink_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pbxLinkShareRegLink.Click
+        'ライセンスキーのお求め(ホームページ)
+        Try
+            System.Diagnostics.Process.Start("http://homepage.example/APL/QCrypt/")
+        Catch ex As Exception
+            MessageBox.Show("ブラウザの起動に失敗しました。", "処理確認", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+        End Try
+    End Sub
+#End Region
+
+#Region "共通"
+    ''' <summary>自動で閉じるメッセージを表示</summary>
+    Private Sub showMessage(ByVal message As String)
+        Dim msg As New F_AutoCloseMessage
+        msg.StartPosition = FormStartPosition.CenterParent
+        msg.lblMessage.Text = message
+        msg.ShowDialog(Me)
+    End Sub
+
+    ''' <summary>フォルダを選択してテキストボックスへ</summary>
+    Private Sub selectFolder(ByVal txt As TextBox, ByVal description As String)
+        Try
+            Me.fbdFolder.Description = description
+            ' ExportKey narrows the root to the documents folder; folders are chosen from anywhere.
+            Me.fbdFolder.RootFolder = Environment.SpecialFolder.Desktop
+            Me.fbdFolder.ShowNewFolderButton = True
+            Me.fbdFolder.SelectedPath = txt.Text.Trim
+            If Me.fbdFolder.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                txt.Text = Me.fbdFolder.SelectedPath
+            End If
+        Catch ex As Exception
+            MessageBox.Show("システムエラー" + vbCrLf + ex.Message, "処理確認", _
+                MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+        End Try
+    End Sub
+
+    ''' <summary>ショートカットを置くフォルダ(送る・スタートアップ)</summary>
+    ''' <remarks>
+    ''' Mono has no SendTo or Startup folder (GetFolderPath gives ""): the shortcuts then go to a
+    ''' folder of that name in the user's application data folder.
+    ''' </remarks>
+    Private Function GetShortcutFolder(ByVal folder As Environment.SpecialFolder) As String
+        Dim shdir As String = Environment.GetFolderPath(folder)
+        If shdir = "" Then
+            shdir = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), folder.ToString())
+            Directory.CreateDirectory(shdir)
+        End If
+        Return shdir
+    End Function
+#End Region
 
 End Class

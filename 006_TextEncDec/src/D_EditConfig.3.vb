@@ -42,14 +42,8 @@ Partial Public Class D_EditConfig
                     RSA.FromXmlString(_config.STR_PER_PRVKEY)
 
                 Else
-                    Dim clsKeyL As New C_keylist()
-                    ' Stored group keys are encrypted. Entries that hold a private key also need
-                    ' the license key in the password.
-                    If clsKeyL.IsWithPrivateKey(CStr(fm2F.ecmbGroupKey.SelectedValue)) Then
-                        RSA.FromXmlString(C_EncDec.DecryptString(CStr(fm2F.ecmbGroupKey.SelectedValue), SECRET_PASSWORD & _config.LICENSEKEY, C_EncDec.EDMODE.AES))
-                    Else
-                        RSA.FromXmlString(C_EncDec.DecryptString(CStr(fm2F.ecmbGroupKey.SelectedValue), SECRET_PASSWORD, C_EncDec.EDMODE.AES))
-                    End If
+                    ' The group's stored private key, decrypted with or without the licence key.
+                    RSA.FromXmlString(_grpMan.EasyDecrypt(CStr(fm2F.ecmbGroupKey.SelectedValue)))
                 End If
                 Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
 

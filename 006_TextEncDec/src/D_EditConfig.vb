@@ -33,12 +33,7 @@ Partial Public Class D_EditConfig
                 If dgsk.cbxIsUsePersonalKey.Checked Then
                     rsa.FromXmlString(_config.STR_PER_PRVKEY)
                 Else
-                    Dim key As New C_keylist()
-                    If key.IsWithPrivateKey(dgsk.ecmbGroupKey.SelectedValue) Then '秘密鍵有り
-                        rsa.FromXmlString(C_EncDec.DecryptString(dgsk.ecmbGroupKey.SelectedValue, M_common.SECRET_PASSWORD & _config.LICENSEKEY, C_EncDec.EDMODE.AES))
-                    Else
-                        rsa.FromXmlString(C_EncDec.DecryptString(dgsk.ecmbGroupKey.SelectedValue, M_common.SECRET_PASSWORD, C_EncDec.EDMODE.AES))
-                    End If
+                    rsa.FromXmlString(_grpMan.EasyDecrypt(CStr(dgsk.ecmbGroupKey.SelectedValue)))
                 End If
 
                 Me.Cursor = Cursors.WaitCursor
@@ -222,24 +217,7 @@ Partial Public Class D_EditConfig
                 btnExport.Enabled = False
             End If
 
-            Dim grplist As DataSet = _grpMan.SelectGrp()
-
-            If grplist IsNot Nothing AndAlso grplist.Tables(0).Rows.Count > 0 Then
-
-                Dim lstcbx As New ArrayList
-                For Each gs As DataRow In grplist.Tables(0).Rows
-                    Dim cbxData As New ExComboBox.ListData
-                    cbxData.ItemDisplay = gs(1)
-                    cbxData.ItemValue = CStr(gs(0))
-                    lstcbx.Add(cbxData)
-                Next
-                Me.ecmbGrpPrivate.ItemList = lstcbx
-                Me.ecmbGrpPrivate.Enabled = True
-                Me.btnReExport.Enabled = True
-            Else
-                Me.ecmbGrpPrivate.Enabled = False
-                Me.btnReExport.Enabled = False
-            End If
+            Me.setGrpKeyList()
 
 
             Dim llist As New ArrayList
@@ -326,6 +304,7 @@ Partial Public Class D_EditConfig
 
             End If
             Me.trbKeyLength.Value = _config.CRYPTKEYLENGTH
+            Me.trbKeyLength_Validating(Me.trbKeyLength, New System.ComponentModel.CancelEventArgs())
 
             Me.txtLicense.Text = _config.LICENSEKEY
 
@@ -379,7 +358,7 @@ Partial Public Class D_EditConfig
             '現在選択されてるアーカイバのIDを取得
             Dim selectedid As String = "[0] "
             If row.Length > 0 Then
-                dgvArcList.FirstDisplayedScrollingRowIndex = CInt(row(0)(0))
+                dgvArcList.FirstDisplayedScrollingRowIndex = archlist.TABLE.Rows.IndexOf(row(0))
                 selectedid = "[" & CStr(row(0)(0)) & "] "
             End If
 
@@ -438,6 +417,28 @@ Partial Public Class D_EditConfig
             Throw ex
         End Try
     End Sub
+    ''' <summary>生成済みグループ鍵のリストを表示</summary>
+    Private Sub setGrpKeyList()
+        Dim grplist As DataSet = _grpMan.SelectGrp()
+
+        If grplist IsNot Nothing AndAlso grplist.Tables(0).Rows.Count > 0 Then
+
+            Dim lstcbx As New ArrayList
+            For Each gs As DataRow In grplist.Tables(0).Rows
+                Dim cbxData As New ExComboBox.ListData
+                cbxData.ItemDisplay = gs(1)
+                cbxData.ItemValue = CStr(gs(0))
+                lstcbx.Add(cbxData)
+            Next
+            Me.ecmbGrpPrivate.ItemList = lstcbx
+            Me.ecmbGrpPrivate.Enabled = True
+            Me.btnReExport.Enabled = True
+        Else
+            Me.ecmbGrpPrivate.Enabled = False
+            Me.btnReExport.Enabled = False
+        End If
+    End Sub
+
     Private Function ExportKey(ByVal pubKey As String,
                                ByVal prvKey As String,
                                ByVal coment As String) As Boolean
@@ -460,8 +461,11 @@ Partial Public Class D_EditConfig
             Dim pubKey2 As String
             pubKey2 = C_EncDec.EncryptString(pubKey & "_THIS_IS_SEPARATE_" & coment, M_common.SECRET_PASSWORD, C_EncDec.EDMODE.AES)
             File.WriteAllText(System.IO.Path.Combine(folder, "PublicKey" & nowStr & ".ted"), pubKey2)
-            pubKey2 = C_EncDec.EncryptString(prvKey, M_common.SECRET_PASSWORD, C_EncDec.EDMODE.AES)
-            File.WriteAllText(System.IO.Path.Combine(folder, "PrivateKey" & nowStr & ".ted"), pubKey2)
+            '秘密鍵は渡された場合のみ
+            If prvKey <> "" Then
+                pubKey2 = C_EncDec.EncryptString(prvKey, M_common.SECRET_PASSWORD, C_EncDec.EDMODE.AES)
+                File.WriteAllText(System.IO.Path.Combine(folder, "PrivateKey" & nowStr & ".ted"), pubKey2)
+            End If
 
             Return True
         Catch ex As Exception
