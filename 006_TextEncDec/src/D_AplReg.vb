@@ -102,7 +102,7 @@ Public Class D_AplReg
             txtAplFullPath.Text = ofdApl.FileName
             If txtDispName.Text.Trim().Length = 0 Then
                 ' Strips the extension, so "app.exe" becomes "app".
-                txtDispName.Text = Path.GetFileName(txtAplFullPath.Text).Replace(Path.GetExtension(txtAplFullPath.Text), "")
+                txtDispName.Text = Path.GetFileNameWithoutExtension(txtAplFullPath.Text)
             End If
         End If
 
@@ -167,7 +167,7 @@ Public Class D_AplReg
             End If
             txtAplFullPath.Text = sFiles(0)
             If txtDispName.Text.Trim().Length = 0 Then
-                txtDispName.Text = Path.GetFileName(txtAplFullPath.Text.Trim()).Replace(Path.GetExtension(txtAplFullPath.Text.Trim()), "")
+                txtDispName.Text = Path.GetFileNameWithoutExtension(txtAplFullPath.Text.Trim())
             End If
             ' A drop adds the entry at once, with no separate click on Add.
             btnAddList.PerformClick()

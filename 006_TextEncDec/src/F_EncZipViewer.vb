@@ -372,7 +372,8 @@ Public Class F_EncZipViewer
             If nodSelect.FullPath = sBasedrive Then
                 di = New DirectoryInfo(myDrive.Name)
             Else
-                di = New DirectoryInfo(nodSelect.FullPath)
+                ' The root "/" joined by the tree's "\" separator gives "/\tmp", a UNC path to Mono.
+                di = New DirectoryInfo(nodSelect.FullPath.Replace("/\", "/"))
             End If
 
             Dim dirArray() As DirectoryInfo = Nothing
@@ -491,8 +492,9 @@ Public Class F_EncZipViewer
 #Region "ecmbListCash_ExSelectionChangeCommitted"
 
     ''' <summary>
-    ''' Restores a cached listing without decrypting or unzipping again. The items are cloned
-    ''' because a ListViewItem that already belongs to a ListView cannot be added to another one.
+    ''' Restores a cached listing without decrypting or unzipping again. The items are copied from
+    ''' their texts because a ListViewItem that already belongs to a ListView cannot be added to
+    ''' another one, and a Clone made by Mono still measures its columns on the cached item.
     ''' </summary>
     Private Sub ecmbListCash_ExSelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles ecmbListCash.ExSelectionChangeCommitted
         Try
@@ -506,7 +508,7 @@ Public Class F_EncZipViewer
 
                 'ListViewデータ作成-----------------------------------------------
                 For Each x As ListViewItem In l
-                    Me.lvFilesInZip.Items.Add(DirectCast(x.Clone, ListViewItem))
+                    Me.lvFilesInZip.Items.Add(New ListViewItem(x.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(si) si.Text).ToArray()))
                 Next
                 Me.lvFilesInZip.EndUpdate()
                 Me.lvFilesInZip.Refresh()
@@ -629,7 +631,7 @@ Public Class F_EncZipViewer
             End If
 
             '開く
-            Process.Start(Path.Combine(sTempDirs, lvFilesInZip.SelectedItems(0).Text).Replace("/", "\"))
+            Process.Start(Path.Combine(sTempDirs, lvFilesInZip.SelectedItems(0).Text).Replace("/"c, Path.DirectorySeparatorChar))
 
 
         Catch ex As Exception
@@ -684,7 +686,7 @@ Public Class F_EncZipViewer
             If lvFilesInZip.SelectedItems.Count >= 1 Then
                 For i = 0 To lvFilesInZip.SelectedItems.Count - 1
                     If Not IsPathInside(sTempDir, lvFilesInZip.SelectedItems(i).Text) Then Continue For
-                    sSelicetFile = Path.Combine(sTempDir, lvFilesInZip.SelectedItems(i).Text).Replace("/", "\")
+                    sSelicetFile = Path.Combine(sTempDir, lvFilesInZip.SelectedItems(i).Text).Replace("/"c, Path.DirectorySeparatorChar)
                     If Not File.Exists(sSelicetFile) Then
 
                         If _config.SELECTARCNAME <> "" Then
@@ -831,7 +833,7 @@ Public Class F_EncZipViewer
 
                             For i = 0 To lvFilesInZip.SelectedItems.Count - 1
                                 If Not IsPathInside(sTempDir, lvFilesInZip.SelectedItems(i).Text) Then Continue For
-                                sSelicetFile = Path.Combine(sTempDir, lvFilesInZip.SelectedItems(i).Text).Replace("/", "\")
+                                sSelicetFile = Path.Combine(sTempDir, lvFilesInZip.SelectedItems(i).Text).Replace("/"c, Path.DirectorySeparatorChar)
                                 If Not File.Exists(sSelicetFile) Then
                                     '選択されているものが無い場合、ZIPを解凍
                                     If _config.SELECTARCNAME <> "" Then
@@ -1317,7 +1319,7 @@ Public Class F_EncZipViewer
 #Region "Area Function"
 #Region "ClearTemp()"
     ''' <summary>
-    ''' Works on the TEMP folder under the startup path. With isDelete True, it deletes all files
+    ''' Works on the temp folder it decrypts into (TEMPDIRPATH). With isDelete True, it deletes all files
     ''' and subfolders and empties the history combo data. Otherwise it only marks the files hidden.
     ''' Any error, such as a locked file, stops the remaining work silently.
     ''' </summary>
@@ -1326,14 +1328,14 @@ Public Class F_EncZipViewer
         Try
             Dim sa() As String
             Dim sd() As String
-            sa = Directory.GetFiles(Path.Combine(Application.StartupPath, "TEMP"), "*", SearchOption.AllDirectories)
+            sa = Directory.GetFiles(_config.TEMPDIRPATH, "*", SearchOption.AllDirectories)
 
             Dim s As String
             If isDelete Then
                 For Each s In sa
                     File.Delete(s)
                 Next
-                sd = Directory.GetDirectories(Path.Combine(Application.StartupPath, "TEMP"), "*", SearchOption.AllDirectories)
+                sd = Directory.GetDirectories(_config.TEMPDIRPATH, "*", SearchOption.AllDirectories)
                 Dim d As String
                 For Each d In sd
                     Directory.Delete(d, True)
