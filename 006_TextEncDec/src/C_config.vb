@@ -746,7 +746,8 @@ Public Class C_config
         vals("PER_KEY_PRIVATE") = Encrypt(_perKeyPrivate, SECRET_PASSWORD)
         vals("STR_PER_PUBKEY") = _strPerPubKey
         vals("STR_PER_PRVKEY") = Encrypt(_strPerPrvKey, SECRET_PASSWORD, PrvKeyMode())
-        vals("STR_GRP_PRVKEY") = Encrypt(_strGrpPrvKey, SECRET_PASSWORD & _licenseKey)
+        ' With no key selected (e.g. the key in use was deleted) no group private key is kept.
+        vals("STR_GRP_PRVKEY") = Encrypt(If(_selectKeyId = -1, "", _strGrpPrvKey), SECRET_PASSWORD & _licenseKey)
         Return vals
     End Function
 

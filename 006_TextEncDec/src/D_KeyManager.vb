@@ -312,9 +312,8 @@ Public Class D_KeyManager
             Dim _strFilePrv As String
             Dim _strEncPrv As String
 
-            ' Every "Public" in the full path is replaced, folder names included. For example,
-            ' C:\Keys\PublicKey01.ted becomes C:\Keys\PrivateKey01.ted.
-            _strFilePrv = txtFileName.Text.Replace("Public", "Private")
+            ' Only the file name changes: C:\Public\PublicKey01.ted becomes C:\Public\PrivateKey01.ted.
+            _strFilePrv = Path.Combine(Path.GetDirectoryName(txtFileName.Text), Path.GetFileName(txtFileName.Text).Replace("Public", "Private"))
 
             If IO.File.Exists(_strFilePrv) Then
 
