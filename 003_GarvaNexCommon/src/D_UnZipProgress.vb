@@ -286,7 +286,11 @@ Public Class D_UnZipProgress
     ''' 処理終了
     ''' </summary>
     Private Sub bgwThread_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bgwThread.RunWorkerCompleted
-        ' Completion closes the dialog through the hidden OK button's handler.
+        ' Completion closes the dialog through the hidden OK button's handler; a failed unzip keeps
+        ' its Abort.
+        If DialogResult = Windows.Forms.DialogResult.Abort Then
+            Exit Sub
+        End If
         OK_Button_Click(sender, e)
 
     End Sub

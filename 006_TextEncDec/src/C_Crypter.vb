@@ -323,8 +323,7 @@ Public Class C_Crypter
                     File.WriteAllBytes(dstFile, decSR)
 
                     ''解凍対象ならば解凍
-                    If _config.IS_DECOMPRESS Then
-                        If Path.GetExtension(dstFile) = ".zip" Then
+                        If _config.IS_DECOMPRESS AndAlso Path.GetExtension(dstFile) = ".zip" Then
                             If _config.SELECTARCNAME <> "" Then
                                 Dim notreadyPasswd As String = ""
                                 If Not GarvaNex.Common.C_ZipUtil.UnZip(dstFile, dstFile.Replace(Path.GetFileName(dstFile), ""), objCauseInfo, "", notreadyPasswd) Then
@@ -360,7 +359,6 @@ Public Class C_Crypter
                                 _FileDropList.Add(dstFile.Replace(".enc", ""))
                             End If
                         End If
-                    End If
 
                     If _config.IS_DELETESOURCEFILE Then File.Delete(strFile)
                 Else

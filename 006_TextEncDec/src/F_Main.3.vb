@@ -94,8 +94,6 @@ Partial Public Class F_Main
     End Sub
 
     Private Sub tsmMainFile_Config_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmMainFile_Config.Click
-        ' PerformClick raises Click only when the button can be selected, so a hidden or disabled
-        ' button also silences its menu command.
         btnEditConfig.PerformClick()
     End Sub
 
@@ -104,7 +102,9 @@ Partial Public Class F_Main
     End Sub
 
     Private Sub tsmMainFile_Exit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmMainFile_Exit.Click
-        btnClose.PerformClick()
+        ' PerformClick raises Click only when the button can be selected, and btnClose is hidden:
+        ' its handler is called directly.
+        btnClose_Click(sender, e)
     End Sub
 
     Private Sub tsmMainEdit_ClipToEtxt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmMainEdit_ClipToEtxt.Click
@@ -141,9 +141,10 @@ Partial Public Class F_Main
     End Sub
     ''' <summary>クイックボタンの押下</summary>
     Private Sub tsmMainView_NML_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmMainView_NML.Click
-        ' A height of 476 leaves room for the text panel, and the drop layout shrinks to 248. This
+        ' A height of 476 leaves room for the text panel, and the drop layout shrinks to 248, both at
+        ' the designer's font (6x12); another font scales them as it scaled the controls. This
         ' command and the text command set exactly the same layout.
-        Me.Height = 476
+        Me.Height = CInt(476 * Me.CurrentAutoScaleDimensions.Height / 12)
         btnEncDrop.Visible = False
         btnDecDrop.Visible = False
         tsmMainEdit.Visible = True
@@ -151,7 +152,7 @@ Partial Public Class F_Main
     End Sub
     ''' <summary>クイックボタンの押下</summary>
     Private Sub tsmMainView_Txt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmMainView_Txt.Click
-        Me.Height = 476
+        Me.Height = CInt(476 * Me.CurrentAutoScaleDimensions.Height / 12)
         btnEncDrop.Visible = False
         btnDecDrop.Visible = False
         tsmMainEdit.Visible = True
@@ -165,10 +166,10 @@ Partial Public Class F_Main
         pnlTextEdit.Visible = False
         btnEncDrop.Visible = True
         btnDecDrop.Visible = True
-        Me.Height = 248
+        Me.Height = CInt(248 * Me.CurrentAutoScaleDimensions.Height / 12)
     End Sub
     ''' <summary>クイックボタンの押下</summary>
-    Private Sub tsmMainView_ZipView_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmMainView_ZipView.Click
+    Private Sub tsmMainView_ZipView_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmMainView_ZipView.Click, tsmEncZipView.Click
         ' This assigns the form field, so it keeps only the most recently opened viewer. Earlier
         ' viewers stay open but are no longer held here.
         _F_EncZipViewer = New F_EncZipViewer
@@ -204,4 +205,119 @@ Partial Public Class F_Main
             Exit Sub
         End Try
     End Sub
+
+#Region " タスクトレイメニュー "
+
+    ''' <summary>トレイで変えた設定を保存する</summary>
+    ''' <remarks>
+    ''' The change goes to _config and, through a fresh C_config, to the database, which
+    ''' C_Security, C_Crypter and the viewer read; the licensed options that SetLicenseGurd turned
+    ''' off in _config stay as stored.
+    ''' </remarks>
+    Private Sub SaveTraySetting(ByVal change As Action(Of C_config))
+        change(_config)
+        Dim cfg As C_config = New C_config
+        change(cfg)
+        cfg.SetConfigToTable()
+    End Sub
+
+    ''' <summary>起動パスワードを要求する(ON/OFF)</summary>
+    ''' <remarks>Only with a startup password.</remarks>
+    Private Sub tsmAuthONOFF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmAuthONOFF.Click
+        If _config.PASSWORD = "" Then
+            tsmAuthONOFF.Checked = False
+            Exit Sub
+        End If
+        Dim notRequest As Boolean = Not tsmAuthONOFF.Checked
+        SaveTraySetting(Sub(c) c.NOTREQUESTPASS = notRequest)
+    End Sub
+
+    ''' <summary>公開鍵暗号方式(共用鍵・個人鍵・グループ鍵)の選択</summary>
+    ''' <remarks>Chooses the key as its radio button does.</remarks>
+    Private Sub tsmTTRSA_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmTTRSAPublic.Click, tsmTTRSAPersonal.Click, tsmTTRSAGroup.Click
+        Dim rdo As RadioButton = rdoPublic
+        If sender Is tsmTTRSAPersonal Then rdo = rdoPersonal
+        If sender Is tsmTTRSAGroup Then rdo = rdoGroup
+        If rdo.Checked Then
+            Call rdoKeyChange_CheckedChanged(rdo, e)
+        Else
+            rdo.Checked = True
+        End If
+    End Sub
+
+    ''' <summary>共通鍵暗号方式(AES・3DES・DES)の選択</summary>
+    Private Sub tsmTTCom_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmTTComAES.Click, tsmTTCom3DES.Click, tsmTTComDES.Click
+        Dim method As C_config.FILEEDMODE = C_config.FILEEDMODE.AES
+        If sender Is tsmTTCom3DES Then method = C_config.FILEEDMODE.TRPLDES
+        If sender Is tsmTTComDES Then method = C_config.FILEEDMODE.DES
+        SaveTraySetting(Sub(c) c.ED_METHOD = method)
+        SetSelectedCryptMethod()
+        If rdoCommon.Checked Then
+            Call rdoKeyChange_CheckedChanged(rdoCommon, e)
+        Else
+            rdoCommon.Checked = True
+        End If
+    End Sub
+
+    ''' <summary>出力先の切替(固定・元のファイルと同じ場所・毎回変更)</summary>
+    Private Sub tsmOPC_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmOPCFix.Click, tsmOPCSame.Click, tsmOPCEvry.Click
+        Dim outType As C_config.OUTPUTTYPE = C_config.OUTPUTTYPE.EVERYTIME
+        If sender Is tsmOPCFix Then outType = C_config.OUTPUTTYPE.FIX
+        If sender Is tsmOPCSame Then outType = C_config.OUTPUTTYPE.SAME
+        SaveTraySetting(Sub(c) c.FILEOUTPUTTYPE = outType)
+        tsmOPCFix.Checked = (outType = C_config.OUTPUTTYPE.FIX)
+        tsmOPCSame.Checked = (outType = C_config.OUTPUTTYPE.SAME)
+        tsmOPCEvry.Checked = (outType = C_config.OUTPUTTYPE.EVERYTIME)
+    End Sub
+
+    ''' <summary>クリップボード自動暗号化・自動復号化・解除</summary>
+    ''' <remarks>initCntrl clicks the saved mode's item on every reload: a click leaves it checked.</remarks>
+    Private Sub tsmClipMode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmEncClip.Click, tsmDecClip.Click, tsmNoneClip.Click
+        Dim mode As C_config.CLIP_DIRECTEX_MODE = C_config.CLIP_DIRECTEX_MODE.NONE
+        If sender Is tsmEncClip Then mode = C_config.CLIP_DIRECTEX_MODE.AUTOENC
+        If sender Is tsmDecClip Then mode = C_config.CLIP_DIRECTEX_MODE.AUTODEC
+        tsmEncClip.Checked = (mode = C_config.CLIP_DIRECTEX_MODE.AUTOENC)
+        tsmDecClip.Checked = (mode = C_config.CLIP_DIRECTEX_MODE.AUTODEC)
+        tsmNoneClip.Checked = (mode = C_config.CLIP_DIRECTEX_MODE.NONE)
+        _config.CLIPBOADDIRECTEX_MODE = mode
+        _config.SetCBDirectMode()
+    End Sub
+
+    ''' <summary>今暗号化・今復号化(Pはパスワードを要求する)</summary>
+    ''' <remarks>What is on the clipboard now goes through OnClipBoardChanged in the item's mode.</remarks>
+    Private Sub tsmClipNow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmEncNow.Click, tsmEncNowPassword.Click, tsmDecNow.Click, tsmDecNowPassword.Click
+        Dim ev As ClipboardEventArgs = Nothing
+        Dim sig As String = Nothing
+        If Not MyClipboardViewer.TryRead(ev, sig) OrElse ev Is Nothing Then
+            Exit Sub
+        End If
+        Dim mode As C_config.CLIP_DIRECTEX_MODE = _config.CLIPBOADDIRECTEX_MODE
+        If sender Is tsmEncNow OrElse sender Is tsmEncNowPassword Then
+            _config.CLIPBOADDIRECTEX_MODE = C_config.CLIP_DIRECTEX_MODE.AUTOENC
+        Else
+            _config.CLIPBOADDIRECTEX_MODE = C_config.CLIP_DIRECTEX_MODE.AUTODEC
+        End If
+        _IsPassRequest = (sender Is tsmEncNowPassword OrElse sender Is tsmDecNowPassword)
+        Try
+            Call OnClipBoardChanged(sender, ev)
+        Finally
+            _config.CLIPBOADDIRECTEX_MODE = mode
+            _IsPassRequest = False
+        End Try
+    End Sub
+
+    ''' <summary>ファイルをダイレクトする(ON/OFF)</summary>
+    Private Sub tsmIsCBDirectFilecopy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmIsCBDirectFilecopy.Click
+        _config.ISCBDIRECT_FILECRYPT = tsmIsCBDirectFilecopy.Checked
+        _config.SetCBDirect_FileCrypt()
+    End Sub
+
+    ''' <summary>Ｑクリプトの終了(常駐を解除して終了)</summary>
+    Private Sub tsmFourceExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmFourceExit.Click
+        _IsFourceExit = True
+        Application.Exit()
+    End Sub
+
+#End Region
+
 End Class

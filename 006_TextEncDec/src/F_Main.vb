@@ -358,8 +358,8 @@ Partial Public Class F_Main
     End Sub
 
     ''' <summary>タスクトレイアイコンのダブルクリック(メイン画面の開閉)</summary>
-    ''' <remarks>FormClosing calls it to send the window to the tray.</remarks>
-    Private Sub nfiTaskTray_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles nfiTaskTray.DoubleClick
+    ''' <remarks>FormClosing calls it to send the window to the tray; the tray menu's メイン画面(開閉) joins it.</remarks>
+    Private Sub nfiTaskTray_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles nfiTaskTray.DoubleClick, tsmOpenWindow.Click
         If Me.Visible = True Then
             Me.VisibleChange(False)
             nfiTaskTray.ShowBalloonTip(3000)

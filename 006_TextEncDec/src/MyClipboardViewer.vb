@@ -95,7 +95,7 @@ Public Class MyClipboardViewer
     ''' neither; sig gets a string that differs when the content differs. False when the clipboard
     ''' could not be read (another program holds it): nothing is known then.
     ''' </summary>
-    Private Shared Function TryRead(ByRef ev As ClipboardEventArgs, ByRef sig As String) As Boolean
+    Friend Shared Function TryRead(ByRef ev As ClipboardEventArgs, ByRef sig As String) As Boolean
         Try
             ' One read of the whole clipboard: under Mono each Clipboard call asks the owner for
             ' every format again. Nothing means an empty clipboard.
