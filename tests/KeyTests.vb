@@ -17,7 +17,7 @@ Namespace Global.TextEncDec
         Private ReadOnly _oldXdg As String
         Private ReadOnly _forms As New List(Of Form)
         ''' <summary>The messages of the modal dialogs the timer answered.</summary>
-        Private Shared ReadOnly _messages As New List(Of String)
+        Private Shared ReadOnly _messages As List(Of String) = Global.Tests.TestUtil.Messages
 
         Public Sub New()
             _dir = Global.Tests.TestUtil.NewTempDir()
@@ -281,62 +281,6 @@ Namespace Global.TextEncDec
         Private Function Track(Of T As Form)(ByVal frm As T) As T
             _forms.Add(frm)
             Return frm
-        End Function
-
-        Private Shared Function Ctl(Of T As Control)(ByVal frm As Form, ByVal name As String) As T
-            Return CType(frm.Controls.Find(name, True)(0), T)
-        End Function
-
-        ''' <summary>Raises a control's event as the user's action does (OnClick, OnDragDrop ...).</summary>
-        Private Shared Sub Raise(ByVal c As Control, ByVal onMethod As String, ByVal e As System.EventArgs)
-            GetType(Control).GetMethod(onMethod, System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.NonPublic).Invoke(c, New Object() {e})
-        End Sub
-
-        Private Shared Sub Click(ByVal frm As Form, ByVal name As String, Optional ByVal answer As String = "")
-            Answering(Sub() Raise(Ctl(Of Control)(frm, name), "OnClick", System.EventArgs.Empty), answer)
-        End Sub
-
-        ''' <summary>
-        ''' Runs the action while a timer answers each modal dialog it opens: an empty text box gets
-        ''' the answer, then the default button is pressed, or the dialog is closed if it has none.
-        ''' A message box's text (Mono keeps it in msgbox_text) is recorded in _messages.
-        ''' </summary>
-        Private Shared Sub Answering(ByVal action As System.Action, Optional ByVal answer As String = "")
-            Dim tm As New Timer()
-            tm.Interval = 100
-            AddHandler tm.Tick,
-                Sub()
-                    For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                        If Not f.Modal Then Continue For
-                        Dim msg As System.Reflection.FieldInfo = f.GetType().GetField("msgbox_text", System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.NonPublic)
-                        If msg IsNot Nothing Then _messages.Add(CStr(msg.GetValue(f)))
-                        For Each tb As TextBox In AllControls(f).OfType(Of TextBox)()
-                            If tb.Text = "" Then tb.Text = answer
-                        Next
-                        If f.AcceptButton IsNot Nothing Then
-                            f.AcceptButton.PerformClick()
-                        Else
-                            f.Close()
-                        End If
-                        Exit For
-                    Next
-                End Sub
-            tm.Start()
-            Try
-                action()
-            Finally
-                tm.Stop()
-                tm.Dispose()
-            End Try
-        End Sub
-
-        Private Shared Function AllControls(ByVal parent As Control) As List(Of Control)
-            Dim all As New List(Of Control)
-            For Each c As Control In parent.Controls
-                all.Add(c)
-                all.AddRange(AllControls(c))
-            Next
-            Return all
         End Function
 
     End Class

@@ -17,7 +17,7 @@ Namespace Global.TextEncDec
         Private ReadOnly _oldLastUsedKey As Integer
         Private ReadOnly _forms As New List(Of Form)
         ''' <summary>The messages of the message boxes the timer answered.</summary>
-        Private Shared ReadOnly _messages As New List(Of String)
+        Private Shared ReadOnly _messages As List(Of String) = Global.Tests.TestUtil.Messages
 
         Public Sub New()
             _dir = Global.Tests.TestUtil.NewTempDir()
@@ -336,59 +336,6 @@ Namespace Global.TextEncDec
         Private Function Track(Of T As Form)(ByVal frm As T) As T
             _forms.Add(frm)
             Return frm
-        End Function
-
-        Private Shared Function Ctl(Of T As Control)(ByVal frm As Form, ByVal name As String) As T
-            Return CType(frm.Controls.Find(name, True)(0), T)
-        End Function
-
-        Private Shared Sub Click(ByVal frm As Form, ByVal name As String, Optional ByVal answer As String = "")
-            Dim c As Control = Ctl(Of Control)(frm, name)
-            Answering(Function() GetType(Control).GetMethod("OnClick", System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.NonPublic).Invoke(c, New Object() {System.EventArgs.Empty}), answer)
-        End Sub
-
-        ''' <summary>
-        ''' Runs the action while a timer answers each modal dialog it opens: an empty text box gets
-        ''' the answer, then the default button is pressed, or the dialog is closed if it has none. A
-        ''' message box's text (Mono keeps it in msgbox_text) is recorded in _messages. The RSA progress
-        ''' dialogs (D_BackgroundEncoding, D_BackgroundDecoding) are left to close themselves.
-        ''' </summary>
-        Private Shared Function Answering(ByVal action As System.Func(Of Object), Optional ByVal answer As String = "") As Object
-            Dim tm As New Timer()
-            tm.Interval = 100
-            AddHandler tm.Tick,
-                Sub()
-                    For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                        If Not f.Modal OrElse f.GetType().Name.StartsWith("D_Background") Then Continue For
-                        Dim msg As System.Reflection.FieldInfo = f.GetType().GetField("msgbox_text", System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.NonPublic)
-                        If msg IsNot Nothing Then _messages.Add(CStr(msg.GetValue(f)))
-                        For Each tb As TextBox In AllControls(f).OfType(Of TextBox)()
-                            If tb.Text = "" Then tb.Text = answer
-                        Next
-                        If f.AcceptButton IsNot Nothing Then
-                            f.AcceptButton.PerformClick()
-                        Else
-                            f.Close()
-                        End If
-                        Exit For
-                    Next
-                End Sub
-            tm.Start()
-            Try
-                Return action()
-            Finally
-                tm.Stop()
-                tm.Dispose()
-            End Try
-        End Function
-
-        Private Shared Function AllControls(ByVal parent As Control) As List(Of Control)
-            Dim all As New List(Of Control)
-            For Each c As Control In parent.Controls
-                all.Add(c)
-                all.AddRange(AllControls(c))
-            Next
-            Return all
         End Function
 
 #End Region

@@ -322,61 +322,8 @@ Namespace Global.TextEncDec
             Return dlg
         End Function
 
-        Private Shared Function Ctl(Of T As Control)(ByVal frm As Form, ByVal name As String) As T
-            Return CType(frm.Controls.Find(name, True)(0), T)
-        End Function
-
         Private Shared Function FolderDialog(ByVal dlg As D_EditConfig) As FolderBrowserDialog
             Return CType(GetType(D_EditConfig).GetProperty("fbdFolder", System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.NonPublic).GetValue(dlg), FolderBrowserDialog)
-        End Function
-
-        ''' <summary>Raises a control's event as the user's action does (OnClick, OnValidating ...).</summary>
-        Private Shared Sub Raise(ByVal c As Control, ByVal onMethod As String, ByVal e As System.EventArgs)
-            GetType(Control).GetMethod(onMethod, System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.NonPublic).Invoke(c, New Object() {e})
-        End Sub
-
-        Private Shared Sub Click(ByVal frm As Form, ByVal name As String, Optional ByVal answer As String = "")
-            Answering(Sub() Raise(Ctl(Of Control)(frm, name), "OnClick", System.EventArgs.Empty), answer)
-        End Sub
-
-        ''' <summary>
-        ''' Runs the action while a timer answers each modal dialog it opens: an empty text box gets
-        ''' the answer, then the default button is pressed, or the dialog is closed if it has none.
-        ''' </summary>
-        Private Shared Sub Answering(ByVal action As System.Action, Optional ByVal answer As String = "")
-            Dim tm As New Timer()
-            tm.Interval = 100
-            AddHandler tm.Tick,
-                Sub()
-                    For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                        If Not f.Modal Then Continue For
-                        For Each tb As TextBox In AllControls(f).OfType(Of TextBox)()
-                            If tb.Text = "" Then tb.Text = answer
-                        Next
-                        If f.AcceptButton IsNot Nothing Then
-                            f.AcceptButton.PerformClick()
-                        Else
-                            f.Close()
-                        End If
-                        Exit For
-                    Next
-                End Sub
-            tm.Start()
-            Try
-                action()
-            Finally
-                tm.Stop()
-                tm.Dispose()
-            End Try
-        End Sub
-
-        Private Shared Function AllControls(ByVal parent As Control) As List(Of Control)
-            Dim all As New List(Of Control)
-            For Each c As Control In parent.Controls
-                all.Add(c)
-                all.AddRange(AllControls(c))
-            Next
-            Return all
         End Function
 
     End Class
