@@ -150,22 +150,8 @@ Namespace Global.TextEncDec
             System.IO.Directory.CreateDirectory(dir)
             _tempDirs.Add(dir)
             Dim dbFile As String = System.IO.Path.Combine(dir, fileName)
-            System.IO.File.Copy(TemplatePath(), dbFile)
+            System.IO.File.Copy(System.IO.Path.Combine(Global.Tests.TestUtil.TestBinDir(), "DATA", TextEncDecDataTests.DBFILE), dbFile)
             Return dbFile
-        End Function
-
-        ''' <summary>DATA/TEDDB_0005.sdf beside the tests, or in the source tree above them.</summary>
-        Private Shared Function TemplatePath() As String
-            Dim dir As String = Global.Tests.TestUtil.TestBinDir()
-            Do While Not String.IsNullOrEmpty(dir)
-                For Each cand As String In New String() {
-                        System.IO.Path.Combine(dir, "DATA", DBFILE),
-                        System.IO.Path.Combine(dir, "006_TextEncDec", "src", "DATA", DBFILE)}
-                    If System.IO.File.Exists(cand) Then Return cand
-                Next
-                dir = System.IO.Path.GetDirectoryName(dir.TrimEnd(System.IO.Path.DirectorySeparatorChar))
-            Loop
-            Throw New System.IO.FileNotFoundException("The template database was not found.", DBFILE)
         End Function
 
     End Class

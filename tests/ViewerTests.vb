@@ -31,7 +31,7 @@ Namespace Global.TextEncDec
             For Each d As String In {_temp, _out, _enc, _src, db}
                 Directory.CreateDirectory(d)
             Next
-            File.Copy(TemplatePath(), Path.Combine(db, DBFILE))
+            File.Copy(Path.Combine(Global.Tests.TestUtil.TestBinDir(), "DATA", DBFILE), Path.Combine(db, DBFILE))
             Global.TextEncDec.My.MySettings.Default.DataBasePath = db
 
             Dim cfg As New C_config()
@@ -305,18 +305,6 @@ Namespace Global.TextEncDec
                 End If
             Next
         End Sub
-
-        ''' <summary>DATA/TEDDB_0005.sdf beside the tests, or in the source tree above them.</summary>
-        Private Shared Function TemplatePath() As String
-            Dim dir As String = Global.Tests.TestUtil.TestBinDir()
-            Do While Not String.IsNullOrEmpty(dir)
-                For Each cand As String In {Path.Combine(dir, "DATA", DBFILE), Path.Combine(dir, "006_TextEncDec", "src", "DATA", DBFILE)}
-                    If File.Exists(cand) Then Return cand
-                Next
-                dir = Path.GetDirectoryName(dir.TrimEnd(Path.DirectorySeparatorChar))
-            Loop
-            Throw New FileNotFoundException("The template database was not found.", DBFILE)
-        End Function
 
     End Class
 
