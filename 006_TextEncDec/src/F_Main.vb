@@ -518,6 +518,18 @@ Partial Public Class F_Main
         End Try
     End Function
 
+    ''' <summary>共通鍵の暗号方式(ED_METHOD)に当たる C_EncDec の方式</summary>
+    Private Function GetCommonKeyMode() As C_EncDec.EDMODE
+        Select Case _config.ED_METHOD
+            Case C_config.FILEEDMODE.DES
+                Return C_EncDec.EDMODE.DES
+            Case C_config.FILEEDMODE.TRPLDES
+                Return C_EncDec.EDMODE.TRPLDES
+            Case Else
+                Return C_EncDec.EDMODE.AES
+        End Select
+    End Function
+
     ''' <summary>ファイルごとの暗号化ファイル名(.encの前まで)</summary>
     ''' <remarks>A random name (TFILE_yyyyMMddHHmmss_XXXX) needs the zip, which keeps the real name.</remarks>
     Private Function GetEncName(ByVal filePath As String, ByVal isCompress As Boolean, ByVal isRandomName As Boolean, ByVal stamp As String) As String
@@ -646,14 +658,7 @@ Partial Public Class F_Main
                 encBytes = C_EncDec.EncryptBinary(C_StringUtility.JoinByte(frm.CUTLIST), M_common.DEF_PASS_RSA, C_EncDec.EDMODE.AES)
                 frm.Dispose()
             Else
-                Select Case _config.ED_METHOD
-                    Case C_config.FILEEDMODE.DES
-                        encBytes = C_EncDec.EncryptBinary(srcBytes, password, C_EncDec.EDMODE.DES)
-                    Case C_config.FILEEDMODE.TRPLDES
-                        encBytes = C_EncDec.EncryptBinary(srcBytes, password, C_EncDec.EDMODE.TRPLDES)
-                    Case Else
-                        encBytes = C_EncDec.EncryptBinary(srcBytes, password, C_EncDec.EDMODE.AES)
-                End Select
+                encBytes = C_EncDec.EncryptBinary(srcBytes, password, GetCommonKeyMode())
             End If
             File.WriteAllBytes(dstFile, encBytes)
 
@@ -802,15 +807,7 @@ Partial Public Class F_Main
                 If PW Is Nothing OrElse PW = "" Then
                     Exit Sub
                 End If
-                Dim mode As C_EncDec.EDMODE
-                Select Case _config.ED_METHOD
-                    Case C_config.FILEEDMODE.DES
-                        mode = C_EncDec.EDMODE.DES
-                    Case C_config.FILEEDMODE.TRPLDES
-                        mode = C_EncDec.EDMODE.TRPLDES
-                    Case Else
-                        mode = C_EncDec.EDMODE.AES
-                End Select
+                Dim mode As C_EncDec.EDMODE = GetCommonKeyMode()
 
                 _IsDoingEncDec = True
                 Try

@@ -39,35 +39,20 @@ Namespace IWshRuntimeLibrary
         Public Property IconLocation As String = "" Implements IWshShortcut.IconLocation
 
         Public Sub Save() Implements IWshShortcut.Save
-            Dim exec As String = """" & Escape(TargetPath) & """"
-            If Not String.IsNullOrEmpty(Arguments) Then
-                exec &= " " & Arguments
-            End If
-
             Dim text As New System.Text.StringBuilder()
             text.Append("[Desktop Entry]").Append(vbLf)
             text.Append("Type=Application").Append(vbLf)
-            text.Append("Name=").Append(OneLine(System.IO.Path.GetFileNameWithoutExtension(_fullName))).Append(vbLf)
-            text.Append("Comment=").Append(OneLine(Description)).Append(vbLf)
-            text.Append("Exec=").Append(OneLine(exec)).Append(vbLf)
-            text.Append("Path=").Append(OneLine(WorkingDirectory)).Append(vbLf)
-            text.Append("Icon=").Append(OneLine(IconLocation)).Append(vbLf)
-            text.Append("X-WindowStyle=").Append(WindowStyle.ToString(System.Globalization.CultureInfo.InvariantCulture)).Append(vbLf)
+            text.Append("Name=").Append(System.IO.Path.GetFileNameWithoutExtension(_fullName)).Append(vbLf)
+            text.Append("Comment=").Append(Description).Append(vbLf)
+            text.Append("Exec=""").Append(TargetPath).Append("""")
+            If Not String.IsNullOrEmpty(Arguments) Then text.Append(" ").Append(Arguments)
+            text.Append(vbLf)
+            text.Append("Path=").Append(WorkingDirectory).Append(vbLf)
+            text.Append("Icon=").Append(IconLocation).Append(vbLf)
+            text.Append("X-WindowStyle=").Append(WindowStyle).Append(vbLf)
 
             System.IO.File.WriteAllText(_fullName, text.ToString(), New System.Text.UTF8Encoding(False))
         End Sub
-
-        ''' <summary>Escapes what a quoted Exec argument may not hold bare.</summary>
-        Private Shared Function Escape(ByVal value As String) As String
-            Dim s As String = If(value, "")
-            s = s.Replace("\", "\\").Replace("""", "\""").Replace("`", "\`").Replace("$", "\$")
-            Return s
-        End Function
-
-        ''' <summary>A value of a .desktop line: line breaks become \n.</summary>
-        Private Shared Function OneLine(ByVal value As String) As String
-            Return If(value, "").Replace(vbCrLf, "\n").Replace(vbCr, "\n").Replace(vbLf, "\n")
-        End Function
 
     End Class
 

@@ -17,14 +17,6 @@ Namespace System.Data.SqlServerCe
         Private _connection As SqlCeConnection
         Private _transaction As SqlCeTransaction
 
-        Public Sub New()
-            Me.New("", Nothing, Nothing)
-        End Sub
-
-        Public Sub New(commandText As String)
-            Me.New(commandText, Nothing, Nothing)
-        End Sub
-
         Public Sub New(commandText As String, connection As SqlCeConnection)
             Me.New(commandText, connection, Nothing)
         End Sub
@@ -149,22 +141,14 @@ Namespace System.Data.SqlServerCe
             Return Inner.ExecuteNonQuery()
         End Function
 
-        Public Shadows Function ExecuteReader() As SqlCeDataReader
-            Return ExecuteReader(CommandBehavior.Default)
-        End Function
-
-        Public Shadows Function ExecuteReader(behavior As CommandBehavior) As SqlCeDataReader
+        Protected Overrides Function ExecuteDbDataReader(behavior As CommandBehavior) As DbDataReader
             BooleansToText()
             Return New SqlCeDataReader(Inner.ExecuteReader(behavior And Not CommandBehavior.SequentialAccess))
         End Function
 
-        Protected Overrides Function ExecuteDbDataReader(behavior As CommandBehavior) As DbDataReader
-            Return ExecuteReader(behavior)
-        End Function
-
         ''' <summary>Read through SqlCeDataReader so that a BIT value comes back as Boolean.</summary>
         Public Overrides Function ExecuteScalar() As Object
-            Using r = ExecuteReader()
+            Using r = ExecuteDbDataReader(CommandBehavior.Default)
                 If r.Read() AndAlso r.FieldCount > 0 Then Return r.GetValue(0)
                 Return Nothing
             End Using

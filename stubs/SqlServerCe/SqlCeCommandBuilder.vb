@@ -11,27 +11,14 @@ Namespace System.Data.SqlServerCe
     ''' callers do, assign the commands to the adapter yourself: they are not made on Update.
     ''' </summary>
     Public NotInheritable Class SqlCeCommandBuilder
-        Implements IDisposable
 
         Private _adapter As SqlCeDataAdapter
         Private _builder As SqliteCommandBuilder
         Private _builtFor As SqliteCommand
 
-        Public Sub New()
-        End Sub
-
         Public Sub New(adapter As SqlCeDataAdapter)
             _adapter = adapter
         End Sub
-
-        Public Property DataAdapter As SqlCeDataAdapter
-            Get
-                Return _adapter
-            End Get
-            Set(value As SqlCeDataAdapter)
-                _adapter = value
-            End Set
-        End Property
 
         Public Function GetInsertCommand() As SqlCeCommand
             Return Wrap(Builder().GetInsertCommand())
@@ -45,23 +32,13 @@ Namespace System.Data.SqlServerCe
             Return Wrap(Builder().GetDeleteCommand())
         End Function
 
-        ''' <summary>Forgets the table schema read so far.</summary>
-        Public Sub RefreshSchema()
-            If _builder IsNot Nothing Then _builder.Dispose()
-            _builder = Nothing
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            RefreshSchema()
-        End Sub
-
         Private Function Builder() As SqliteCommandBuilder
             If _adapter Is Nothing OrElse _adapter.SelectCommand Is Nothing Then
                 Throw New InvalidOperationException("The DataAdapter has no SelectCommand.")
             End If
             Dim sel = _adapter.SelectCommand.Inner
             If _builder Is Nothing OrElse _builtFor IsNot sel Then
-                RefreshSchema()
+                If _builder IsNot Nothing Then _builder.Dispose()
                 _builder = New SqliteCommandBuilder(New SqliteDataAdapter(sel))
                 _builder.ConflictOption = ConflictOption.OverwriteChanges
                 _builtFor = sel

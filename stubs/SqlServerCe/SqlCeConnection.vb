@@ -17,9 +17,6 @@ Namespace System.Data.SqlServerCe
         Private _path As String = ""
         Friend ReadOnly Inner As New SqliteConnection()
 
-        Public Sub New()
-        End Sub
-
         Public Sub New(connectionString As String)
             Me.ConnectionString = connectionString
         End Sub
@@ -78,20 +75,12 @@ Namespace System.Data.SqlServerCe
             Return New SqlCeTransaction(Me, Inner.BeginTransaction())
         End Function
 
-        Public Shadows Function BeginTransaction(isolationLevel As IsolationLevel) As SqlCeTransaction
+        Protected Overrides Function BeginDbTransaction(isolationLevel As IsolationLevel) As DbTransaction
             Return New SqlCeTransaction(Me, Inner.BeginTransaction(isolationLevel))
         End Function
 
-        Protected Overrides Function BeginDbTransaction(isolationLevel As IsolationLevel) As DbTransaction
-            Return BeginTransaction(isolationLevel)
-        End Function
-
-        Public Shadows Function CreateCommand() As SqlCeCommand
-            Return New SqlCeCommand("", Me)
-        End Function
-
         Protected Overrides Function CreateDbCommand() As DbCommand
-            Return CreateCommand()
+            Return New SqlCeCommand("", Me)
         End Function
 
         Protected Overrides Sub Dispose(disposing As Boolean)

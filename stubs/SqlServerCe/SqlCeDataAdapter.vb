@@ -14,16 +14,8 @@ Namespace System.Data.SqlServerCe
         Public Sub New()
         End Sub
 
-        Public Sub New(selectCommand As SqlCeCommand)
-            Me.SelectCommand = selectCommand
-        End Sub
-
         Public Sub New(selectCommandText As String, selectConnection As SqlCeConnection)
             Me.SelectCommand = New SqlCeCommand(selectCommandText, selectConnection)
-        End Sub
-
-        Public Sub New(selectCommandText As String, selectConnectionString As String)
-            Me.SelectCommand = New SqlCeCommand(selectCommandText, New SqlCeConnection(selectConnectionString))
         End Sub
 
         Public Shadows Property SelectCommand As SqlCeCommand

@@ -20,12 +20,6 @@ Namespace System.Data.SqlServerCe
             _inner = inner
         End Sub
 
-        Public Shadows ReadOnly Property Connection As SqlCeConnection
-            Get
-                Return _connection
-            End Get
-        End Property
-
         Protected Overrides ReadOnly Property DbConnection As DbConnection
             Get
                 Return _connection

@@ -17,11 +17,6 @@ Namespace java.io
             End Get
         End Property
 
-        ''' <summary>Reads up to b.Length bytes; returns the count, or -1 at the end of the file.</summary>
-        Public Function read(ByVal b As SByte()) As Integer
-            Return read(b, 0, If(b Is Nothing, 0, b.Length))
-        End Function
-
         ''' <summary>Reads up to len bytes into b from off; returns the count, or -1 at the end of
         ''' the file.</summary>
         Public Function read(ByVal b As SByte(), ByVal off As Integer, ByVal len As Integer) As Integer

@@ -8,7 +8,6 @@ Namespace java.util.zip
         ''' <summary>Compression method for deflated entries (Java's value, 8).</summary>
         Public Const DEFLATED As Integer = 8
 
-        Private Const STORED As Integer = 0
         Private Shared ReadOnly Epoch As New DateTime(1970, 1, 1, 0, 0, 0, DateTimeKind.Utc)
 
         Friend ReadOnly Inner As SZip.ZipEntry
@@ -28,16 +27,10 @@ Namespace java.util.zip
             Return Inner.Name
         End Function
 
-        ''' <summary>Sets the compression method: DEFLATED (or Java's STORED, 0).</summary>
+        ''' <summary>Sets the compression method: DEFLATED, the one the callers use.</summary>
         Public Sub setMethod(ByVal method As Integer)
-            Select Case method
-                Case DEFLATED
-                    Inner.CompressionMethod = SZip.CompressionMethod.Deflated
-                Case STORED
-                    Inner.CompressionMethod = SZip.CompressionMethod.Stored
-                Case Else
-                    Throw New ArgumentException("invalid compression method")
-            End Select
+            If method <> DEFLATED Then Throw New ArgumentException("invalid compression method")
+            Inner.CompressionMethod = SZip.CompressionMethod.Deflated
         End Sub
 
         ''' <summary>Sets the modification time from Java epoch milliseconds (UTC). As in Java the
