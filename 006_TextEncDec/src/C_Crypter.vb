@@ -323,42 +323,42 @@ Public Class C_Crypter
                     File.WriteAllBytes(dstFile, decSR)
 
                     ''解凍対象ならば解凍
-                        If _config.IS_DECOMPRESS AndAlso Path.GetExtension(dstFile) = ".zip" Then
-                            If _config.SELECTARCNAME <> "" Then
-                                Dim notreadyPasswd As String = ""
-                                If Not GarvaNex.Common.C_ZipUtil.UnZip(dstFile, dstFile.Replace(Path.GetFileName(dstFile), ""), objCauseInfo, "", notreadyPasswd) Then
-                                    MessageBox.Show("復号処理を中止しました。" & vbCrLf & _
-                                                    "(解凍中止)", _
-                                                    "処理確認", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
-                                    Return False
-                                End If
-                                If notreadyPasswd <> "" Then
-                                    Arclist.AddFixPassword(notreadyPasswd, "AU:" & Path.GetFileName(dstFile))
-                                End If
+                    If _config.IS_DECOMPRESS AndAlso Path.GetExtension(dstFile) = ".zip" Then
+                        If _config.SELECTARCNAME <> "" Then
+                            Dim notreadyPasswd As String = ""
+                            If Not GarvaNex.Common.C_ZipUtil.UnZip(dstFile, dstFile.Replace(Path.GetFileName(dstFile), ""), objCauseInfo, "", notreadyPasswd) Then
+                                MessageBox.Show("復号処理を中止しました。" & vbCrLf & _
+                                                "(解凍中止)", _
+                                                "処理確認", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+                                Return False
+                            End If
+                            If notreadyPasswd <> "" Then
+                                Arclist.AddFixPassword(notreadyPasswd, "AU:" & Path.GetFileName(dstFile))
+                            End If
 
-                            Else
-                                If Not GarvaNex.Common.C_ZipUtil.UnZip(dstFile, dstFile.Replace(Path.GetFileName(dstFile), ""), "") Then
-                                    MessageBox.Show("復号処理を中止しました。" & vbCrLf & _
-                                                    "(解凍中止)", _
-                                                    "処理確認", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
-                                    Return False
-                                End If
-                            End If
-                            ''解凍したルートへのパスをドロップリストに入れる。
-                            If _FileDropList IsNot Nothing Then
-                                Dim lst As ArrayList = GarvaNex.Common.C_ZipUtil.ReadZipList(dstFile)
-                                For Each packedFile As GarvaNex.Common.C_FileAtributeInZipFile In lst
-                                    Dim arcPath As String = packedFile.FileName.Split("/")(0)
-                                    If _FileDropList.Contains(Path.Combine(dstFile.Replace(Path.GetFileName(dstFile), ""), arcPath)) Then Continue For
-                                    _FileDropList.Add(Path.Combine(dstFile.Replace(Path.GetFileName(dstFile), ""), arcPath))
-                                Next
-                            End If
-                            File.Delete(dstFile)
                         Else
-                            If _FileDropList IsNot Nothing Then
-                                _FileDropList.Add(dstFile.Replace(".enc", ""))
+                            If Not GarvaNex.Common.C_ZipUtil.UnZip(dstFile, dstFile.Replace(Path.GetFileName(dstFile), ""), "") Then
+                                MessageBox.Show("復号処理を中止しました。" & vbCrLf & _
+                                                "(解凍中止)", _
+                                                "処理確認", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+                                Return False
                             End If
                         End If
+                        ''解凍したルートへのパスをドロップリストに入れる。
+                        If _FileDropList IsNot Nothing Then
+                            Dim lst As ArrayList = GarvaNex.Common.C_ZipUtil.ReadZipList(dstFile)
+                            For Each packedFile As GarvaNex.Common.C_FileAtributeInZipFile In lst
+                                Dim arcPath As String = packedFile.FileName.Split("/")(0)
+                                If _FileDropList.Contains(Path.Combine(dstFile.Replace(Path.GetFileName(dstFile), ""), arcPath)) Then Continue For
+                                _FileDropList.Add(Path.Combine(dstFile.Replace(Path.GetFileName(dstFile), ""), arcPath))
+                            Next
+                        End If
+                        File.Delete(dstFile)
+                    Else
+                        If _FileDropList IsNot Nothing Then
+                            _FileDropList.Add(dstFile.Replace(".enc", ""))
+                        End If
+                    End If
 
                     If _config.IS_DELETESOURCEFILE Then File.Delete(strFile)
                 Else
