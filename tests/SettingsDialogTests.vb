@@ -212,6 +212,34 @@ Namespace Global.TextEncDec
         End Sub
 
         <Fact>
+        Public Sub UninstalledLicenceLeavesNoLicensedOptionActing()
+            SetLicence()
+            Dim cfg As New C_config()
+            cfg.IS_DECOMPRESS = True
+            cfg.ED_FIXEDPASSWORD = "fixed"
+            cfg.SetConfigToTable()
+            Dim dlg As D_EditConfig = Open()
+            Ctl(Of TextBox)(dlg, "txtLicense").Text = ""
+            Click(dlg, "btnLicenseInstall")
+            Click(dlg, "OK_Button")   ' 保存して終了 with the licensed options still checked
+
+            Dim src As String = Path.Combine(_dir, "src")
+            Directory.CreateDirectory(src)
+            File.WriteAllText(Path.Combine(src, "a.txt"), "packed")
+            Dim zip As String = Path.Combine(_dir, "pack.zip")
+            Assert.True(C_ZipUtil.Zip(New String() {Path.Combine(src, "a.txt")}, zip, True, src & Path.DirectorySeparatorChar))
+            File.WriteAllBytes(zip & ".enc", C_EncDec.EncryptBinary(File.ReadAllBytes(zip), "fixed", C_EncDec.EDMODE.AES))
+            File.Delete(zip)
+            Dim crypter As New C_Crypter()
+            crypter.OWNER = New Form()
+            _forms.Add(crypter.OWNER)
+            crypter.CRYPT_TYPE = C_Crypter.CRYPTTYPEID.COMMONKEY
+            Assert.True(CBool(Answering(Function() crypter.Decrypt(New String() {zip & ".enc"}, Nothing))))
+            Assert.True(File.Exists(zip))
+            Assert.False(File.Exists(Path.Combine(_dir, "a.txt")))
+        End Sub
+
+        <Fact>
         Public Sub LicensedGroupKeyIsCreatedAndExported()
             SetLicence()
             Dim dlg As D_EditConfig = Open()

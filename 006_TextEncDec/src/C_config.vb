@@ -704,6 +704,17 @@ Public Class C_config
         _strPerPubKey = ReadText(vals, "STR_PER_PUBKEY", "")
         _strPerPrvKey = Decrypt(ReadText(vals, "STR_PER_PRVKEY", ""), SECRET_PASSWORD, PrvKeyMode())
         _strGrpPrvKey = Decrypt(ReadText(vals, "STR_GRP_PRVKEY", ""), SECRET_PASSWORD & _licenseKey)
+
+        ' ライセンスキーがなければ、保存されていてもライセンス版のオプションは無効
+        If _licenseKey = "" Then
+            _isAutoKeySelect = False
+            _isCompress = False
+            _isDecompress = False
+            _isFolderCompress = False
+            _isRandomFileName = False
+            _edFilesType = ED_FILES_TYPE.SELFFILE
+            _selectArcName = ""
+        End If
     End Sub
 
     ''' <summary>
