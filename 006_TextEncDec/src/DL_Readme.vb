@@ -3,7 +3,7 @@ Public Class DL_Readme
     ''' <summary>免責事項</summary>
     Private Const DISCLAIMER As String = _
         "【免責事項】" & vbCrLf & vbCrLf & _
-        "本ソフトウェア(Ｑクリプト)は、現状のままで提供されます。" & vbCrLf & _
+        "本ソフトウェア(TextEncDec)は、現状のままで提供されます。" & vbCrLf & _
         "本ソフトウェアの使用、または使用できなかったことにより生じたいかなる損害" & vbCrLf & _
         "(データの消失、暗号化したファイル・テキストを復号できなくなったこと等を含む)" & vbCrLf & _
         "についても、作者は一切の責任を負いません。" & vbCrLf & vbCrLf & _

@@ -963,7 +963,7 @@ Partial Public Class D_EditConfig
     Private Sub btnRegStartup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRegStartup.Click
         Try
             ' The startup shortcut starts the program in the tray (/stup).
-            WriteShortcut(Path.Combine(GetShortcutFolder(Environment.SpecialFolder.Startup), "Ｑクリプト.lnk"), "/stup", "Ｑクリプトを常駐で起動します", _
+            WriteShortcut(Path.Combine(GetShortcutFolder(Environment.SpecialFolder.Startup), "Ｑクリプト.lnk"), "/stup", "本ソフトウェアを常駐で起動します", _
                           Path.GetFileName(System.Windows.Forms.Application.ExecutablePath))
             showMessage("スタートアップに登録しました。")
         Catch ex As Exception

@@ -312,7 +312,7 @@ Partial Public Class F_Main
         _config.SetCBDirect_FileCrypt()
     End Sub
 
-    ''' <summary>Ｑクリプトの終了(常駐を解除して終了)</summary>
+    ''' <summary>本ソフトウェアの終了(常駐を解除して終了)</summary>
     Private Sub tsmFourceExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmFourceExit.Click
         _IsFourceExit = True
         Application.Exit()

@@ -5,10 +5,10 @@
 
 ' アセンブリ属性の値を確認します
 
-<Assembly: Global.System.Reflection.AssemblyTitle("Qクリプト")>
+<Assembly: Global.System.Reflection.AssemblyTitle("TextEncDec")>
 <Assembly: Global.System.Reflection.AssemblyDescription("テキスト・ファイルの暗号化と復号化")>
 <Assembly: Global.System.Reflection.AssemblyCompany("GarvaNex")>
-<Assembly: Global.System.Reflection.AssemblyProduct("Qクリプト")>
+<Assembly: Global.System.Reflection.AssemblyProduct("TextEncDec")>
 <Assembly: Global.System.Reflection.AssemblyCopyright("Copyright © GarvaNex")>
 <Assembly: Global.System.Reflection.AssemblyTrademark("")>
 
