@@ -1,6 +1,6 @@
 ' Stand-in for the Windows Script Host shortcut (IWshRuntimeLibrary.IWshShortcut), which is COM
 ' and cannot be had here. Save writes a plain text file in the .desktop style at the shortcut's
-' path instead of a Windows .lnk file.
+' path instead of a Windows .lnk file, its icon path written with this system's separator.
 
 Namespace IWshRuntimeLibrary
 
@@ -48,7 +48,7 @@ Namespace IWshRuntimeLibrary
             If Not String.IsNullOrEmpty(Arguments) Then text.Append(" ").Append(Arguments)
             text.Append(vbLf)
             text.Append("Path=").Append(WorkingDirectory).Append(vbLf)
-            text.Append("Icon=").Append(IconLocation).Append(vbLf)
+            text.Append("Icon=").Append(IconLocation.Replace("\"c, System.IO.Path.DirectorySeparatorChar)).Append(vbLf)
             text.Append("X-WindowStyle=").Append(WindowStyle).Append(vbLf)
 
             System.IO.File.WriteAllText(_fullName, text.ToString(), New System.Text.UTF8Encoding(False))
