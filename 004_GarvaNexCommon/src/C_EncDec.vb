@@ -10,11 +10,6 @@ Imports System.Security.Cryptography
 Public Class C_EncDec
 
 
-    ''' <summary>
-    ''' デフォルト暗号化キー
-    ''' </summary>
-    Const DEFKEY As String = "YOUR_DEFAULT_ENC_KEY"
-
     '********************************************************************************
     '同一キーでの暗号化(対称暗号)
     '********************************************************************************
@@ -26,7 +21,7 @@ Public Class C_EncDec
     ''' <param name="mode">暗号モード</param>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Public Shared Function EncryptString(str As String, Optional key As String = DEFKEY, Optional mode As C_EncDec.EDMODE = EDMODE.AES) As String
+    Public Shared Function EncryptString(str As String, key As String, Optional mode As C_EncDec.EDMODE = EDMODE.AES) As String
         Try
             '文字列をバイト型配列に変換
             Dim strBytes As Byte() = System.Text.Encoding.UTF8.GetBytes(str)
@@ -86,7 +81,7 @@ Public Class C_EncDec
     ''' <param name="mode">暗号モード</param>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Public Shared Function DecryptString(str As String, Optional key As String = DEFKEY, Optional mode As C_EncDec.EDMODE = EDMODE.AES) As String
+    Public Shared Function DecryptString(str As String, key As String, Optional mode As C_EncDec.EDMODE = EDMODE.AES) As String
         Try
             'バイト型配列に戻す
             Dim EncBinary As Byte() = Convert.FromBase64String(str)
@@ -149,7 +144,7 @@ Public Class C_EncDec
     ''' <param name="mode">暗号モード</param>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Public Shared Function EncryptBinary(srcBytes() As Byte, Optional password As String = DEFKEY, Optional mode As C_EncDec.EDMODE = EDMODE.AES) As Byte()
+    Public Shared Function EncryptBinary(srcBytes() As Byte, password As String, Optional mode As C_EncDec.EDMODE = EDMODE.AES) As Byte()
         Try
             Dim keysBytes As Byte() = System.Text.Encoding.UTF8.GetBytes(password)
             Dim EncBinary As Byte()
@@ -208,7 +203,7 @@ Public Class C_EncDec
     ''' <param name="mode">暗号モード</param>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Public Shared Function DecryptBinary(inBytes() As Byte, Optional key As String = DEFKEY, Optional mode As C_EncDec.EDMODE = EDMODE.AES) As Byte()
+    Public Shared Function DecryptBinary(inBytes() As Byte, key As String, Optional mode As C_EncDec.EDMODE = EDMODE.AES) As Byte()
         Try
             Dim buffer() As Byte
             Dim keysBytes() As Byte

@@ -280,9 +280,6 @@ Public Class TcUtilClass
     Public Class EncDecString
 
 
-        Private Const KEY As String = "YOUR_ENCRYPTION_KEY"
-
-
         Public Enum EDMODE
             AES
             DES
@@ -295,7 +292,7 @@ Public Class TcUtilClass
         ''' <param name="key">キー　１３バイト以上（９～でもOK)</param>
         ''' <param name="mode">暗号化モード</param>
         ''' <returns>暗号化された文字列</returns>
-        Public Overloads Shared Function EncryptString(ByVal str As String, Optional ByVal key As String = KEY, Optional ByVal mode As EDMODE = EDMODE.AES) As String
+        Public Overloads Shared Function EncryptString(ByVal str As String, ByVal key As String, Optional ByVal mode As EDMODE = EDMODE.AES) As String
 
             Dim bytesOrig As Byte() = System.Text.Encoding.UTF8.GetBytes(str)
             Dim bytesKey As Byte() = System.Text.Encoding.UTF8.GetBytes(key)
@@ -346,7 +343,7 @@ Public Class TcUtilClass
         ''' <param name="key">キー　１３バイト以上（９～でもOK)</param>
         ''' <param name="mode">暗号化モード</param>
         ''' <returns>復号された文字列</returns>
-        Public Overloads Shared Function DecryptString(ByVal str As String, Optional ByVal key As String = KEY, Optional ByVal mode As EDMODE = EDMODE.AES) As String
+        Public Overloads Shared Function DecryptString(ByVal str As String, ByVal key As String, Optional ByVal mode As EDMODE = EDMODE.AES) As String
 
             Dim bytesKey As Byte() = System.Text.Encoding.UTF8.GetBytes(key)
 
