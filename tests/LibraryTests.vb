@@ -70,6 +70,8 @@ Public Class LibraryTests
         ' The interface's default key is the class's.
         Dim i As IF_EncString = e
         Assert.Equal(e.EncString("abc", C_Encrypter.EncModeType.HMACSHA1), i.EncString("abc", C_Encrypter.EncModeType.HMACSHA1))
+        ' Japanese text hashes by its own characters, not by one replacement byte each.
+        Assert.NotEqual(e.EncString("あい", C_Encrypter.EncModeType.SHA1), e.EncString("かき", C_Encrypter.EncModeType.SHA1))
     End Sub
 
     <Fact>

@@ -84,8 +84,8 @@ Public Class C_Encrypter
     Private Function BaseEncString(ByVal src As String, ByVal mode As Integer, ByVal key As String) As String
 
         Dim HashStream As Byte() = Nothing
-        Dim srcStream() As Byte = System.Text.Encoding.ASCII.GetBytes(src)
-        Dim keyStream() As Byte = System.Text.Encoding.ASCII.GetBytes(key)
+        Dim srcStream() As Byte = System.Text.Encoding.UTF8.GetBytes(src)
+        Dim keyStream() As Byte = System.Text.Encoding.UTF8.GetBytes(key)
 
         '処理
         Select Case mode
