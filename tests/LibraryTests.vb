@@ -96,6 +96,20 @@ Public Class LibraryTests
     End Sub
 
     <Fact>
+    Public Sub DatesConvertAndCompareByDay()
+        Dim cd As New C_Date()
+        Assert.Equal(New DateTime(2020, 5, 17, 0, 0, 1), C_Date.ConvertString2Date("20200517"))
+        Assert.Equal(New DateTime(1990, 1, 2, 10, 30, 15), C_Date.ConvertString2Date("19900102103015"))
+        Assert.Equal("令和02", cd.GetGengoAndYear("20200517"))
+        Assert.Equal("平成", cd.GetGengo(New DateTime(1990, 1, 2)))
+        Assert.Equal(0, cd.GetGengoYear("2020"))
+        Dim day1 As Object() = {New DateTime(2020, 1, 1, 10, 0, 0)}
+        Dim day2 As Object() = {New DateTime(2020, 1, 2, 10, 0, 0)}
+        Assert.False(C_Algorithm.IsAndObject(day2, day1))
+        Assert.True(C_Algorithm.IsAndObject(day2, day1, {C_Algorithm.CONDITIONAL_EX.NOT_EQUAL}))
+    End Sub
+
+    <Fact>
     Public Sub ByteLengthCountsShiftJisAndUtf8()
         Assert.Equal(2, C_ByteLength.GetByteLength("あ", C_ByteLength.CHAR_CODE.SJIS))
         Assert.Equal(3, C_ByteLength.GetByteLength("あ", C_ByteLength.CHAR_CODE.UTF8))

@@ -1037,14 +1037,14 @@ Public Class C_Algorithm
         Try
             Select Case cond
                 Case CONDITIONAL_EX.EQUAL
-                    If base.ToLongTimeString = obj.ToLongTimeString Then
+                    If base.ToString("yyyyMMddHHmmss") = obj.ToString("yyyyMMddHHmmss") Then
                         Return True
                     Else
                         Return False
                     End If
 
                 Case CONDITIONAL_EX.NOT_EQUAL
-                    If base.ToLongTimeString <> obj.ToLongTimeString Then
+                    If base.ToString("yyyyMMddHHmmss") <> obj.ToString("yyyyMMddHHmmss") Then
                         Return True
                     Else
                         Return False

@@ -17,7 +17,7 @@ Public Class C_Date
     End Sub
 
     ''' <summary>
-    ''' The default list holds four eras. If the calendar reports a different era count, every era
+    ''' The default list holds five eras. If the calendar reports a different era count, every era
     ''' method below returns its dash placeholder.
     ''' </summary>
     Public Sub New()
@@ -25,6 +25,7 @@ Public Class C_Date
         _GengoList.Add("大正")
         _GengoList.Add("昭和")
         _GengoList.Add("平成")
+        _GengoList.Add("令和")
     End Sub
 
     ''' <summary>
@@ -113,7 +114,10 @@ Public Class C_Date
         Dim jp As New Globalization.JapaneseCalendar()
         If jp.Eras.Length <> _GengoList.Count Then Return 0
 
-        Return jp.GetYear(ConvertString2Date(strDate))
+        Dim inDate As DateTime = ConvertString2Date(strDate)
+        If inDate.Equals(Nothing) Then Return 0
+
+        Return jp.GetYear(inDate)
     End Function
 
     ''' <summary>
@@ -123,7 +127,7 @@ Public Class C_Date
     ''' <returns>日付（変換失敗時はMinValue）</returns>
     Public Shared Function ConvertString2Date(ByVal strDate As String) As DateTime
         Dim ret As DateTime
-        Dim jp As New Globalization.JapaneseCalendar()
+        Dim cal As New Globalization.GregorianCalendar()
 
         ' strDate must not be Nothing. Only 8 or 14 characters are parsed, at fixed positions YYYY
         ' MM DD then HH MM SS. Substrings are converted to Integer implicitly, so a non-digit
@@ -131,9 +135,9 @@ Public Class C_Date
         Select Case strDate.Length
             Case 8
                 ' A date-only string gets the time 00:00:01, not midnight.
-                ret = jp.ToDateTime(strDate.Substring(0, 4), strDate.Substring(4, 2), strDate.Substring(6, 2), 0, 0, 1, 0)
+                ret = cal.ToDateTime(strDate.Substring(0, 4), strDate.Substring(4, 2), strDate.Substring(6, 2), 0, 0, 1, 0)
             Case 14
-                ret = jp.ToDateTime(strDate.Substring(0, 4), strDate.Substring(4, 2), strDate.Substring(6, 2), _
+                ret = cal.ToDateTime(strDate.Substring(0, 4), strDate.Substring(4, 2), strDate.Substring(6, 2), _
                 strDate.Substring(8, 2), strDate.Substring(10, 2), strDate.Substring(12, 2), 0)
             Case Else
                 ret = Nothing
