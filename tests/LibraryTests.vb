@@ -110,6 +110,15 @@ Public Class LibraryTests
     End Sub
 
     <Fact>
+    Public Sub SortObjectAutoKeysDifferAcrossInstances()
+        Dim keys As New List(Of Integer)
+        For i As Integer = 1 To 20
+            keys.Add(New C_SortObjectAuto() With {.Obj = i}.Key)
+        Next
+        Assert.Equal(20, keys.Distinct().Count())
+    End Sub
+
+    <Fact>
     Public Sub ByteLengthCountsShiftJisAndUtf8()
         Assert.Equal(2, C_ByteLength.GetByteLength("あ", C_ByteLength.CHAR_CODE.SJIS))
         Assert.Equal(3, C_ByteLength.GetByteLength("あ", C_ByteLength.CHAR_CODE.UTF8))

@@ -8,6 +8,8 @@ Public Class C_SortObjectAuto
     Private _obj As Object
     Private _compareKey As Integer
     Private _rnd As Random
+    ' Seeds each instance's generator, so instances made in the same tick still draw apart.
+    Private Shared _seeder As New Random()
 
     Private _rndRange As Integer
     Private _rndMin As Integer
@@ -47,7 +49,7 @@ Public Class C_SortObjectAuto
     ''' Int.MaxValueを乱数範囲にする
     ''' </summary>
     Public Sub New()
-        _rnd = New System.Random(Date.Now.Millisecond)
+        _rnd = New System.Random(_seeder.Next())
         _rndRange = 0
         _rndMin = 0
         _rndMax = 0
@@ -57,14 +59,14 @@ Public Class C_SortObjectAuto
     ''' 指定した数を乱数範囲にする
     ''' </summary>
     Public Sub New(ByVal range As Integer)
-        _rnd = New System.Random()
+        _rnd = New System.Random(_seeder.Next())
         _rndMin = 0
         _rndMax = 0
         _rndRange = range
     End Sub
 
     Public Sub New(ByVal min As Integer, ByVal max As Integer)
-        _rnd = New System.Random()
+        _rnd = New System.Random(_seeder.Next())
         _rndMin = min
         _rndMax = max
         ' Only the sign of the range matters for choosing the draw. For example, (5, 10) yields
