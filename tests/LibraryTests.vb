@@ -93,6 +93,19 @@ Public Class LibraryTests
         Assert.Empty(C_StringUtility.JoinByte(New ArrayList()))
         Dim pieces As ArrayList = C_StringUtility.SeparateByCharSize("あいうえおかきくけこ", 4)
         Assert.Equal({"あいうえ", "おかきく", "けこ"}, pieces.Cast(Of String)().ToArray())
+        pieces = C_StringUtility.SeparateByCharSize("あいうえおかきくけこ", 5)
+        Assert.Equal({"あいうえお", "かきくけこ"}, pieces.Cast(Of String)().ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub CutByteByPaternSplitsOnTheSeparator()
+        ' Fewer bytes than the separator's length follow its last match.
+        Dim parts As List(Of Byte()) = C_StringUtility.CutByteByPatern(New Byte() {1, 2, 9, 8, 3}, New Byte() {9, 8})
+        Assert.Equal({New Byte() {1, 2}, New Byte() {3}}, parts.ToArray())
+        ' A worker that fails does not report success.
+        Using d As New D_StringUtility_CutByteByPatern With {.SRCBYTE = New Byte() {1, 2, 3}}
+            Assert.NotEqual(DialogResult.OK, d.ShowDialog())
+        End Using
     End Sub
 
     <Fact>

@@ -64,6 +64,8 @@ Public Class C_StringUtility
                         End If
                     End If
                 Next
+                ' Every byte is zero (or there is none), so nothing is left.
+                Return New Byte() {}
             Else
                 For ind1 As Integer = 0 To inByte.Length - 1
                     '前方からnullを捜す
@@ -83,8 +85,8 @@ Public Class C_StringUtility
                 Next
 
             End If
-            ' Reached when no cut applies: an all-zero array in HIGH mode, an array with no zero
-            ' in LOW mode, or an empty array. The input is returned as is.
+            ' Reached in LOW mode when no cut applies: an array with no zero, or an empty array.
+            ' The input is returned as is.
             Return inByte
         Catch exp As Exception
             Throw exp
@@ -109,14 +111,14 @@ Public Class C_StringUtility
                 ParNum = 1
             Else
                 ' CInt rounds the quotient, so ParNum can exceed the pieces needed but never falls
-                ' short, and the Exit For below stops after the shorter last piece. For example,
+                ' short, and the Exit For below stops after the last piece. For example,
                 ' length 10 and size 4 give CInt(2.5)=2 and ParNum 3, with pieces of 4, 4 and 2. A
                 ' size of 0 makes the quotient infinite and CInt throws.
                 ParNum = CInt(InStr.Length / size) + 1
             End If
             If ParNum > 1 Then
                 For ind As Integer = 0 To ParNum - 1
-                    If (ind * size + size) > InStr.Length Then
+                    If (ind * size + size) >= InStr.Length Then
                         RetList.Add(InStr.Substring(ind * size, InStr.Length - ind * size))
                         Exit For
                     Else

@@ -138,10 +138,10 @@ Public Class D_StringUtility_CutByteByPatern
                     End If
                 Else
                     backgroundWorkerObj.ReportProgress(100)
-                    ' The tail takes the current piece plus the last pattern-length bytes, which
-                    ' are not checked for the separator. For example, {1,2,9,3,4,5} split on {9}
-                    ' gives {1,2} and {3,4,5}.
-                    Dim endInd As Integer = currentStart + _cutPatern.Length - 1
+                    ' The tail takes the current piece plus the bytes left from here, at most the
+                    ' pattern length, which are not checked for the separator. For example,
+                    ' {1,2,9,3,4,5} split on {9} gives {1,2} and {3,4,5}.
+                    Dim endInd As Integer = CInt(currentStart + SRCBYTE.Length - ind - 1)
                     Dim endByte(endInd - 1) As Byte
                     For ind2 As Integer = 0 To endByte.Count - 1
                         endByte(ind2) = SRCBYTE(SRCBYTE.Length - endInd + ind2)
@@ -165,7 +165,13 @@ Public Class D_StringUtility_CutByteByPatern
     End Sub
 
     Private Sub bgwThread_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bgwThread.RunWorkerCompleted
-        DialogResult = Windows.Forms.DialogResult.OK
+        If e.Error IsNot Nothing Then
+            DialogResult = Windows.Forms.DialogResult.Abort
+        ElseIf e.Cancelled Then
+            DialogResult = Windows.Forms.DialogResult.Cancel
+        Else
+            DialogResult = Windows.Forms.DialogResult.OK
+        End If
         Me.Close()
     End Sub
 End Class
