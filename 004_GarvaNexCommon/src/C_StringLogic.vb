@@ -18,7 +18,7 @@ Public Class C_StringLogic
 
         Try
 
-            Dim IsMatch As Boolean = True
+            Dim IsMatch As Boolean = False
 
             For Each s As String In orStrings
                 If keyword <> s Then
@@ -53,7 +53,7 @@ Public Class C_StringLogic
             End If
 
             Dim Idx As Integer = 0
-            Dim IsMatch As Boolean = True
+            Dim IsMatch As Boolean = False
 
             For Idx = 0 To orStrings.Length - 1
                 If keywords(Idx) <> orStrings(Idx) Then
