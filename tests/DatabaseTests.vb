@@ -67,4 +67,20 @@ Public Class DatabaseTests
         f.Dispose()
     End Sub
 
+    <Fact>
+    Public Sub NewIdSortsTheIdsAndGivesEmptyOnError()
+        Dim db As String = NewDb()
+        Dim con As String = "Data Source=" & db
+        Dim lite As New TcDbClassLite(con)
+        Dim full As New TcDbClass(con, TcDbClass.FILETYPE.SDF)
+        ' A table without a key hands its ids back in insert order, here 1 before 0.
+        lite.UpdateData("CREATE TABLE T_SEQ (id INT)")
+        lite.UpdateData("INSERT INTO T_SEQ VALUES (1)")
+        lite.UpdateData("INSERT INTO T_SEQ VALUES (0)")
+        Assert.Equal("2", lite.GetNewId("T_SEQ", "id"))
+        Assert.Equal("2", full.GetNewId("T_SEQ", "id", TcDbClass.FILETYPE.SDF))
+        Assert.Equal("", lite.GetNewId("NO_SUCH_TABLE", "id"))
+        Assert.Equal("", full.GetNewId("NO_SUCH_TABLE", "id", TcDbClass.FILETYPE.SDF))
+    End Sub
+
 End Class

@@ -630,12 +630,12 @@ Public Class TcDbClass
                       Optional ByVal type As FILETYPE = FILETYPE.MDF) _
                       As String
         ' Scans every value of fieldName in tableName and returns the lowest free non-negative
-        ' integer as text, or an empty string at the Integer.MaxValue limit. Both names go into
-        ' the SQL text as given. The connection for type is closed on every exit.
+        ' integer as text, or an empty string at the Integer.MaxValue limit or on an error. Both
+        ' names go into the SQL text as given. The connection for type is closed on every exit.
         Dim ds As New DataSet
         Dim rtnStr As String
         Dim intNext As Integer = 0
-        Dim sql As String = "SELECT " & fieldName & " FROM " & tableName
+        Dim sql As String = "SELECT " & fieldName & " FROM " & tableName & " ORDER BY " & fieldName
         Try
             Select Case type
                 Case FILETYPE.MDF
@@ -664,9 +664,8 @@ Public Class TcDbClass
             End Select
             If (Not ds Is Nothing) AndAlso (ds.Tables(0).Rows.Count > 0) Then
                 For Each drw As DataRow In ds.Tables(0).Rows
-                    ' Rows arrive in whatever order the source returns them, as the query has no
-                    ' ORDER BY, so the gap search is only right when the values come back
-                    ' ascending. Each value at or below the running count raises it by one. For
+                    ' Rows arrive ascending by the ORDER BY, so the first value above the running
+                    ' count marks a gap. Each value at or below the count raises it by one. For
                     ' 0,1,2,4 the count goes 1,2,3 and then stops at 4, returning "3". A table
                     ' starting at 1 returns "0", and 0,0 gives "2". A null value makes CType
                     ' throw.
@@ -720,9 +719,8 @@ Public Class TcDbClass
                     End If
             End Select
         End Try
-        ' Reached only after an exception. It returns the count built so far, so a failure before
-        ' the first row yields "0", not an empty string.
-        Return intNext.ToString
+        ' Reached only after an exception, which is reported as an empty string.
+        Return ""
     End Function
 
     ''' <summary>

@@ -217,7 +217,7 @@ Public Class TcDbClassLite
         Dim count As Integer = 0
         Dim sql As String =
             "SELECT " & fieldName & " FROM " &
-            tableName
+            tableName & " ORDER BY " & fieldName
         Try
             Dim cmd As SqlCeCommand = New SqlCeCommand(sql, _connectionCe)
             _connectionCe.Open()
@@ -228,7 +228,8 @@ Public Class TcDbClassLite
 
             If Not ds Is Nothing AndAlso ds.Tables(0).Rows.Count > 0 Then
                 For Each dr As DataRow In ds.Tables(0).Rows
-                    ' A duplicate or smaller value still advances the count. For 0,0 the result is
+                    ' The values come ascending, so the first one above the count marks a gap. A
+                    ' duplicate or smaller value still advances the count. For 0,0 the result is
                     ' "2". A null field makes CInt throw, which lands in the Catch below.
                     If count >= CInt(dr(0)) Then
                         count += 1
@@ -261,9 +262,8 @@ Public Class TcDbClassLite
                 _connectionCe.Close()
             End If
         End Try
-        ' Reached only after an exception. It returns the count gathered before the failure, not
-        ' "".
-        Return count.ToString
+        ' Reached only after an exception, which is reported as "".
+        Return ""
     End Function
 
     Public Function UpdateData(ByVal query As String) As Integer
