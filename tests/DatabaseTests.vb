@@ -83,4 +83,13 @@ Public Class DatabaseTests
         Assert.Equal("", full.GetNewId("NO_SUCH_TABLE", "id", TcDbClass.FILETYPE.SDF))
     End Sub
 
+    <Fact>
+    Public Sub NotNullAlterStatesNotNullOnce()
+        Dim tbl As New C_TableManager
+        tbl.Name = "T_ITEM"
+        tbl.NewAndAddField("name", C_NewField.TYPE.NVCHR, 100, 0, False, True, True)
+        Dim sql As String = CStr(tbl.BuildAlterSQL(C_TableManager.ALTER_COMAND.ADD_NOTNULL, TcDbClass.FILETYPE.SDF)(0))
+        Assert.Equal("ALTER TABLE T_ITEM ALTER COLUMN name NVARCHAR(100) NOT NULL", sql.Trim())
+    End Sub
+
 End Class

@@ -142,8 +142,9 @@ Public Class C_TableManager
                         sql.AppendLine(" ADD CHECK(" & fld.Name & ")")
                     Case ALTER_COMAND.ADD_NOTNULL
                         ' The full type is restated because ALTER COLUMN replaces the column
-                        ' definition.
-                        sql.AppendLine(" ALTER COLUMN " & fld.Name & " " & C_NewField.GetQueryTypeString(fld, dbtype) & " NOT NULL")
+                        ' definition. It is built from a copy without the UNIQUE and NOT NULL flags,
+                        ' as ALTER COLUMN takes no constraint and NOT NULL is added once here.
+                        sql.AppendLine(" ALTER COLUMN " & fld.Name & " " & C_NewField.GetQueryTypeString(New C_NewField(fld.Name, fld.StructType, fld.Length, fld.DotLength), dbtype) & " NOT NULL")
                 End Select
                 ret.Add(sql.ToString)
             Next
