@@ -84,6 +84,46 @@ Public Class DatabaseTests
     End Sub
 
     <Fact>
+    Public Sub TransactionsEndCleanlyAfterFailures()
+        Dim db As String = NewDb()
+        Dim con As String = "Data Source=" & db
+        Dim sdf As TcDbClass.FILETYPE = TcDbClass.FILETYPE.SDF
+        Dim full As New TcDbClass(con, sdf)
+        Dim lite As New TcDbClassLite(con)
+        lite.UpdateData("CREATE TABLE T_NOKEY (id INT)")
+        ' Without a table name the begun transaction is handed back, used and committed.
+        Dim trn As System.Data.SqlServerCe.SqlCeTransaction = full.DoBeginTransaction(sdf)
+        Assert.Equal(1, full.UpdateData("INSERT INTO T_ITEM (id) VALUES (1)", trn))
+        Assert.True(full.DoEndTransaction(trn))
+        trn = lite.DoBeginTransaction()
+        Assert.Equal(1, lite.UpdateData("INSERT INTO T_ITEM (id) VALUES (2)", trn))
+        Assert.True(lite.DoEndTransaction(trn))
+        Assert.Equal(2, lite.SelectData("SELECT * FROM T_ITEM").Tables(0).Rows.Count)
+        ' A table without a primary key fails the begin, and the connection is left closed.
+        Assert.Null(full.DoBeginTransaction(sdf, "T_NOKEY"))
+        Assert.True(full.Open(sdf) And full.Close(sdf))
+        Assert.False(full.DoBeginTransactionAuto(sdf, "T_NOKEY"))
+        Assert.True(full.Open(sdf) And full.Close(sdf))
+        Assert.Null(lite.DoBeginTransaction("T_NOKEY"))
+        Assert.True(lite.Open() And lite.Close())
+        Assert.False(lite.DoBeginTransactionAuto("T_NOKEY"))
+        Assert.True(lite.Open() And lite.Close())
+        ' A failed update has rolled back already; ending with a rollback then reports False.
+        trn = full.DoBeginTransaction(sdf, "T_ITEM")
+        Assert.Equal(-1, full.UpdateData("UPDATE NO_SUCH_TABLE SET x = 1", trn))
+        Assert.False(full.DoEndTransaction(trn, False))
+        Assert.True(full.DoBeginTransactionAuto(sdf, "T_ITEM"))
+        Assert.Equal(-1, full.UpdateDataAuto("UPDATE NO_SUCH_TABLE SET x = 1", sdf))
+        Assert.False(full.DoEndTransactionAuto(False, sdf))
+        trn = lite.DoBeginTransaction("T_ITEM")
+        Assert.Equal(-1, lite.UpdateData("UPDATE NO_SUCH_TABLE SET x = 1", trn))
+        Assert.False(lite.DoEndTransaction(trn, False))
+        Assert.True(lite.DoBeginTransactionAuto("T_ITEM"))
+        Assert.Equal(-1, lite.UpdateDataAuto("UPDATE NO_SUCH_TABLE SET x = 1"))
+        Assert.False(lite.DoEndTransactionAuto(False))
+    End Sub
+
+    <Fact>
     Public Sub NotNullAlterStatesNotNullOnce()
         Dim tbl As New C_TableManager
         tbl.Name = "T_ITEM"

@@ -828,15 +828,16 @@ Public Class TcDbClass
         ' Opens the connection if needed, begins a transaction and, for MDF and SDF, rebuilds the
         ' adapter for tblName and binds the transaction to its insert, update and delete commands.
         ' The returned object is meant for the SqlTransaction and SqlCeTransaction overloads of
-        ' UpdateData and DoEndTransaction. Nothing means failure or no table.
+        ' UpdateData and DoEndTransaction. With no table and no adapter commands the transaction is
+        ' still returned, for UpdateData. Nothing means failure.
         Try
             Select Case type
                 Case FILETYPE.MDF
                     If _connection.State <> ConnectionState.Open Then
                         _connection.Open()
                     End If
-                    ' The transaction is begun before the adapter checks, so the early Nothing
-                    ' returns below leave it pending on an open connection.
+                    ' The transaction is begun before the adapter checks, so the early returns
+                    ' below hand it back unbound.
                     _Trnsaction = _connection.BeginTransaction
 
                     If Not _dataAdapter Is Nothing Then
@@ -858,7 +859,7 @@ Public Class TcDbClass
                             _dataAdapter.UpdateCommand = _comandBuilder.GetUpdateCommand()
                         Else
                             If _dataAdapter.InsertCommand Is Nothing Then
-                                Return Nothing
+                                Return _Trnsaction
                             End If
                         End If
                     Else
@@ -871,7 +872,7 @@ Public Class TcDbClass
                             _dataAdapter.DeleteCommand = _comandBuilder.GetDeleteCommand()
                             _dataAdapter.UpdateCommand = _comandBuilder.GetUpdateCommand()
                         Else
-                            Return Nothing
+                            Return _Trnsaction
                         End If
                     End If
                     ' SqlClient refuses to run a command on a connection with a pending local
@@ -904,7 +905,7 @@ Public Class TcDbClass
                             _dataAdapterCe.UpdateCommand = _comandBuilderCe.GetUpdateCommand()
                         Else
                             If _dataAdapterCe.InsertCommand Is Nothing Then
-                                Return Nothing
+                                Return _TrnsactionCe
                             End If
                         End If
                     Else
@@ -917,7 +918,7 @@ Public Class TcDbClass
                             _dataAdapterCe.DeleteCommand = _comandBuilderCe.GetDeleteCommand()
                             _dataAdapterCe.UpdateCommand = _comandBuilderCe.GetUpdateCommand()
                         Else
-                            Return Nothing
+                            Return _TrnsactionCe
                        End If
                     End If
 
@@ -944,6 +945,17 @@ Public Class TcDbClass
             End Select
         Catch ex As Exception
             ' Any failure, an Open error included, returns Nothing and the exception is dropped.
+            ' The connection is closed, which ends a transaction begun here.
+            Select Case type
+                Case FILETYPE.MDF
+                    If Not _connection Is Nothing Then _connection.Close()
+                Case FILETYPE.SDF
+                    If Not _connectionCe Is Nothing Then _connectionCe.Close()
+                Case FILETYPE.OLEDB_XLS
+                    If Not _connectionXls Is Nothing Then _connectionXls.Close()
+                Case FILETYPE.OLEDB_CSV
+                    If Not _connectionCsv Is Nothing Then _connectionCsv.Close()
+            End Select
             Return Nothing
         End Try
         Return Nothing
@@ -959,7 +971,8 @@ Public Class TcDbClass
         ' Works like DoBeginTransaction but keeps the transaction only in the field, for
         ' UpdateDataAuto and DoEndTransactionAuto. True is also returned when no table is given
         ' and no adapter is bound, since the transaction is still begun and usable by
-        ' UpdateDataAuto. False comes only from an exception.
+        ' UpdateDataAuto. False comes only from an exception, after which the connection is
+        ' closed, ending a transaction begun here.
         Try
             Select Case type
                 Case FILETYPE.MDF
@@ -1066,6 +1079,16 @@ Public Class TcDbClass
             End Select
             Return True
         Catch ex As Exception
+            Select Case type
+                Case FILETYPE.MDF
+                    If Not _connection Is Nothing Then _connection.Close()
+                Case FILETYPE.SDF
+                    If Not _connectionCe Is Nothing Then _connectionCe.Close()
+                Case FILETYPE.OLEDB_XLS
+                    If Not _connectionXls Is Nothing Then _connectionXls.Close()
+                Case FILETYPE.OLEDB_CSV
+                    If Not _connectionCsv Is Nothing Then _connectionCsv.Close()
+            End Select
             Return False
         End Try
   End Function
@@ -1221,7 +1244,8 @@ Public Class TcDbClass
   Public Function DoEndTransaction(ByVal trn As SqlTransaction, Optional ByVal mode As Boolean = True) As Boolean
         ' Commits when mode is True, otherwise rolls back, and always closes _connection, so the
         ' next transaction needs a new DoBeginTransaction. A Nothing trn ends in False. If Commit
-        ' fails a rollback is tried, and an error from that rollback escapes after the close.
+        ' or Rollback fails, as on a transaction that a failed UpdateData has already rolled back,
+        ' a rollback is tried, its error is dropped, and False is returned.
         Try
             If mode Then
                 trn.Commit()
@@ -1230,9 +1254,12 @@ Public Class TcDbClass
             End If
             Return True
         Catch ex As Exception
-            If Not trn Is Nothing Then
-                trn.Rollback()
-            End If
+            Try
+                If Not trn Is Nothing Then
+                    trn.Rollback()
+                End If
+            Catch ex2 As Exception
+            End Try
             Return False
         Finally
             If Not _connection Is Nothing Then
@@ -1254,9 +1281,12 @@ Public Class TcDbClass
             End If
             Return True
         Catch ex As Exception
-            If trn IsNot Nothing Then
-                trn.Rollback()
-            End If
+            Try
+                If trn IsNot Nothing Then
+                    trn.Rollback()
+                End If
+            Catch ex2 As Exception
+            End Try
             Return False
         Finally
             If _connectionCe IsNot Nothing Then
@@ -1274,8 +1304,9 @@ Public Class TcDbClass
           Optional ByVal type As FILETYPE = FILETYPE.MDF) _
          As Boolean
         ' Works on the stored transaction for type. A type whose transaction was never begun
-        ' throws inside Try and returns False. The connection for type is closed on every path if
-        ' it is open.
+        ' throws inside Try and returns False, as does one that a failed UpdateDataAuto has already
+        ' rolled back; the rollback tried then drops its error. The connection for type is closed
+        ' on every path if it is open.
         Try
             Select Case type
                 Case FILETYPE.MDF
@@ -1305,24 +1336,27 @@ Public Class TcDbClass
             End Select
             Return True
         Catch ex As Exception
-            Select Case type
-                Case FILETYPE.MDF
-                    If Not _Trnsaction Is Nothing Then
-                        _Trnsaction.Rollback()
-                    End If
-                Case FILETYPE.SDF
-                    If Not _TrnsactionCe Is Nothing Then
-                        _TrnsactionCe.Rollback()
-                    End If
-                Case FILETYPE.OLEDB_XLS
-                    If Not _TransactionXls Is Nothing Then
-                        _TransactionXls.Rollback()
-                    End If
-                Case FILETYPE.OLEDB_CSV
-                    If Not _TransactionCsv Is Nothing Then
-                        _TransactionCsv.Rollback()
-                    End If
-            End Select
+            Try
+                Select Case type
+                    Case FILETYPE.MDF
+                        If Not _Trnsaction Is Nothing Then
+                            _Trnsaction.Rollback()
+                        End If
+                    Case FILETYPE.SDF
+                        If Not _TrnsactionCe Is Nothing Then
+                            _TrnsactionCe.Rollback()
+                        End If
+                    Case FILETYPE.OLEDB_XLS
+                        If Not _TransactionXls Is Nothing Then
+                            _TransactionXls.Rollback()
+                        End If
+                    Case FILETYPE.OLEDB_CSV
+                        If Not _TransactionCsv Is Nothing Then
+                            _TransactionCsv.Rollback()
+                        End If
+                End Select
+            Catch ex2 As Exception
+            End Try
             Return False
         Finally
             Select Case type

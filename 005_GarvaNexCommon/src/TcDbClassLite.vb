@@ -297,9 +297,9 @@ Public Class TcDbClassLite
 
 #Region "External Transaction"
     ''' <summary>
-    ''' Returns the open transaction, or Nothing on any error. With no table name and no
-    ''' InsertCommand on the adapter, it also returns Nothing. In that case the transaction has
-    ''' already begun and the connection stays open.
+    ''' Returns the open transaction, or Nothing on any error, after which the connection is closed
+    ''' and a transaction begun here ends with it. With no table name and no InsertCommand on the
+    ''' adapter, the transaction is returned unbound, for UpdateData.
     ''' </summary>
     Public Function DoBeginTransaction(Optional ByVal tblName As String = "") As Object
         Try
@@ -323,18 +323,17 @@ Public Class TcDbClassLite
                     _dataAdapterCe.DeleteCommand = _comandBuilderCe.GetDeleteCommand()
                     _dataAdapterCe.UpdateCommand = _comandBuilderCe.GetUpdateCommand()
                 Else
-                    If _dataAdapterCe.InsertCommand Is Nothing Then Return Nothing
+                    If _dataAdapterCe.InsertCommand Is Nothing Then Return _TrnsactionCe
                 End If
             Else
                 If tblName <> "" Then
-                    _dataAdapterCe.Dispose()
                     _dataAdapterCe = New SqlCeDataAdapter("SELECT * FROM " & tblName, _connectionCe)
                     _comandBuilderCe = New SqlCeCommandBuilder(_dataAdapterCe)
                     _dataAdapterCe.InsertCommand = _comandBuilderCe.GetInsertCommand()
                     _dataAdapterCe.DeleteCommand = _comandBuilderCe.GetDeleteCommand()
                     _dataAdapterCe.UpdateCommand = _comandBuilderCe.GetUpdateCommand()
                 Else
-                    Return Nothing
+                    Return _TrnsactionCe
                 End If
             End If
 
@@ -347,6 +346,7 @@ Public Class TcDbClassLite
             Return _TrnsactionCe
 
         Catch ex As Exception
+            If Not _connectionCe Is Nothing Then _connectionCe.Close()
             Return Nothing
         End Try
     End Function
@@ -358,7 +358,7 @@ Public Class TcDbClassLite
     ''' <summary>
     ''' Same setup as DoBeginTransaction, but the transaction is kept in the field for
     ''' UpdateDataAuto and DoEndTransactionAuto. It returns True even when no commands were bound,
-    ''' and False on any error.
+    ''' and False on any error, after which the connection is closed as in DoBeginTransaction.
     ''' </summary>
     Public Function DoBeginTransactionAuto(Optional ByVal tblName As String = "") As Boolean
         Try
@@ -386,7 +386,6 @@ Public Class TcDbClassLite
                 End If
             Else
                 If tblName <> "" Then
-                    _dataAdapterCe.Dispose()
                     _dataAdapterCe = New SqlCeDataAdapter("SELECT * FROM " & tblName, _connectionCe)
                     _comandBuilderCe = New SqlCeCommandBuilder(_dataAdapterCe)
                     _dataAdapterCe.InsertCommand = _comandBuilderCe.GetInsertCommand()
@@ -403,6 +402,7 @@ Public Class TcDbClassLite
 
             Return True
         Catch ex As Exception
+            If Not _connectionCe Is Nothing Then _connectionCe.Close()
             Return False
         End Try
     End Function
@@ -464,8 +464,9 @@ Public Class TcDbClassLite
 
 #Region "External Transaction End"
     ''' <summary>
-    ''' mode True commits and False rolls back. The connection is closed in every case. An exception
-    ''' thrown by the rollback in the Catch is not handled here.
+    ''' mode True commits and False rolls back. The connection is closed in every case. If Commit or
+    ''' Rollback fails, as on a transaction that a failed UpdateData has already rolled back, a
+    ''' rollback is tried, its error is dropped, and False is returned.
     ''' </summary>
     Public Function DoEndTransaction(ByVal trn As SqlCeTransaction, Optional ByVal mode As Boolean = True) As Boolean
         Try
@@ -476,7 +477,10 @@ Public Class TcDbClassLite
             End If
             Return True
         Catch ex As Exception
-            If Not trn Is Nothing Then trn.Rollback()
+            Try
+                If Not trn Is Nothing Then trn.Rollback()
+            Catch exRoll As Exception
+            End Try
             Return False
         Finally
             If Not _connectionCe Is Nothing Then
@@ -501,7 +505,10 @@ Public Class TcDbClassLite
             End If
             Return True
         Catch ex As Exception
-            If Not _TrnsactionCe Is Nothing Then _TrnsactionCe.Rollback()
+            Try
+                If Not _TrnsactionCe Is Nothing Then _TrnsactionCe.Rollback()
+            Catch exRoll As Exception
+            End Try
             Return False
         Finally
             If _connectionCe.State = ConnectionState.Open Then
