@@ -630,12 +630,12 @@ Public Class TcDbClass
                       Optional ByVal type As FILETYPE = FILETYPE.MDF) _
                       As String
         ' Scans every value of fieldName in tableName and returns the lowest free non-negative
-        ' integer as text, or an empty string at the Integer.MaxValue limit. Both names go into
-        ' the SQL text as given. The connection for type is closed on every exit.
+        ' integer as text, or an empty string at the Integer.MaxValue limit or on an error. Both
+        ' names go into the SQL text as given. The connection for type is closed on every exit.
         Dim ds As New DataSet
         Dim rtnStr As String
         Dim intNext As Integer = 0
-        Dim sql As String = "SELECT " & fieldName & " FROM " & tableName
+        Dim sql As String = "SELECT " & fieldName & " FROM " & tableName & " ORDER BY " & fieldName
         Try
             Select Case type
                 Case FILETYPE.MDF
@@ -664,9 +664,8 @@ Public Class TcDbClass
             End Select
             If (Not ds Is Nothing) AndAlso (ds.Tables(0).Rows.Count > 0) Then
                 For Each drw As DataRow In ds.Tables(0).Rows
-                    ' Rows arrive in whatever order the source returns them, as the query has no
-                    ' ORDER BY, so the gap search is only right when the values come back
-                    ' ascending. Each value at or below the running count raises it by one. For
+                    ' Rows arrive ascending by the ORDER BY, so the first value above the running
+                    ' count marks a gap. Each value at or below the count raises it by one. For
                     ' 0,1,2,4 the count goes 1,2,3 and then stops at 4, returning "3". A table
                     ' starting at 1 returns "0", and 0,0 gives "2". A null value makes CType
                     ' throw.
@@ -720,9 +719,8 @@ Public Class TcDbClass
                     End If
             End Select
         End Try
-        ' Reached only after an exception. It returns the count built so far, so a failure before
-        ' the first row yields "0", not an empty string.
-        Return intNext.ToString
+        ' Reached only after an exception, which is reported as an empty string.
+        Return ""
     End Function
 
     ''' <summary>
@@ -830,15 +828,16 @@ Public Class TcDbClass
         ' Opens the connection if needed, begins a transaction and, for MDF and SDF, rebuilds the
         ' adapter for tblName and binds the transaction to its insert, update and delete commands.
         ' The returned object is meant for the SqlTransaction and SqlCeTransaction overloads of
-        ' UpdateData and DoEndTransaction. Nothing means failure or no table.
+        ' UpdateData and DoEndTransaction. With no table and no adapter commands the transaction is
+        ' still returned, for UpdateData. Nothing means failure.
         Try
             Select Case type
                 Case FILETYPE.MDF
                     If _connection.State <> ConnectionState.Open Then
                         _connection.Open()
                     End If
-                    ' The transaction is begun before the adapter checks, so the early Nothing
-                    ' returns below leave it pending on an open connection.
+                    ' The transaction is begun before the adapter checks, so the early returns
+                    ' below hand it back unbound.
                     _Trnsaction = _connection.BeginTransaction
 
                     If Not _dataAdapter Is Nothing Then
@@ -860,7 +859,7 @@ Public Class TcDbClass
                             _dataAdapter.UpdateCommand = _comandBuilder.GetUpdateCommand()
                         Else
                             If _dataAdapter.InsertCommand Is Nothing Then
-                                Return Nothing
+                                Return _Trnsaction
                             End If
                         End If
                     Else
@@ -873,7 +872,7 @@ Public Class TcDbClass
                             _dataAdapter.DeleteCommand = _comandBuilder.GetDeleteCommand()
                             _dataAdapter.UpdateCommand = _comandBuilder.GetUpdateCommand()
                         Else
-                            Return Nothing
+                            Return _Trnsaction
                         End If
                     End If
                     ' SqlClient refuses to run a command on a connection with a pending local
@@ -906,7 +905,7 @@ Public Class TcDbClass
                             _dataAdapterCe.UpdateCommand = _comandBuilderCe.GetUpdateCommand()
                         Else
                             If _dataAdapterCe.InsertCommand Is Nothing Then
-                                Return Nothing
+                                Return _TrnsactionCe
                             End If
                         End If
                     Else
@@ -919,7 +918,7 @@ Public Class TcDbClass
                             _dataAdapterCe.DeleteCommand = _comandBuilderCe.GetDeleteCommand()
                             _dataAdapterCe.UpdateCommand = _comandBuilderCe.GetUpdateCommand()
                         Else
-                            Return Nothing
+                            Return _TrnsactionCe
                        End If
                     End If
 
@@ -946,6 +945,17 @@ Public Class TcDbClass
             End Select
         Catch ex As Exception
             ' Any failure, an Open error included, returns Nothing and the exception is dropped.
+            ' The connection is closed, which ends a transaction begun here.
+            Select Case type
+                Case FILETYPE.MDF
+                    If Not _connection Is Nothing Then _connection.Close()
+                Case FILETYPE.SDF
+                    If Not _connectionCe Is Nothing Then _connectionCe.Close()
+                Case FILETYPE.OLEDB_XLS
+                    If Not _connectionXls Is Nothing Then _connectionXls.Close()
+                Case FILETYPE.OLEDB_CSV
+                    If Not _connectionCsv Is Nothing Then _connectionCsv.Close()
+            End Select
             Return Nothing
         End Try
         Return Nothing
@@ -961,7 +971,8 @@ Public Class TcDbClass
         ' Works like DoBeginTransaction but keeps the transaction only in the field, for
         ' UpdateDataAuto and DoEndTransactionAuto. True is also returned when no table is given
         ' and no adapter is bound, since the transaction is still begun and usable by
-        ' UpdateDataAuto. False comes only from an exception.
+        ' UpdateDataAuto. False comes only from an exception, after which the connection is
+        ' closed, ending a transaction begun here.
         Try
             Select Case type
                 Case FILETYPE.MDF
@@ -1068,6 +1079,16 @@ Public Class TcDbClass
             End Select
             Return True
         Catch ex As Exception
+            Select Case type
+                Case FILETYPE.MDF
+                    If Not _connection Is Nothing Then _connection.Close()
+                Case FILETYPE.SDF
+                    If Not _connectionCe Is Nothing Then _connectionCe.Close()
+                Case FILETYPE.OLEDB_XLS
+                    If Not _connectionXls Is Nothing Then _connectionXls.Close()
+                Case FILETYPE.OLEDB_CSV
+                    If Not _connectionCsv Is Nothing Then _connectionCsv.Close()
+            End Select
             Return False
         End Try
   End Function
@@ -1223,7 +1244,8 @@ Public Class TcDbClass
   Public Function DoEndTransaction(ByVal trn As SqlTransaction, Optional ByVal mode As Boolean = True) As Boolean
         ' Commits when mode is True, otherwise rolls back, and always closes _connection, so the
         ' next transaction needs a new DoBeginTransaction. A Nothing trn ends in False. If Commit
-        ' fails a rollback is tried, and an error from that rollback escapes after the close.
+        ' or Rollback fails, as on a transaction that a failed UpdateData has already rolled back,
+        ' a rollback is tried, its error is dropped, and False is returned.
         Try
             If mode Then
                 trn.Commit()
@@ -1232,9 +1254,12 @@ Public Class TcDbClass
             End If
             Return True
         Catch ex As Exception
-            If Not trn Is Nothing Then
-                trn.Rollback()
-            End If
+            Try
+                If Not trn Is Nothing Then
+                    trn.Rollback()
+                End If
+            Catch ex2 As Exception
+            End Try
             Return False
         Finally
             If Not _connection Is Nothing Then
@@ -1256,9 +1281,12 @@ Public Class TcDbClass
             End If
             Return True
         Catch ex As Exception
-            If trn IsNot Nothing Then
-                trn.Rollback()
-            End If
+            Try
+                If trn IsNot Nothing Then
+                    trn.Rollback()
+                End If
+            Catch ex2 As Exception
+            End Try
             Return False
         Finally
             If _connectionCe IsNot Nothing Then
@@ -1276,8 +1304,9 @@ Public Class TcDbClass
           Optional ByVal type As FILETYPE = FILETYPE.MDF) _
          As Boolean
         ' Works on the stored transaction for type. A type whose transaction was never begun
-        ' throws inside Try and returns False. The connection for type is closed on every path if
-        ' it is open.
+        ' throws inside Try and returns False, as does one that a failed UpdateDataAuto has already
+        ' rolled back; the rollback tried then drops its error. The connection for type is closed
+        ' on every path if it is open.
         Try
             Select Case type
                 Case FILETYPE.MDF
@@ -1307,24 +1336,27 @@ Public Class TcDbClass
             End Select
             Return True
         Catch ex As Exception
-            Select Case type
-                Case FILETYPE.MDF
-                    If Not _Trnsaction Is Nothing Then
-                        _Trnsaction.Rollback()
-                    End If
-                Case FILETYPE.SDF
-                    If Not _TrnsactionCe Is Nothing Then
-                        _TrnsactionCe.Rollback()
-                    End If
-                Case FILETYPE.OLEDB_XLS
-                    If Not _TransactionXls Is Nothing Then
-                        _TransactionXls.Rollback()
-                    End If
-                Case FILETYPE.OLEDB_CSV
-                    If Not _TransactionCsv Is Nothing Then
-                        _TransactionCsv.Rollback()
-                    End If
-            End Select
+            Try
+                Select Case type
+                    Case FILETYPE.MDF
+                        If Not _Trnsaction Is Nothing Then
+                            _Trnsaction.Rollback()
+                        End If
+                    Case FILETYPE.SDF
+                        If Not _TrnsactionCe Is Nothing Then
+                            _TrnsactionCe.Rollback()
+                        End If
+                    Case FILETYPE.OLEDB_XLS
+                        If Not _TransactionXls Is Nothing Then
+                            _TransactionXls.Rollback()
+                        End If
+                    Case FILETYPE.OLEDB_CSV
+                        If Not _TransactionCsv Is Nothing Then
+                            _TransactionCsv.Rollback()
+                        End If
+                End Select
+            Catch ex2 As Exception
+            End Try
             Return False
         Finally
             Select Case type
