@@ -32,6 +32,78 @@ Public Class LibraryTests
     End Sub
 
     <Fact>
+    Public Sub UnzipOfDamagedEntryFailsAndLeavesTheFileClosed()
+        Dim d As String = NewTempDir()
+        Dim src As String = Path.Combine(d, "c.bin")
+        File.WriteAllBytes(src, Enumerable.Range(0, 100000).Select(Function(i) CByte(i Mod 7)).ToArray())
+        Dim zipPath As String = Path.Combine(d, "damaged.zip")
+        Assert.True(C_ZipUtil.Zip({src}, zipPath, False, ""))
+        ' A wrong CRC in the entry's header: reading its data fails at the end of the entry.
+        Dim bytes As Byte() = File.ReadAllBytes(zipPath)
+        bytes(14) = CByte(bytes(14) Xor &HFF)
+        File.WriteAllBytes(zipPath, bytes)
+
+        Dim outDir As String = Path.Combine(d, "out")
+        Directory.CreateDirectory(outDir)
+        Assert.False(C_ZipUtil.UnZip(zipPath, outDir))
+        File.Open(Path.Combine(outDir, "c.bin"), FileMode.Open, FileAccess.ReadWrite, FileShare.None).Dispose()
+    End Sub
+
+    ''' <summary>Runs a zip job while a timer hands its progress dialog (of type T) to onTick.</summary>
+    Private Shared Function Watched(Of T As Form)(ByVal job As Func(Of Boolean), ByVal onTick As Action(Of Form)) As Boolean
+        Dim tm As New Timer() With {.Interval = 20}
+        AddHandler tm.Tick, Sub()
+                                Dim f As Form = Application.OpenForms.OfType(Of T)().FirstOrDefault()
+                                If f IsNot Nothing Then onTick(f)
+                            End Sub
+        tm.Start()
+        Try
+            Return job()
+        Finally
+            tm.Dispose()
+        End Try
+    End Function
+
+    ''' <summary>Presses Cancel a moment into the job, and gives the worker time to stop.</summary>
+    Private Shared Sub PressCancel(ByVal f As Form)
+        Threading.Thread.Sleep(200)
+        f.CancelButton.PerformClick()
+        Threading.Thread.Sleep(500)
+    End Sub
+
+    <Fact>
+    Public Sub ZipOfManyFilesMovesTheBarAndTheirUnzipStopsOnCancel()
+        Dim d As String = NewTempDir()
+        Dim files As New List(Of String)
+        For i As Integer = 1 To 1000
+            files.Add(Path.Combine(d, "f" & i & ".txt"))
+            File.WriteAllText(files(i - 1), New String("x"c, 4000))
+        Next
+        Dim zipPath As String = Path.Combine(d, "many.zip")
+        Dim seen As New List(Of Integer)
+        Assert.True(Watched(Of D_ZipProgress)(Function() C_ZipUtil.Zip(files.ToArray(), zipPath, False, ""),
+                                              Sub(f) seen.Add(Ctl(Of ProgressBar)(f, "prgProcess").Value)))
+        Assert.Contains(seen, Function(v) v > 0 AndAlso v < 100)
+
+        Dim outDir As String = Path.Combine(d, "out")
+        Directory.CreateDirectory(outDir)
+        Assert.False(Watched(Of D_UnZipProgress)(Function() C_ZipUtil.UnZip(zipPath, outDir), AddressOf PressCancel))
+    End Sub
+
+    <Fact>
+    Public Sub CancelledZipFailsAndLeavesTheFileClosed()
+        Dim d As String = NewTempDir()
+        Dim big(32 * 1024 * 1024 - 1) As Byte
+        Dim rnd As New Random(1)
+        rnd.NextBytes(big)
+        Dim files As String() = {Path.Combine(d, "big.bin"), Path.Combine(d, "small.txt")}
+        File.WriteAllBytes(files(0), big)
+        File.WriteAllText(files(1), "small")
+        Assert.False(Watched(Of D_ZipProgress)(Function() C_ZipUtil.Zip(files, Path.Combine(d, "big.zip"), False, ""), AddressOf PressCancel))
+        File.Open(files(0), FileMode.Open, FileAccess.ReadWrite, FileShare.None).Dispose()
+    End Sub
+
+    <Fact>
     Public Sub EncDecStringAndBinaryRoundTripInEachMode()
         Dim data As Byte() = System.Text.Encoding.UTF8.GetBytes("バイナリ data 0123456789")
         For Each m As C_EncDec.EDMODE In {C_EncDec.EDMODE.AES, C_EncDec.EDMODE.DES, C_EncDec.EDMODE.TRPLDES, C_EncDec.EDMODE.DPAPI}

@@ -83,6 +83,7 @@ Public Class D_UnZipProgress
     Private Sub bgwThread_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bgwThread.DoWork
         Dim fis As java.io.FileInputStream = Nothing
         Dim zis As java.util.zip.ZipInputStream = Nothing
+        Dim fos As java.io.FileOutputStream = Nothing
 
         Dim searchEnd As Boolean = False
         Try
@@ -110,7 +111,7 @@ Public Class D_UnZipProgress
             While True
 
                 ' A cancelled run returns here with no further progress reported; the Finally
-                ' block still closes both streams.
+                ' block still closes the streams and any open output file.
                 If (bgwThread.CancellationPending = True) Then
                     Return
                 End If
@@ -154,7 +155,7 @@ Public Class D_UnZipProgress
                     End If
                     System.IO.Directory.CreateDirectory(dir)
 
-                    Dim fos As New java.io.FileOutputStream(fileName)
+                    fos = New java.io.FileOutputStream(fileName)
                     ' Keep this size in step with the 8192 used in the progress estimate.
                     Dim buf(8191) As SByte
 
@@ -231,6 +232,9 @@ Public Class D_UnZipProgress
             DialogResult = Windows.Forms.DialogResult.Abort
 
         Finally
+            If (fos IsNot Nothing) Then
+                fos.close()
+            End If
             If (zis IsNot Nothing) Then
                 zis.close()
             End If
@@ -287,8 +291,8 @@ Public Class D_UnZipProgress
     ''' </summary>
     Private Sub bgwThread_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bgwThread.RunWorkerCompleted
         ' Completion closes the dialog through the hidden OK button's handler; a failed unzip keeps
-        ' its Abort.
-        If DialogResult = Windows.Forms.DialogResult.Abort Then
+        ' its Abort, a cancelled one its Cancel.
+        If DialogResult = Windows.Forms.DialogResult.Abort OrElse DialogResult = Windows.Forms.DialogResult.Cancel Then
             Exit Sub
         End If
         OK_Button_Click(sender, e)

@@ -122,6 +122,7 @@ Public Class D_ZipProgress
         ' ZipOutputStream 作成
         Dim fos As java.io.FileOutputStream = Nothing
         Dim zos As java.util.zip.ZipOutputStream = Nothing
+        Dim fis As java.io.FileInputStream = Nothing
 
         ' CRC32 作成 
         Dim crc As CRC32 = Nothing
@@ -192,7 +193,7 @@ Public Class D_ZipProgress
                 '///////////////////////////////////////////////////////////////////////////////
                 zos.putNextEntry(ze)
 
-                Dim fis As New java.io.FileInputStream(file)
+                fis = New java.io.FileInputStream(file)
 
                 Dim buf As SByte()
                 ' SByte because Java bytes are signed; the 8192 size must match the chunk size in
@@ -237,8 +238,8 @@ Public Class D_ZipProgress
 
                     preValue = Math.Min(100, prgValue)
                     bgwThread.ReportProgress(preValue)
-                    _prgCount += 1
                 End If
+                _prgCount += 1
 
 
             Next file 'loop through all selected files
@@ -259,6 +260,9 @@ Public Class D_ZipProgress
             Exit Sub
         Finally
             'オブジェクトがnullかどうか判定
+            If Not fis Is Nothing Then
+                fis.close()
+            End If
             If Not zos Is Nothing Then
                 zos.close()
             End If
@@ -288,7 +292,7 @@ Public Class D_ZipProgress
 
                 Me.lblFileCount.Text = "圧縮 " & _prgCount & " / " & _MaxFiles
             End If
-        Else
+        ElseIf _files.Length > 0 Then
             '2009/07/31
             'ファイル名の表示を追加
             'ファイルが一つでも表示
@@ -298,8 +302,9 @@ Public Class D_ZipProgress
 
     Private Sub bgwThread_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bgwThread.RunWorkerCompleted
 
-        ' Any other result is closed as OK, the same way the hidden OK button does.
-        If Me.DialogResult = Windows.Forms.DialogResult.Abort Then
+        ' A cancelled run keeps its Cancel; any other result is closed as OK, the same way the
+        ' hidden OK button does.
+        If Me.DialogResult = Windows.Forms.DialogResult.Abort OrElse Me.DialogResult = Windows.Forms.DialogResult.Cancel Then
             Exit Sub
         End If
         OK_Button_Click(sender, e)
