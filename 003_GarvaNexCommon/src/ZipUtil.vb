@@ -34,7 +34,7 @@ Public Class C_ZipUtil
             Dim strFiles As String = ""
 
             For Each fs As String In files
-                Dim RPth As String = ""
+                Dim RPth As String = fs
                 If IsRemainPath = True AndAlso Not String.IsNullOrEmpty(cutName) Then
 
 
@@ -51,8 +51,8 @@ Public Class C_ZipUtil
                 If System.IO.File.Exists(fs) Then
                     strFiles &= """" & RPth & """ "
                 ElseIf Directory.Exists(fs) Then
-                    ' A folder is added as its relative path plus a wildcard, and Path.Combine("",
-                    ' "*") gives just "*".
+                    ' A folder is added as its path (relative once cut) plus a wildcard, and
+                    ' Path.Combine("", "*") gives just "*".
                     strFiles &= """" & Path.Combine(RPth, "*") & """ "
                 Else
                     Return False
@@ -206,6 +206,7 @@ Public Class C_ZipUtil
                                     ByVal arcinfo As C_ZipUtil.ArciveInfo, ByRef newPass As String) As ArrayList
 
         Dim dirbuf As New ArrayList
+        Dim LibHandle As IntPtr = IntPtr.Zero
         Try
 
             If System.IO.Path.GetExtension(zFile) <> ".zip" Then
@@ -216,7 +217,7 @@ Public Class C_ZipUtil
             Dim ARCHIVER_PROCEDURE_NAME As String = arcinfo.apiName
 
 
-            Dim LibHandle As IntPtr = LoadLibrary(ACTIVE_ARCHIVER)
+            LibHandle = LoadLibrary(ACTIVE_ARCHIVER)
             If LibHandle = IntPtr.Zero Then Throw New Exception("ライブラリロードエラー")
 
             Dim defOpt As String = ""
@@ -255,7 +256,7 @@ Public Class C_ZipUtil
             Try
 
                 res = dotnetfunc.Invoke(IntPtr.Zero, String.Format("l " & """{0}"" " & defOpt & "", zFile), ret, CUInt(ret.Capacity))
-                If res <> 0 Then
+                If res <> 0 AndAlso arcinfo.password IsNot Nothing Then
                     For cntP As Integer = 0 To arcinfo.password.Length - 1
                         Try
                             If arcinfo.password(cntP) = arcinfo.defPassword Then
@@ -277,8 +278,6 @@ Public Class C_ZipUtil
                 End If
             Catch ex As Exception
                 Throw New Exception("ライブラリ障害")
-            Finally
-                FreeLibrary(LibHandle)
             End Try
 
             ' The final attempt runs only after every stored password has failed, and its result
@@ -323,6 +322,9 @@ Public Class C_ZipUtil
             ' Every failure, including the ones thrown above, reaches the caller wrapped with this
             ' prefix and the inner message.
             Throw New Exception("ライブラリ障害(2)" & vbCrLf & ex.Message)
+        Finally
+            ' The library stays loaded through the password prompt's attempt and is freed here.
+            If LibHandle <> IntPtr.Zero Then FreeLibrary(LibHandle)
         End Try
     End Function
 
