@@ -67,4 +67,17 @@ Public Class DatabaseTests
         f.Dispose()
     End Sub
 
+    <Fact>
+    Public Sub ComboBoxWithNoSelectionGivesTheTypedText()
+        Dim cmb As New ExComboBox()
+        Dim f As New Form()
+        f.Controls.Add(cmb)
+        Dim h As IntPtr = f.Handle
+        Assert.Equal("", cmb.SelectedText)
+        ' Typing goes into the inner combo.
+        cmb.Controls.Find("uconComboBox", True)(0).Text = "typed"
+        Assert.Equal("typed", cmb.Text)
+        f.Dispose()
+    End Sub
+
 End Class

@@ -174,4 +174,24 @@ Public Class LibraryTests
         Assert.False(C_ByteLength.CheckByteLength("あいa", 4))
     End Sub
 
+    <Fact>
+    Public Sub TextBoxGivesTheTypedTextAndKeepsAnUnfinishedNumber()
+        Dim box As New ExTextBox()
+        Dim inner As Control = box.Controls.Find("uconTextBox", True)(0)
+        inner.Text = "typed"
+        Assert.Equal("typed", box.Text)
+
+        box.IsNumOnly = True
+        For Each typed As String In {"1-2", "--", "1.2."}
+            inner.Text = typed
+            Raise(inner, "OnLostFocus", System.EventArgs.Empty)
+            Raise(inner, "OnGotFocus", System.EventArgs.Empty)
+            Assert.Equal(typed, box.TextValue)
+            Assert.Equal(typed, inner.Text)
+        Next
+        inner.Text = "007"
+        Raise(inner, "OnLostFocus", System.EventArgs.Empty)
+        Assert.Equal("7", inner.Text)
+    End Sub
+
 End Class

@@ -48,14 +48,14 @@ Public Class ExComboBox
     Public ReadOnly Property SelectedText() As String
         Get
             ' ListData items give their display text, strings come back as they are, and any other
-            ' item goes through ToString.
+            ' item goes through ToString; no selected item gives "".
             If TypeOf (uconComboBox.SelectedItem) Is ListData Then
                 Return CType(uconComboBox.SelectedItem, ListData).ToString
             Else
                 If TypeOf (uconComboBox.SelectedItem) Is String Then
                     Return uconComboBox.SelectedItem
                 Else
-                    Return uconComboBox.SelectedItem.ToString
+                    Return Convert.ToString(uconComboBox.SelectedItem)
                 End If
             End If
         End Get
@@ -64,7 +64,7 @@ Public Class ExComboBox
     <System.ComponentModel.Description("テキスト入力エリアです")> _
     Public Overrides Property Text() As String
         Get
-            Return MyBase.Text
+            Return uconComboBox.Text
         End Get
         Set(ByVal value As String)
             ' The text is set on both this control and the inner combo so the property and the
@@ -156,7 +156,7 @@ Public Class ExComboBox
                 End If
                 For Each r As DataRow In ds.Tables(0).Rows
                     litem = New ListData
-                    litem.ItemDisplay = r(0)
+                    litem.ItemDisplay = If(IsDBNull(r(0)), "", r(0))
                     litem.ItemValue = r(1)
                     _list.Add(litem)
                 Next

@@ -46,7 +46,7 @@ Public Class ExTextBox
     <System.ComponentModel.Description("テキスト入力エリアです")> _
     Overloads Overrides Property Text() As String
         Get
-            Return MyBase.Text
+            Return Me.uconTextBox.Text
         End Get
         Set(ByVal value As String)
             ' Typing changes only uconTextBox.Text; TextValue catches up on LostFocus.
@@ -154,8 +154,8 @@ Public Class ExTextBox
         'フォーカスを失ったときの処理
         '編集バッファに転記
         Me._TextValue = Me.uconTextBox.Text
-        '数値編集の場合
-        If Me.IsNumOnly = True Then
+        '数値編集の場合(数値にならない入力はそのまま)
+        If Me.IsNumOnly = True AndAlso IsNumeric(Null2Zero(Me.TextValue)) Then
             '数値の表示を整える
             Me.uconTextBox.Text = CStr(CDec(Null2Zero(Me.TextValue)).ToString(Me.TextFormat))
         End If
@@ -166,7 +166,7 @@ Public Class ExTextBox
     ''' zeros are stripped on entry, e.g. "007" becomes "7".
     ''' </summary>
     Private Sub ExTextBox_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles uconTextBox.GotFocus
-        If Me.IsNumOnly = True Then
+        If Me.IsNumOnly = True AndAlso IsNumeric(Null2Zero(Me.uconTextBox.Text)) Then
             '数値からのゼロ埋めを削除します
             Me.uconTextBox.Text = CStr(CDec(Null2Zero(Me.uconTextBox.Text)).ToString)
         End If
