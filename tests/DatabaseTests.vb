@@ -132,4 +132,17 @@ Public Class DatabaseTests
         Assert.Equal("ALTER TABLE T_ITEM ALTER COLUMN name NVARCHAR(100) NOT NULL", sql.Trim())
     End Sub
 
+    <Fact>
+    Public Sub ComboBoxWithNoSelectionGivesTheTypedText()
+        Dim cmb As New ExComboBox()
+        Dim f As New Form()
+        f.Controls.Add(cmb)
+        Dim h As IntPtr = f.Handle
+        Assert.Equal("", cmb.SelectedText)
+        ' Typing goes into the inner combo.
+        cmb.Controls.Find("uconComboBox", True)(0).Text = "typed"
+        Assert.Equal("typed", cmb.Text)
+        f.Dispose()
+    End Sub
+
 End Class
