@@ -144,6 +144,43 @@ Namespace Global.TextEncDec
             Next
         End Sub
 
+#Region " issue 16: a failed save keeps the stored rows "
+
+        <Xunit.Fact>
+        Public Sub ListsKeepTheirRowsWhenASaveFails()
+            Dim arc As New C_ArcList()
+            Dim dt As DataTable = arc.TABLE.Clone()
+            dt.Rows.Add(0, "zip", "UnZip", "/opt/zip.dll")
+            Xunit.Assert.True(arc.UpdateList(dt))
+            dt = arc.TABLE.Clone()   ' two new rows with the same AC_ID: the second insert fails
+            dt.Rows.Add(5, "7z", "SevenZip", "/opt/7z.dll")
+            dt.Rows.Add(5, "rar", "UnRar", "/opt/rar.dll")
+            Xunit.Assert.False(arc.UpdateList(dt))
+            Xunit.Assert.Equal("zip", CStr(Xunit.Assert.Single(New C_ArcList().ROWS)("AC_NAME")))
+            Xunit.Assert.Equal("zip", CStr(Xunit.Assert.Single(arc.ROWS)("AC_NAME")))
+
+            Dim pass As New C_ArcPassList()
+            Xunit.Assert.True(pass.AddFixPassword("kept", "comment"))
+            dt = pass.TABLE.Clone()
+            dt.Rows.Add(5, "new 1", "")
+            dt.Rows.Add(5, "new 2", "")
+            Xunit.Assert.False(pass.UpdateList(dt))
+            Xunit.Assert.Equal("kept", CStr(Xunit.Assert.Single(New C_ArcPassList().TABLE.Rows)(1)))
+            Xunit.Assert.Equal("kept", CStr(Xunit.Assert.Single(pass.TABLE.Rows)(1)))
+            Xunit.Assert.True(pass.AddFixPassword("later"))   ' no row of the failed save is left pending
+            Xunit.Assert.Equal(2, New C_ArcPassList().ROWS.Count)
+
+            Dim fix As New C_FixPassList()
+            Xunit.Assert.True(fix.AddFixPassword("kept"))
+            dt = fix.TABLE.Clone()
+            dt.Rows.Add(5, "new 1", "")
+            dt.Rows.Add(5, "new 2", "")
+            Xunit.Assert.False(fix.UpdateList(dt))
+            Xunit.Assert.Equal("kept", CStr(Xunit.Assert.Single(New C_FixPassList().TABLE.Rows)(1)))
+        End Sub
+
+#End Region
+
         ''' <summary>Copies the template database into a new temporary folder.</summary>
         Private Function NewDbCopy(ByVal fileName As String) As String
             Dim dir As String = System.IO.Path.Combine(System.IO.Path.GetTempPath(), "ted_test_" & System.Guid.NewGuid().ToString("N"))

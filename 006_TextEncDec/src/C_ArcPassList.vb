@@ -55,12 +55,16 @@ Public Class C_AplList
     End Sub
 
     ''' <summary>
-    ''' Rows loaded by Fill stay Unchanged, so Update sends only the added rows as inserts.
+    ''' The rows loaded by Fill are cleared after the DELETE, so Update sends only the copied rows
+    ''' as inserts.
     ''' </summary>
     Public Function CopyAllData(ByVal rows As DataRowCollection) As Boolean
+        Dim trn As SqlServerCe.SqlCeTransaction = _dbc.DoBeginTransaction()
+        Dim bak As DataTable = _ds.Tables(0).Copy()
         Try
             Dim sql As String = "DELETE FROM T_APLLIST"
-            _dbc.UpdateData(sql)
+            If _dbc.UpdateData(sql, trn) < 0 Then Return False
+            _ds.Tables(0).Rows.Clear()
             Dim newrow As DataRow = Nothing
             For Each dr As DataRow In rows
                 newrow = _ds.Tables(0).NewRow()
@@ -70,9 +74,12 @@ Public Class C_AplList
                 _ds.Tables(0).Rows.Add(newrow)
             Next
             _da.Update(_ds)
-            Return True
+            Return _dbc.DoEndTransaction(trn)
         Catch ex As Exception
-            _ds.Tables(0).RejectChanges()
+            ' The DELETE is rolled back with the inserts, and the loaded rows are put back.
+            _dbc.DoEndTransaction(trn, False)
+            _ds.Tables(0).Clear()
+            _ds.Tables(0).Merge(bak)
             Return False
         End Try
     End Function
@@ -127,9 +134,12 @@ Public Class C_ArcList
     End Sub
 
     Public Function CopyAllData(ByVal rows As DataRowCollection) As Boolean
+        Dim trn As SqlServerCe.SqlCeTransaction = _dbc.DoBeginTransaction()
+        Dim bak As DataTable = _ds.Tables(0).Copy()
         Try
             Dim sql As String = "DELETE FROM M_ARCLIST"
-            _dbc.UpdateData(sql)
+            If _dbc.UpdateData(sql, trn) < 0 Then Return False
+            _ds.Tables(0).Rows.Clear()
             Dim newrow As DataRow = Nothing
             For Each dr As DataRow In rows
                 newrow = _ds.Tables(0).NewRow()
@@ -139,18 +149,23 @@ Public Class C_ArcList
                 _ds.Tables(0).Rows.Add(newrow)
             Next
             _da.Update(_ds)
-            Return True
+            Return _dbc.DoEndTransaction(trn)
         Catch ex As Exception
-            _ds.Tables(0).RejectChanges()
+            ' The DELETE is rolled back with the inserts, and the loaded rows are put back.
+            _dbc.DoEndTransaction(trn, False)
+            _ds.Tables(0).Clear()
+            _ds.Tables(0).Merge(bak)
             Return False
         End Try
     End Function
 
     Public Function UpdateList(ByVal dt As DataTable) As Boolean
+        Dim trn As SqlServerCe.SqlCeTransaction = _dbc.DoBeginTransaction()
+        Dim bak As DataTable = _ds.Tables(0).Copy()
         Try
             Dim sql As String = ""
             sql = "DELETE FROM M_ARCLIST"
-            _dbc.UpdateData(sql)
+            If _dbc.UpdateData(sql, trn) < 0 Then Return False
             _ds.Tables(0).Rows.Clear()
             _ds.AcceptChanges()
             dt.AcceptChanges()
@@ -169,8 +184,12 @@ Public Class C_ArcList
                 Next
                 _da.Update(_ds)
             End If
-            Return True
+            Return _dbc.DoEndTransaction(trn)
         Catch ex As Exception
+            ' The DELETE is rolled back with the inserts, and the loaded rows are put back.
+            _dbc.DoEndTransaction(trn, False)
+            _ds.Tables(0).Clear()
+            _ds.Tables(0).Merge(bak)
             Return False
         End Try
     End Function
@@ -265,9 +284,12 @@ Public Class C_ArcPassList
     ''' this table's columns, in the same order.
     ''' </summary>
     Public Function CopyAllData(ByVal rows As DataRowCollection) As Boolean
+        Dim trn As SqlServerCe.SqlCeTransaction = _dbc.DoBeginTransaction()
+        Dim bak As DataTable = _ds.Tables(0).Copy()
         Try
             Dim sql As String = "DELETE FROM T_ARCPASSLIST"
-            _dbc.UpdateData(sql)
+            If _dbc.UpdateData(sql, trn) < 0 Then Return False
+            _ds.Tables(0).Rows.Clear()
             Dim newrow As DataRow = Nothing
             For Each dr As DataRow In rows
                 newrow = _ds.Tables(0).NewRow()
@@ -277,19 +299,23 @@ Public Class C_ArcPassList
                 _ds.Tables(0).Rows.Add(newrow)
             Next
             _da.Update(_ds)
-            Return True
+            Return _dbc.DoEndTransaction(trn)
         Catch ex As Exception
-            ' RejectChanges only undoes the rows added in memory here.
-            _ds.Tables(0).RejectChanges()
+            ' The DELETE is rolled back with the inserts, and the loaded rows are put back.
+            _dbc.DoEndTransaction(trn, False)
+            _ds.Tables(0).Clear()
+            _ds.Tables(0).Merge(bak)
             Return False
         End Try
     End Function
 
     Public Function UpdateList(ByVal dt As DataTable) As Boolean
+        Dim trn As SqlServerCe.SqlCeTransaction = _dbc.DoBeginTransaction()
+        Dim bak As DataTable = _ds.Tables(0).Copy()
         Try
             Dim sql As String = ""
             sql = "DELETE FROM T_ARCPASSLIST"
-            _dbc.UpdateData(sql)
+            If _dbc.UpdateData(sql, trn) < 0 Then Return False
             ' The database table is already empty. Clearing and accepting here keeps Update from
             ' sending anything for the old rows.
             _ds.Tables(0).Rows.Clear()
@@ -311,8 +337,12 @@ Public Class C_ArcPassList
                 Next
                 _da.Update(_ds)
             End If
-            Return True
+            Return _dbc.DoEndTransaction(trn)
         Catch ex As Exception
+            ' The DELETE is rolled back with the inserts, and the loaded rows are put back.
+            _dbc.DoEndTransaction(trn, False)
+            _ds.Tables(0).Clear()
+            _ds.Tables(0).Merge(bak)
             Return False
         End Try
     End Function

@@ -82,13 +82,16 @@ Public Class C_FixPassList
     End Sub
 
     Public Function CopyAllData(rows As DataRowCollection) As Boolean
+        Dim trn As SqlServerCe.SqlCeTransaction = _dbc.DoBeginTransaction()
+        Dim bak As DataTable = _ds.Tables(0).Copy()
         Try
             Dim drow, cp As DataRow
             Dim i As Integer
             Dim sql As String = "DELETE FROM T_FIXPASSLIST"
-            ' Rows are deleted in the database before the new ones are added; if a later step
-            ' fails, that delete is not undone.
-            _dbc.UpdateData(sql)
+            ' Rows are deleted in the database, and the loaded rows with them, before the new ones
+            ' are added, in one transaction that a failing later step rolls back.
+            If _dbc.UpdateData(sql, trn) < 0 Then Return False
+            _ds.Tables(0).Rows.Clear()
             drow = Nothing
             For Each cp In rows
                 drow = _ds.Tables(0).NewRow
@@ -100,21 +103,25 @@ Public Class C_FixPassList
                 _ds.Tables(0).Rows.Add(drow)
             Next
             _da.Update(_ds)
-            Return True
+            Return _dbc.DoEndTransaction(trn)
         Catch ex As Exception
-            ' This drops only the rows added locally; the database may already be empty.
-            _ds.Tables(0).RejectChanges()
+            ' The DELETE is rolled back with the inserts, and the loaded rows are put back.
+            _dbc.DoEndTransaction(trn, False)
+            _ds.Tables(0).Clear()
+            _ds.Tables(0).Merge(bak)
             Return False
         End Try
     End Function
 
 
     Public Function UpdateList(dt As DataTable) As Boolean
+        Dim trn As SqlServerCe.SqlCeTransaction = _dbc.DoBeginTransaction()
+        Dim bak As DataTable = _ds.Tables(0).Copy()
         Try
             Dim sql As String = ""
             Dim row, drow As DataRow
             sql = "DELETE FROM T_FIXPASSLIST"
-            _dbc.UpdateData(sql)
+            If _dbc.UpdateData(sql, trn) < 0 Then Return False
             ' Clearing and accepting the local rows stops Update from sending DELETEs for rows
             ' already removed above.
             _ds.Tables(0).Rows.Clear()
@@ -135,8 +142,12 @@ Public Class C_FixPassList
                 Next
                 _da.Update(_ds)
             End If
-            Return True
+            Return _dbc.DoEndTransaction(trn)
         Catch ex As Exception
+            ' The DELETE is rolled back with the inserts, and the loaded rows are put back.
+            _dbc.DoEndTransaction(trn, False)
+            _ds.Tables(0).Clear()
+            _ds.Tables(0).Merge(bak)
             Return False
         End Try
     End Function
