@@ -179,6 +179,16 @@ Namespace Global.TextEncDec
             Xunit.Assert.Equal("kept", CStr(Xunit.Assert.Single(New C_FixPassList().TABLE.Rows)(1)))
         End Sub
 
+        <Xunit.Fact>
+        Public Sub ArchivePasswordListStaysUsableWhenAnAddFails()
+            Dim pass As New C_ArcPassList()
+            Xunit.Assert.True(pass.AddFixPassword("kept"))
+            Dim db As String = System.IO.Path.Combine(Global.TextEncDec.My.MySettings.Default.DataBasePath, DBFILE)
+            Xunit.Assert.NotEqual(-1, New GarvaNex.Common.TcDbClassLite("Data Source=" & db, "").UpdateData("DROP TABLE T_ARCPASSLIST"))
+            Xunit.Assert.False(pass.AddFixPassword("not stored"))
+            Xunit.Assert.Equal("kept", CStr(Xunit.Assert.Single(pass.TABLE.Rows)(1)))
+        End Sub
+
 #End Region
 
         ''' <summary>Copies the template database into a new temporary folder.</summary>

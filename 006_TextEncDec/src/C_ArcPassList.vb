@@ -373,8 +373,8 @@ Public Class C_ArcPassList
             _ds.AcceptChanges()
             Return True
         Catch ex As Exception
-            ' Reset discards the loaded tables and schema as well as the pending row.
-            _ds.Reset()
+            ' Only the pending row is dropped; the loaded rows stay usable.
+            _ds.Tables(0).RejectChanges()
             Return False
         End Try
     End Function
