@@ -189,6 +189,17 @@ Namespace Global.TextEncDec
             Xunit.Assert.Equal("kept", CStr(Xunit.Assert.Single(pass.TABLE.Rows)(1)))
         End Sub
 
+        <Xunit.Fact>
+        Public Sub KeyListKeepsItsKeysWhenACopyFails()
+            Dim keys As New C_keylist()
+            Xunit.Assert.True(keys.InsertKey("鍵A", "PUBLIC-KEY-A"))
+            Dim tbl As DataTable = keys.LISTDATASET.Tables(0).Clone()   ' two rows with the same pl_id
+            tbl.Rows.Add(5, "鍵B", "PUBLIC-KEY-B")
+            tbl.Rows.Add(5, "鍵C", "PUBLIC-KEY-C")
+            Xunit.Assert.False(keys.CopyAllData(tbl))
+            Xunit.Assert.Equal("鍵A", CStr(Xunit.Assert.Single(New C_keylist().LISTDATASET.Tables(0).Rows)("pl_comment")))
+        End Sub
+
 #End Region
 
         ''' <summary>Copies the template database into a new temporary folder.</summary>

@@ -160,11 +160,15 @@ Public Class C_keylist
     End Function
 
     Public Function CopyAllData(tbl As DataTable) As Boolean
+        Dim dbc As GarvaNex.Common.TcDbClassLite = Nothing
+        Dim trn As SqlCeTransaction = Nothing
         Try
             Dim drow, cp As DataRow
             Dim sql As String = "DELETE FROM T_PASSLIST"
-            Dim dbc As New GarvaNex.Common.TcDbClassLite(CONNECTION_STRING, "T_PASSLIST")
-            dbc.UpdateData(sql)
+            dbc = New GarvaNex.Common.TcDbClassLite(CONNECTION_STRING, "T_PASSLIST")
+            ' The DELETE and the inserts run in one transaction, rolled back if any step fails.
+            trn = dbc.DoBeginTransaction()
+            If dbc.UpdateData(sql, trn) < 0 Then Return False
             Dim ds As New DataSet
             dbc.DataAdapterCe.Fill(ds)
             drow = Nothing
@@ -176,8 +180,9 @@ Public Class C_keylist
                 ds.Tables(0).Rows.Add(drow)
             Next
             dbc.DataAdapterCe.Update(ds)
-            Return True
+            Return dbc.DoEndTransaction(trn)
         Catch ex As Exception
+            If dbc IsNot Nothing Then dbc.DoEndTransaction(trn, False)
             Return False
         End Try
     End Function
