@@ -200,6 +200,15 @@ Namespace Global.TextEncDec
             Xunit.Assert.Equal("鍵A", CStr(Xunit.Assert.Single(New C_keylist().LISTDATASET.Tables(0).Rows)("pl_comment")))
         End Sub
 
+        <Xunit.Fact>
+        Public Sub CryptListSearchGoesOnPastAFolderWithoutAMatch()
+            Dim file As String = NewDbCopy(DBFILE)
+            Dim root As New System.Windows.Forms.TreeNode("root")
+            root.Nodes.Add("sub").Nodes.Add("plain.txt")
+            root.Nodes.Add(System.IO.Path.GetDirectoryName(file), "list.qcx")   ' the name is the folder listed
+            Xunit.Assert.Equal(file, Xunit.Assert.Single(CryptWryter.SearchCryptList(root)))
+        End Sub
+
 #End Region
 
         ''' <summary>Copies the template database into a new temporary folder.</summary>

@@ -13,13 +13,15 @@ Public Class CryptWryter
 
       For i As Integer = 0 To node.Nodes.Count - 1
         If node.Nodes(i).Nodes.Count > 0 Then
-          ' Returns the result of the first child that has children, so later siblings are not
-          ' visited.
-          Return SearchCryptList(node.Nodes(i))
+          ' A child that has children gives its result when a leaf below it matches; otherwise the
+          ' later siblings are searched.
+          files = SearchCryptList(node.Nodes(i))
+          If files IsNot Nothing Then Return files
         Else
-          ' A leaf matches when ".qcx" appears after the first character of its text.
+          ' A leaf matches when ".qcx" appears after the first character of its text. The first
+          ' match in order gives the result.
           If node.Nodes(i).Text.LastIndexOf(".qcx") > 0 Then
-            files = FileIO.FileSystem.GetFiles(node.Nodes(i).Name)
+            Return FileIO.FileSystem.GetFiles(node.Nodes(i).Name)
           End If
         End If
       Next
