@@ -230,6 +230,41 @@ Namespace Global.TextEncDec
 
 #End Region
 
+#Region " issue 16: the RSA progress dialogs report a failed worker "
+
+        <Fact>
+        Public Sub DecodingDialogEndsAbortOnABlockOfTheWrongLength()
+            Dim dlg As D_BackgroundDecoding = Track(New D_BackgroundDecoding())
+            dlg.SRCLIST = New List(Of Byte()) From {New Byte(9) {}}   ' a 1024-bit key's blocks are 128 bytes
+            dlg.EncodeProvider = New System.Security.Cryptography.RSACryptoServiceProvider(1024)
+            Assert.Equal(DialogResult.Abort, dlg.ShowDialog())
+            Settle()
+            Assert.Equal(DialogResult.Abort, dlg.DialogResult)
+            Assert.Null(dlg.CUTLIST)
+        End Sub
+
+        <Fact>
+        Public Sub EncodingDialogEndsAbortWhenAChunkIsTooLongForTheKey()
+            Dim dlg As D_BackgroundEncoding = Track(New D_BackgroundEncoding())
+            dlg.SRCLIST = New List(Of Byte()) From {New Byte(199) {}}   ' a 1024-bit key takes at most 86 bytes with OAEP
+            dlg.EncodeProvider = New System.Security.Cryptography.RSACryptoServiceProvider(1024)
+            Assert.Equal(DialogResult.Abort, dlg.ShowDialog())
+            Settle()
+            Assert.Equal(DialogResult.Abort, dlg.DialogResult)
+            Assert.Null(dlg.CUTLIST)
+        End Sub
+
+        ''' <summary>Handles the events for a while, as a caller's next dialog does, so that every worker has reported back.</summary>
+        Private Shared Sub Settle()
+            Dim ends As Date = Now.AddSeconds(0.5)
+            Do While Now < ends
+                Application.DoEvents()
+                System.Threading.Thread.Sleep(20)
+            Loop
+        End Sub
+
+#End Region
+
 #Region " helpers "
 
         Private Shared Sub SetConfig(ByVal change As Action(Of C_config))

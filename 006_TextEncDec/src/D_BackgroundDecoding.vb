@@ -208,6 +208,8 @@ Public Class D_BackgroundDecoding
             Dim preProgress As Integer = 0
             Dim Progress As Integer = 0
             For i As Integer = 0 To finish
+                ' Cancel_Button or a failed worker asks the others to stop.
+                If worker.CancellationPending Then Exit Sub
                 ' One block of the wrong length aborts the whole job. Setting _cutList to Nothing
                 ' makes JoinList skip merging, so no partial result is returned.
                 If Not _srcList(i).Length = keysize Then
@@ -284,6 +286,7 @@ Public Class D_BackgroundDecoding
 
 
             For i As Integer = start To finish
+                If worker.CancellationPending Then Exit Sub
                 If Not _srcList(i).Length = keysize Then
                     Me.DialogResult = DialogResult.Abort
                     _cutList = Nothing
@@ -343,6 +346,7 @@ Public Class D_BackgroundDecoding
             Dim Progress As Integer = 0
 
             For i As Integer = start To finish
+                If worker.CancellationPending Then Exit Sub
                 If Not _srcList(i).Length = keysize Then
                     Me.DialogResult = DialogResult.Abort
                     _cutList = Nothing
@@ -409,6 +413,7 @@ Public Class D_BackgroundDecoding
             Dim preProgress As Integer = 0
             Dim Progress As Integer = 0
             For i As Integer = start To finish
+                If worker.CancellationPending Then Exit Sub
                 If Not _srcList(i).Length = keysize Then
                     Me.DialogResult = DialogResult.Abort
                     _cutList = Nothing
@@ -489,7 +494,8 @@ Public Class D_BackgroundDecoding
         ' started count as idle, so a single-worker run merges at once.
         If (bgwThread2.IsBusy = False) And (bgwThread3.IsBusy = False) And (bgwThread4.IsBusy = False) Then
             JoinList()
-            Me.DialogResult = Windows.Forms.DialogResult.OK
+            ' A failed worker has already set Abort, and Cancel_Button sets Cancel; those results stay.
+            If Me.DialogResult = Windows.Forms.DialogResult.None Then Me.DialogResult = Windows.Forms.DialogResult.OK
         End If
     End Sub
 
@@ -497,7 +503,7 @@ Public Class D_BackgroundDecoding
     ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bgwThread2.RunWorkerCompleted
         If (bgwThread.IsBusy = False) And (bgwThread3.IsBusy = False) And (bgwThread4.IsBusy = False) Then
             JoinList()
-            Me.DialogResult = Windows.Forms.DialogResult.OK
+            If Me.DialogResult = Windows.Forms.DialogResult.None Then Me.DialogResult = Windows.Forms.DialogResult.OK
         End If
     End Sub
 
@@ -505,7 +511,7 @@ Public Class D_BackgroundDecoding
     ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bgwThread3.RunWorkerCompleted
         If (bgwThread.IsBusy = False) And (bgwThread2.IsBusy = False) And (bgwThread4.IsBusy = False) Then
             JoinList()
-            Me.DialogResult = Windows.Forms.DialogResult.OK
+            If Me.DialogResult = Windows.Forms.DialogResult.None Then Me.DialogResult = Windows.Forms.DialogResult.OK
         End If
     End Sub
 
@@ -513,7 +519,7 @@ Public Class D_BackgroundDecoding
     ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bgwThread4.RunWorkerCompleted
         If (bgwThread.IsBusy = False) And (bgwThread2.IsBusy = False) And (bgwThread3.IsBusy = False) Then
             JoinList()
-            Me.DialogResult = Windows.Forms.DialogResult.OK
+            If Me.DialogResult = Windows.Forms.DialogResult.None Then Me.DialogResult = Windows.Forms.DialogResult.OK
         End If
     End Sub
 

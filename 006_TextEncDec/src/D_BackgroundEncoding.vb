@@ -236,6 +236,8 @@ Public Class D_BackgroundEncoding
             Dim lastParam As Integer = 0
 
             For i As Integer = 0 To endNum
+                ' Cancel_Button or a failed worker asks the others to stop.
+                If bgwTask.CancellationPending Then Exit Sub
                 ' With OAEP padding each chunk must fit the key's limit, for a 2048-bit key 256 -
                 ' 42 = 214 bytes. A longer chunk throws, and the Catch ends the run as Abort.
                 returnByte1 = rsa.Encrypt(_srcList.Item(i), True)
@@ -313,6 +315,7 @@ Public Class D_BackgroundEncoding
             Dim lastParam As Integer = 0
 
             For i As Integer = startNum To endNum
+                If bgwTask.CancellationPending Then Exit Sub
                 returnByte1 = rsa.Encrypt(_srcList.Item(i), True)
                 _cutList2.Add(returnByte1)
                 _cutList2.Add(System.Text.Encoding.UTF8.GetBytes("_THIS_IS_SEPARATE_"))
@@ -374,6 +377,7 @@ Public Class D_BackgroundEncoding
             Dim lastParam As Integer = 0
 
             For i As Integer = startNum To endNum
+                If bgwTask.CancellationPending Then Exit Sub
                 returnByte1 = rsa.Encrypt(_srcList.Item(i), True)
                 _cutList3.Add(returnByte1)
                 _cutList3.Add(System.Text.Encoding.UTF8.GetBytes("_THIS_IS_SEPARATE_"))
@@ -436,6 +440,7 @@ Public Class D_BackgroundEncoding
             Dim lastParam As Integer = 0
 
             For i As Integer = startNum To endNum
+                If bgwTask.CancellationPending Then Exit Sub
                 returnByte1 = rsa.Encrypt(_srcList.Item(i), True)
                 _cutList4.Add(returnByte1)
                 _cutList4.Add(System.Text.Encoding.UTF8.GetBytes("_THIS_IS_SEPARATE_"))
@@ -535,8 +540,9 @@ Public Class D_BackgroundEncoding
             JoinList()
             ' Only the handler that finds the other three workers idle joins the lists. Workers
             ' that never started count as idle, so a single-worker run joins here. When the form
-            ' is shown with ShowDialog, setting DialogResult closes it.
-            Me.DialogResult = Windows.Forms.DialogResult.OK
+            ' is shown with ShowDialog, setting DialogResult closes it. A failed worker has already
+            ' set Abort, and Cancel_Button sets Cancel; those results stay.
+            If Me.DialogResult = Windows.Forms.DialogResult.None Then Me.DialogResult = Windows.Forms.DialogResult.OK
         End If
     End Sub
 
@@ -551,7 +557,7 @@ Public Class D_BackgroundEncoding
         If bgwThread.IsBusy = False And bgwThread3.IsBusy = False And bgwThread4.IsBusy = False Then
             '終了処理
             JoinList()
-            Me.DialogResult = Windows.Forms.DialogResult.OK
+            If Me.DialogResult = Windows.Forms.DialogResult.None Then Me.DialogResult = Windows.Forms.DialogResult.OK
         End If
     End Sub
 
@@ -566,7 +572,7 @@ Public Class D_BackgroundEncoding
         If bgwThread.IsBusy = False And bgwThread2.IsBusy = False And bgwThread4.IsBusy = False Then
             '終了処理
             JoinList()
-            Me.DialogResult = Windows.Forms.DialogResult.OK
+            If Me.DialogResult = Windows.Forms.DialogResult.None Then Me.DialogResult = Windows.Forms.DialogResult.OK
         End If
     End Sub
 
@@ -581,7 +587,7 @@ Public Class D_BackgroundEncoding
         If bgwThread.IsBusy = False And bgwThread2.IsBusy = False And bgwThread3.IsBusy = False Then
             '終了処理
             JoinList()
-            Me.DialogResult = Windows.Forms.DialogResult.OK
+            If Me.DialogResult = Windows.Forms.DialogResult.None Then Me.DialogResult = Windows.Forms.DialogResult.OK
         End If
     End Sub
 
@@ -591,6 +597,10 @@ Public Class D_BackgroundEncoding
     ''' <remarks></remarks>
     Private Sub JoinList()
         '2つ目～以降のスレッドのデータを_cutList1に統合
+        ' A failed worker has set _cutList to Nothing, and then there is nothing to join.
+        If _cutList Is Nothing Then
+            Exit Sub
+        End If
         If _cutList2 IsNot Nothing Then
             ' Appending in the order 2, 3, 4 keeps the slices in source order behind worker 1's
             ' slice.
