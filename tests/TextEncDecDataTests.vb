@@ -144,6 +144,73 @@ Namespace Global.TextEncDec
             Next
         End Sub
 
+#Region " issue 16: a failed save keeps the stored rows "
+
+        <Xunit.Fact>
+        Public Sub ListsKeepTheirRowsWhenASaveFails()
+            Dim arc As New C_ArcList()
+            Dim dt As DataTable = arc.TABLE.Clone()
+            dt.Rows.Add(0, "zip", "UnZip", "/opt/zip.dll")
+            Xunit.Assert.True(arc.UpdateList(dt))
+            dt = arc.TABLE.Clone()   ' two new rows with the same AC_ID: the second insert fails
+            dt.Rows.Add(5, "7z", "SevenZip", "/opt/7z.dll")
+            dt.Rows.Add(5, "rar", "UnRar", "/opt/rar.dll")
+            Xunit.Assert.False(arc.UpdateList(dt))
+            Xunit.Assert.Equal("zip", CStr(Xunit.Assert.Single(New C_ArcList().ROWS)("AC_NAME")))
+            Xunit.Assert.Equal("zip", CStr(Xunit.Assert.Single(arc.ROWS)("AC_NAME")))
+
+            Dim pass As New C_ArcPassList()
+            Xunit.Assert.True(pass.AddFixPassword("kept", "comment"))
+            dt = pass.TABLE.Clone()
+            dt.Rows.Add(5, "new 1", "")
+            dt.Rows.Add(5, "new 2", "")
+            Xunit.Assert.False(pass.UpdateList(dt))
+            Xunit.Assert.Equal("kept", CStr(Xunit.Assert.Single(New C_ArcPassList().TABLE.Rows)(1)))
+            Xunit.Assert.Equal("kept", CStr(Xunit.Assert.Single(pass.TABLE.Rows)(1)))
+            Xunit.Assert.True(pass.AddFixPassword("later"))   ' no row of the failed save is left pending
+            Xunit.Assert.Equal(2, New C_ArcPassList().ROWS.Count)
+
+            Dim fix As New C_FixPassList()
+            Xunit.Assert.True(fix.AddFixPassword("kept"))
+            dt = fix.TABLE.Clone()
+            dt.Rows.Add(5, "new 1", "")
+            dt.Rows.Add(5, "new 2", "")
+            Xunit.Assert.False(fix.UpdateList(dt))
+            Xunit.Assert.Equal("kept", CStr(Xunit.Assert.Single(New C_FixPassList().TABLE.Rows)(1)))
+        End Sub
+
+        <Xunit.Fact>
+        Public Sub ArchivePasswordListStaysUsableWhenAnAddFails()
+            Dim pass As New C_ArcPassList()
+            Xunit.Assert.True(pass.AddFixPassword("kept"))
+            Dim db As String = System.IO.Path.Combine(Global.TextEncDec.My.MySettings.Default.DataBasePath, DBFILE)
+            Xunit.Assert.NotEqual(-1, New GarvaNex.Common.TcDbClassLite("Data Source=" & db, "").UpdateData("DROP TABLE T_ARCPASSLIST"))
+            Xunit.Assert.False(pass.AddFixPassword("not stored"))
+            Xunit.Assert.Equal("kept", CStr(Xunit.Assert.Single(pass.TABLE.Rows)(1)))
+        End Sub
+
+        <Xunit.Fact>
+        Public Sub KeyListKeepsItsKeysWhenACopyFails()
+            Dim keys As New C_keylist()
+            Xunit.Assert.True(keys.InsertKey("鍵A", "PUBLIC-KEY-A"))
+            Dim tbl As DataTable = keys.LISTDATASET.Tables(0).Clone()   ' two rows with the same pl_id
+            tbl.Rows.Add(5, "鍵B", "PUBLIC-KEY-B")
+            tbl.Rows.Add(5, "鍵C", "PUBLIC-KEY-C")
+            Xunit.Assert.False(keys.CopyAllData(tbl))
+            Xunit.Assert.Equal("鍵A", CStr(Xunit.Assert.Single(New C_keylist().LISTDATASET.Tables(0).Rows)("pl_comment")))
+        End Sub
+
+        <Xunit.Fact>
+        Public Sub CryptListSearchGoesOnPastAFolderWithoutAMatch()
+            Dim file As String = NewDbCopy(DBFILE)
+            Dim root As New System.Windows.Forms.TreeNode("root")
+            root.Nodes.Add("sub").Nodes.Add("plain.txt")
+            root.Nodes.Add(System.IO.Path.GetDirectoryName(file), "list.qcx")   ' the name is the folder listed
+            Xunit.Assert.Equal(file, Xunit.Assert.Single(CryptWryter.SearchCryptList(root)))
+        End Sub
+
+#End Region
+
         ''' <summary>Copies the template database into a new temporary folder.</summary>
         Private Function NewDbCopy(ByVal fileName As String) As String
             Dim dir As String = System.IO.Path.Combine(System.IO.Path.GetTempPath(), "ted_test_" & System.Guid.NewGuid().ToString("N"))
