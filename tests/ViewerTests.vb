@@ -140,6 +140,28 @@ Namespace Global.TextEncDec
         End Sub
 
         <Xunit.Fact>
+        Public Sub AProgramDeletedInTheGridStaysDeletedWhenAnotherRowMoves()
+            Dim d As D_AplReg = OpenAplReg()
+            For Each name As String In {"first", "second", "third"}
+                AddProgram(d, name, "/usr/bin/" & name & "-viewer")
+            Next
+            Handler(d, "OK_Button_Click", d, EventArgs.Empty)
+
+            ' Reopened: the first row deleted with the Delete key, then ▼ on "second", now on top.
+            d = OpenAplReg()
+            Dim grid As DataGridView = Member(Of DataGridView)(d, "dgvList")
+            grid.CurrentCell = grid.Rows(0).Cells(2)
+            grid.Rows(0).Selected = True
+            GetType(DataGridView).GetMethod("ProcessDeleteKey", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(grid, {Keys.Delete})
+            grid.CurrentCell = grid.Rows(0).Cells(2)
+            Handler(d, "btnDown_Click", d, EventArgs.Empty)
+            Handler(d, "OK_Button_Click", d, EventArgs.Empty)
+            Xunit.Assert.Equal(DialogResult.OK, d.DialogResult)
+
+            Xunit.Assert.Equal({"third", "second"}, UserPrograms(OpenViewer()).Select(Function(i) i.Text).ToArray())
+        End Sub
+
+        <Xunit.Fact>
         Public Sub OpensAnEntryWithARegisteredProgram()
             ' The program writes the paths it was given and the first file's text.
             Dim script As String = Path.Combine(_root, "show.sh")

@@ -126,17 +126,17 @@ Public Class D_AplReg
     End Sub
 
     ''' <summary>
-    ''' Swaps AL_SORTNO of the current row and its neighbour, then rebinds a sorted copy. This
-    ''' relies on grid row i being table row i, which loading by AL_SORTNO, appending with the
-    ''' highest number and rebuilding in sort order keep true.
+    ''' Swaps AL_SORTNO of the current row and its neighbour, then rebinds a sorted copy. The rows
+    ''' are taken from the grid's bound items, because a row deleted in the grid stays in the table
+    ''' (hidden from the grid) until the save, so grid row i need not be table row i.
     ''' </summary>
     Private Sub SlideRow(ByVal ofset As Integer)
         ' Taken before rebinding, because CurrentRow no longer refers to the moved row afterwards.
         Dim _currRowIndex As Integer = dgvList.CurrentRow.Index + ofset
 
         Dim _dt As DataTable = CType(dgvList.DataSource, DataTable)
-        Dim _dr1 As DataRow = _dt.Rows(dgvList.CurrentRow.Index)
-        Dim _dr2 As DataRow = _dt.Rows(dgvList.CurrentRow.Index + ofset)
+        Dim _dr1 As DataRow = CType(dgvList.CurrentRow.DataBoundItem, DataRowView).Row
+        Dim _dr2 As DataRow = CType(dgvList.Rows(dgvList.CurrentRow.Index + ofset).DataBoundItem, DataRowView).Row
         Dim _cnt As Integer = CInt(_dr2("AL_SORTNO"))
         _dr2("AL_SORTNO") = _dr1("AL_SORTNO")
         _dr1("AL_SORTNO") = _cnt
@@ -144,9 +144,10 @@ Public Class D_AplReg
         Dim _findDt As DataTable = _dt.Clone()
         Dim _findDv As DataView = New DataView(_dt)
         _findDv.Sort = "AL_SORTNO"
+        _findDv.RowStateFilter = DataViewRowState.CurrentRows Or DataViewRowState.Deleted
 
         ' ImportRow keeps each row's state and original values, so the adapter's Update on save
-        ' still sees the edits, new rows and swapped sort numbers.
+        ' still sees the edits, new rows, deleted rows and swapped sort numbers.
         For Each _drv As DataRowView In _findDv
             _findDt.ImportRow(_drv.Row)
         Next
