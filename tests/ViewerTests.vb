@@ -206,6 +206,16 @@ Namespace Global.TextEncDec
         End Sub
 
         <Xunit.Fact>
+        Public Sub StepBackOnAnEmptyHistoryLeavesItEmpty()
+            Dim cash As New C_ViewerCash()
+            cash.PrevCash()
+            Dim node As TreeNode = Nothing
+            Dim list As ListView.ListViewItemCollection = Nothing
+            cash.GetNowNode(node, list)
+            Xunit.Assert.Null(list)
+        End Sub
+
+        <Xunit.Fact>
         Public Sub ClosingWipesTheTempFolderItDecryptsInto()
             Dim v As F_EncZipViewer = OpenZipEnc()
             Directory.CreateDirectory(Path.Combine(_temp, "d1", "d2"))

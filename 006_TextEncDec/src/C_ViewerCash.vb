@@ -21,7 +21,7 @@ Public Class C_ViewerCash
 
       Public Function Add(ByVal node As TreeNode, ByVal lcol As ListView.ListViewItemCollection) As CASHEXIST
         ' A duplicate is detected by comparing each stored node's Text with the full path of the
-        ' new node.
+        ' new node; the stored clone takes the full path as its Text for this.
         For Each ndd As NodeData In Cash
           If ndd.CurrentNode.Text = node.FullPath Then
             Return CASHEXIST.FOUND
@@ -31,6 +31,7 @@ Public Class C_ViewerCash
         If lcol.Count > 0 Then
           Dim nodedata As NodeData = New NodeData()
           nodedata.CurrentNode = CType(node.Clone(), TreeNode)
+          nodedata.CurrentNode.Text = node.FullPath
           ' A ListViewItem can belong to only one ListView, so clones go into a collection owned
           ' by a separate ListView.
           Dim liv As ListView = New ListView()
@@ -69,10 +70,10 @@ Public Class C_ViewerCash
       End Function
 
       Public Sub PrevCash()
-        ' Clamps at 0 instead of going below the first entry.
+        ' Clamps at 0 instead of going below the first entry; an empty history stays at -1.
         If Me.CashIndex > 0 Then
           Me.CashIndex -= 1
-        Else
+        ElseIf Cash.Count > 0 Then
           Me.CashIndex = 0
         End If
       End Sub
