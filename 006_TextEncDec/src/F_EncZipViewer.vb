@@ -106,17 +106,18 @@ Public Class F_EncZipViewer
         AddHandler Me.lvFilesInZip.ColumnClick, AddressOf lvFilesInZip_ColumnClick
 
 
-        ' Going through PerformClick routes the initial mode through btnKeys_Click, so the
-        ' highlight and the group-key request happen exactly as they would for a user click.
+        ' The initial mode goes through btnKeys_Click, so the highlight and the group-key request
+        ' happen exactly as they would for a user click. It is called directly, because
+        ' PerformClick raises no Click on buttons that are not yet visible during Load.
         Select Case _DECIndicate
             Case DEC_IND.PUBLICKEY
-                btnPublic.PerformClick()
+                btnKeys_Click(btnPublic, EventArgs.Empty)
             Case DEC_IND.PERSONALKEY
-                btnPersonal.PerformClick()
+                btnKeys_Click(btnPersonal, EventArgs.Empty)
             Case DEC_IND.GROUPKEY
-                btnGroup.PerformClick()
+                btnKeys_Click(btnGroup, EventArgs.Empty)
             Case DEC_IND.COMMONKEY
-                btnCommon.PerformClick()
+                btnKeys_Click(btnCommon, EventArgs.Empty)
         End Select
 
         ' The first entry is replaced with a label that includes the configured method. Because
@@ -513,9 +514,11 @@ Public Class F_EncZipViewer
                 Me.lvFilesInZip.EndUpdate()
                 Me.lvFilesInZip.Refresh()
                 ' Set before the text assignment so that the TextChanged it raises returns early
-                ' instead of processing the file again.
+                ' instead of processing the file again, and cleared after it, because an unchanged
+                ' text raises no TextChanged.
                 _IsComboSelecting = True
                 Me.txtSelectFile.Text = ecmbListCash.SelectedText
+                _IsComboSelecting = False
             End If
         Catch ex As Exception
 
