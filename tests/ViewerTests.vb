@@ -175,18 +175,60 @@ Namespace Global.TextEncDec
 
             Dim v As F_EncZipViewer = OpenZipEnc()
             SelectOnly(v, "a.txt")
-            Dim menu As ContextMenuStrip = Member(Of ContextMenuStrip)(v, "cmsListView")
-            menu.Show(Member(Of ListView)(v, "lvFilesInZip"), New Point(5, 5))
-            Pump()
-            UserPrograms(v).Single().Select()
-            Handler(v, "cmsListView_Click", menu, EventArgs.Empty)
-            menu.Close()
+            OpenWithTheRegisteredProgram(v)
 
             Dim limit As Date = Date.Now.AddSeconds(15)
             Do While Not File.Exists(said) AndAlso Date.Now < limit
                 Pump()
             Loop
             Xunit.Assert.Equal({Path.Combine(_temp, "a.txt"), "first text file"}, File.ReadAllLines(said))
+        End Sub
+
+        <Xunit.Fact>
+        Public Sub TheBrowserIsStartedOnceForEachSelectedEntry()
+            ' A browser registered as iexplore.exe; each start writes its arguments to a file of its own.
+            Dim said As String = Path.Combine(_root, "said")
+            Directory.CreateDirectory(said)
+            Dim browser As String = Path.Combine(_root, "iexplore.exe")
+            File.WriteAllText(browser, "#!/bin/sh" & vbLf & "printf '%s|' ""$@"" > """ & said & "/$$.part""" & vbLf &
+                              "mv """ & said & "/$$.part"" """ & said & "/$$.txt""" & vbLf)
+            Process.Start("chmod", "+x """ & browser & """").WaitForExit()
+            Dim d As D_AplReg = OpenAplReg()
+            AddProgram(d, "browser", browser)
+            Handler(d, "OK_Button_Click", d, EventArgs.Empty)
+
+            Dim web As String = Path.Combine(_root, "web")
+            Directory.CreateDirectory(web)
+            File.WriteAllText(Path.Combine(_src, "a.html"), "<p>a</p>")
+            Xunit.Assert.True(C_ZipUtil.Zip({Path.Combine(_src, "a.html"), Path.Combine(_src, "a.txt")}, Path.Combine(web, "web.zip"), True, _src & Path.DirectorySeparatorChar))
+            Dim v As F_EncZipViewer = OpenViewer()
+            BrowseTo(v, web)
+            DoubleClick(v, Path.Combine(web, "web.zip"))
+            SelectOnly(v, "a.html", "a.txt")
+            OpenWithTheRegisteredProgram(v)
+
+            Dim limit As Date = Date.Now.AddSeconds(15)
+            Do While Directory.GetFiles(said, "*.txt").Length < 2 AndAlso Date.Now < limit
+                Pump()
+            Loop
+            Xunit.Assert.Equal({Path.Combine(_temp, "a.html") & "|", "file://" & Path.Combine(_temp, "a.txt") & "|"},
+                               Directory.GetFiles(said, "*.txt").Select(Function(f) File.ReadAllText(f)).OrderBy(Function(t) t, StringComparer.Ordinal).ToArray())
+        End Sub
+
+        <Xunit.Fact>
+        Public Sub AZipOfTheSameNameFromAnotherFolderListsItsOwnEntries()
+            For Each name As String In {"one", "two"}
+                Directory.CreateDirectory(Path.Combine(_root, name))
+                Xunit.Assert.True(C_ZipUtil.Zip({Path.Combine(_src, If(name = "one", "a.txt", "b.txt"))}, Path.Combine(_root, name, "same.zip"), True, _src & Path.DirectorySeparatorChar))
+            Next
+            Dim v As F_EncZipViewer = OpenViewer()
+            BrowseTo(v, Path.Combine(_root, "one"))
+            DoubleClick(v, Path.Combine(_root, "one", "same.zip"))
+            Xunit.Assert.Equal({"a.txt"}, ListTexts(v, 0))
+
+            BrowseTo(v, Path.Combine(_root, "two"))
+            DoubleClick(v, Path.Combine(_root, "two", "same.zip"))
+            Xunit.Assert.Equal({"b.txt"}, ListTexts(v, 0))
         End Sub
 
         <Xunit.Fact>
@@ -287,6 +329,16 @@ Namespace Global.TextEncDec
         Private Function ListItem(ByVal v As F_EncZipViewer, ByVal text As String) As ListViewItem
             Return Member(Of ListView)(v, "lvFilesInZip").Items.Cast(Of ListViewItem).Single(Function(i) i.Text = text)
         End Function
+
+        ''' <summary>Chooses the one registered program in the list's context menu.</summary>
+        Private Sub OpenWithTheRegisteredProgram(ByVal v As F_EncZipViewer)
+            Dim menu As ContextMenuStrip = Member(Of ContextMenuStrip)(v, "cmsListView")
+            menu.Show(Member(Of ListView)(v, "lvFilesInZip"), New Point(5, 5))
+            Pump()
+            UserPrograms(v).Single().Select()
+            Handler(v, "cmsListView_Click", menu, EventArgs.Empty)
+            menu.Close()
+        End Sub
 
         ''' <summary>The open-with menu's items after "指定アプリ".</summary>
         Private Function UserPrograms(ByVal v As F_EncZipViewer) As List(Of ToolStripItem)

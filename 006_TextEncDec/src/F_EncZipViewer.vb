@@ -235,8 +235,12 @@ Public Class F_EncZipViewer
 
                 Else
                     '暗号ファイル以外の場合、一時フォルダへコピー
+                    ' Copied each time, so that a zip of the same name from another folder replaces
+                    ' the earlier copy; only a zip opened from the temp folder itself is not copied.
                     Dim spath As String = Path.Combine(_config.TEMPDIRPATH, Path.GetFileName(sSelect(0)))
-                    If Not File.Exists(spath) Then
+                    If Not String.Equals(Path.GetFullPath(sSelect(0)), Path.GetFullPath(spath), StringComparison.OrdinalIgnoreCase) Then
+                        ' The earlier copy is hidden, and Copy overwrites no hidden file on Windows.
+                        If File.Exists(spath) Then File.SetAttributes(spath, FileAttributes.Normal)
 
                         File.Copy(sSelect(0), spath, True)
 
@@ -833,6 +837,7 @@ Public Class F_EncZipViewer
 
                             Dim sb As New StringBuilder
                             sb.Length = 0
+                            Dim sArgs As New List(Of String)
 
                             For i = 0 To lvFilesInZip.SelectedItems.Count - 1
                                 If Not IsPathInside(sTempDir, lvFilesInZip.SelectedItems(i).Text) Then Continue For
@@ -864,37 +869,31 @@ Public Class F_EncZipViewer
                                 'インターネットエクスプローラ用
                                 If sApp.Contains("iexplore.exe") Then
                                     If sSelicetFile.Contains("html") Or sSelicetFile.Contains("htm") Then
-                                        sb.Append(sSelicetFile & " ")
+                                        sArgs.Add(sSelicetFile)
                                     Else
-                                        sb.Append("file://" & sSelicetFile & "_SPLIT_")
+                                        sArgs.Add("file://" & sSelicetFile)
                                     End If
 
 
                                 Else
-                                    ' Other programs receive all selected paths, quoted and
-                                    ' separated by spaces, in a single launch.
-                                    sb.Append("""")
-                                    sb.Append(sSelicetFile)
-                                    sb.Append(""" ")
+                                    ' Other programs receive all selected paths, each quoted as one
+                                    ' argument and separated by spaces, in a single launch.
+                                    sb.Append(QuoteArgument(sSelicetFile))
+                                    sb.Append(" ")
                                 End If
 
                             Next
 
                             If sApp.Contains("iexplore.exe") Then
-                                If sb.ToString.Contains("file://") Then
-                                    Dim sParam() As String = Split(sb.ToString, "_SPLIT_")
-                                    For Each s In sParam
-                                        If s = "" Then Continue For
-                                        Dim psiIE As New Process
-                                        psiIE.StartInfo.FileName = sApp
-                                        psiIE.StartInfo.Verb = "open"
-                                        psiIE.StartInfo.Arguments = s
-                                        psiIE.Start()
-                                    Next
-                                Else
-
-
-                                End If
+                                ' The browser is started once for each path, with the path as
+                                ' its one argument.
+                                For Each s In sArgs
+                                    Dim psiIE As New Process
+                                    psiIE.StartInfo.FileName = sApp
+                                    psiIE.StartInfo.Verb = "open"
+                                    psiIE.StartInfo.Arguments = QuoteArgument(s)
+                                    psiIE.Start()
+                                Next
 
                             Else
                                 psi.StartInfo.FileName = sApp
@@ -1524,6 +1523,17 @@ Public Class F_EncZipViewer
         Catch ex As Exception
             Return False
         End Try
+    End Function
+#End Region
+#Region "QuoteArgument(ByVal arg As String) As String"
+    ''' <summary>
+    ''' Quotes a path as one command-line argument, so that spaces and quotes in it do not split it
+    ''' or end it: a quote inside gets a backslash, and the backslashes before a quote or at the
+    ''' end are doubled. For example, C:\a b\ gives "C:\a b\\".
+    ''' </summary>
+    Private Function QuoteArgument(ByVal arg As String) As String
+        Dim s As String = System.Text.RegularExpressions.Regex.Replace(arg, "(\\*)""", "$1$1\""")
+        Return """" & System.Text.RegularExpressions.Regex.Replace(s, "(\\+)$", "$1$1") & """"
     End Function
 #End Region
 #Region "GetSizeWithUnit(ByVal srcSz As Long) As String"
