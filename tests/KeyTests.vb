@@ -94,6 +94,40 @@ Namespace Global.TextEncDec
         End Sub
 
         <Fact>
+        Public Sub LicensedImportReadsAnOldPrivateKeyFileAndStopsAtADamagedOne()
+            SetLicence()
+            Dim keyDir As String = Path.Combine(_dir, "keys")
+            Directory.CreateDirectory(keyDir)
+            Dim dlg As D_EditConfig = Track(New D_EditConfig())
+            dlg.Show()
+            CType(GetType(D_EditConfig).GetProperty("fbdFolder", System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.NonPublic).GetValue(dlg), FolderBrowserDialog).SelectedPath = keyDir
+            Click(dlg, "btnCreat", "new")
+            Dim newPub As String = Directory.GetFiles(keyDir, "PublicKey*.ted").Single()
+            File.WriteAllText(newPub.Replace("PublicKey", "PrivateKey"), "damaged")
+            ' Key files of an old version: both under the password the import tries last for them.
+            Dim legacy As String = "<LEGACY_KEY_PASSWORD>"
+            File.WriteAllText(Path.Combine(keyDir, "PublicKey01.ted"), C_EncDec.EncryptString("<RSAKeyValue>old public</RSAKeyValue>_THIS_IS_SEPARATE_old", legacy, C_EncDec.EDMODE.AES))
+            File.WriteAllText(Path.Combine(keyDir, "PrivateKey01.ted"), C_EncDec.EncryptString("<RSAKeyValue>old private</RSAKeyValue>", legacy, C_EncDec.EDMODE.AES))
+
+            UseDb("db2")
+            SetLicence()
+            Dim km As D_KeyManager = OpenKeyManager()
+            For Each keyFile As String In New String() {Path.Combine(keyDir, "PublicKey01.ted"), newPub}
+                Ctl(Of TextBox)(km, "txtFileName").Text = keyFile
+                Click(km, "btnFromFile")
+            Next
+
+            Dim keys As New C_keylist()
+            keys.LICENSEKEY = LICENCE
+            Dim row As DataRow = keys.LISTDATASET.Tables(0).Rows.Cast(Of DataRow)().Single()
+            Assert.Equal("old", CStr(row("pl_comment")))
+            Dim grp As New C_GrpKeyManager()
+            grp.LICENSEKEY = LICENCE
+            grp.GetGrpKeyId(CStr(row("pl_id")))
+            Assert.Equal("<RSAKeyValue>old private</RSAKeyValue>", grp.GrpPrivateKey)
+        End Sub
+
+        <Fact>
         Public Sub AppliedKeyBecomesTheMainWindowsGroupKey()
             SetLicence()
             Dim prv As String = SaveGroupKey("group")

@@ -92,13 +92,13 @@ Public Class D_KeyManager
                     End If
 
                     'プライベートキーファイルの読み込み
-                    If _config.LICENSEKEY <> "" Then
-                        ReadPrivateKeyFile()
-                    End If
-
-                    ' Keys that come with a private key are saved through SaveGroupKey, not added
-                    ' to the key list.
-                    If _strGrpPrvKey <> "" Then
+                    ' A private key file that is there but cannot be read stops the import, rather
+                    ' than leaving the private key of an earlier import in this dialog.
+                    If _config.LICENSEKEY <> "" AndAlso Not ReadPrivateKeyFile() Then
+                        _msg2 = "インポート未完了。"
+                    ElseIf _strGrpPrvKey <> "" Then
+                        ' Keys that come with a private key are saved through SaveGroupKey, not added
+                        ' to the key list.
                         'プライベートキーがあるものは処理を分岐
                         If Not _config.SaveGroupKey(txtComent.Text.Trim, _strPubKey, _strGrpPrvKey) Then
                             _msg2 = "インポート未完了。"
@@ -322,8 +322,8 @@ Public Class D_KeyManager
                 Try
                     _strGrpPrvKey = GarvaNex.Common.C_EncDec.DecryptString(_strEncPrv, SECRET_PASSWORD, GarvaNex.Common.C_EncDec.EDMODE.AES)
                 Catch ex As Exception
-                    '旧バージョン作成キーのフェイルセーフ
-                    _strGrpPrvKey = GarvaNex.common.C_EncDec.DecryptString(_strEncPrv, SECRET_PASSWORD, GarvaNex.common.C_EncDec.EDMODE.AES)
+                    '旧バージョン作成キーのフェイルセーフ(公開鍵ファイルの最後の試行と同じパスワード)
+                    _strGrpPrvKey = GarvaNex.common.C_EncDec.DecryptString(_strEncPrv, "<LEGACY_KEY_PASSWORD>", GarvaNex.common.C_EncDec.EDMODE.AES)
                 End Try
             Else
                 ' A missing private file is not an error: the import goes on as public-key only.
