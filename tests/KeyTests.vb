@@ -170,6 +170,27 @@ Namespace Global.TextEncDec
         End Sub
 
         <Fact>
+        Public Sub AutoKeySelectForOneFileKeepsTheChosenKeyForTheNextFiles()
+            SetLicence()
+            SaveGroupKey("group")
+            Dim cfg As New C_config()
+            cfg.IS_AUTOKEYSELECT = True
+            cfg.SetConfigToTable()
+            Apply(0)
+            Dim files As String() = {Path.Combine(_dir, "group.txt"), Path.Combine(_dir, "shared.txt")}
+            Dim main As F_Main = OpenMain()
+            For i As Integer = 0 To 1
+                File.WriteAllText(files(i), files(i))
+                Ctl(Of RadioButton)(main, If(i = 0, "rdoGroup", "rdoPublic")).Checked = True
+                Assert.True(CBool(Answering(Function() InvokeMain(main, "Encrypt", New String() {files(i)}, False, True))))
+                File.Delete(files(i))
+            Next
+            ' The shared key fails on the first file, where the group key fits; the second is the shared key's.
+            Assert.True(CBool(Answering(Function() InvokeMain(main, "Decrypt", files.Select(Function(f) f & ".enc").ToArray(), False, True))))
+            Assert.Equal(files, files.Select(Function(f) File.ReadAllText(f)).ToArray())
+        End Sub
+
+        <Fact>
         Public Sub TextForAnotherInstallsPersonalKeyIsRefusedHereAndDecryptedThere()
             Dim pubFile As String = ExportPersonalKey()
             Dim main As F_Main = OpenMain()
@@ -252,9 +273,13 @@ Namespace Global.TextEncDec
         Private Function OpenMain() As F_Main
             Dim main As F_Main = Track(New F_Main())
             For Each name As String In New String() {"initData", "initCntrl"}
-                GetType(F_Main).GetMethod(name, System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.NonPublic).Invoke(main, Nothing)
+                InvokeMain(main, name)
             Next
             Return main
+        End Function
+
+        Private Shared Function InvokeMain(ByVal main As F_Main, ByVal name As String, ParamArray args() As Object) As Object
+            Return GetType(F_Main).GetMethod(name, System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.NonPublic).Invoke(main, args)
         End Function
 
         ''' <summary>Encrypts the text with the chosen key and decrypts it back from the cipher text alone.</summary>

@@ -163,18 +163,19 @@ Public Class C_Crypter
                                 Dim grpKeyMgr As New C_GrpKeyManager
                                 grpKeyMgr.LICENSEKEY = _config.LICENSEKEY ''addition.
                                 Dim ousFingerprint As String = ""
-
+                                ''グループ鍵は別のプロバイダで試し、呼び出し元の鍵を次のファイルに残す
+                                Dim grpRsa As New System.Security.Cryptography.RSACryptoServiceProvider()
 
                                 For Each dtRow As DataRow In grpKeyMgr.GRRPKEYLIST.Tables(0).Rows
                                     grpKeyMgr.GetGrpKeyId(dtRow(2))
-                                    rsa.FromXmlString(grpKeyMgr.GrpPrivateKey)
+                                    grpRsa.FromXmlString(grpKeyMgr.GrpPrivateKey)
 
                                     frmKeyListView.Dispose()
                                     frmKeyListView = New D_BackgroundDecoding
                                     frmKeyListView.ObjectName = strEnc.Last
                                     frmKeyListView.CUTLIST = Nothing
                                     frmKeyListView.SRCLIST = CutData
-                                    frmKeyListView.EncodeProvider = rsa
+                                    frmKeyListView.EncodeProvider = grpRsa
                                     frmKeyListView.ShowInTaskbar = False
                                     frmKeyListView.Owner = _owner
 
