@@ -97,6 +97,16 @@ Namespace Global.TextEncDec
             Assert.Equal("起動パスワードが違います。", Assert.Single(_messages))
         End Sub
 
+        <Fact>
+        Public Sub SelectKeyButtonShowsTheKeyDialogAndReloads()
+            Dim main As F_Main = OpenMain()
+            Ctl(Of TextBox)(main, "txtEncrypted").Text = "before"
+            ' The dialog's OK shows its message from inside the answering timer: a second timer answers it.
+            Answering(Sub() Click(main, "btnSelectKey"))
+            Assert.Equal("選択した鍵に設定しました。", Assert.Single(_messages))
+            Assert.Equal("", Ctl(Of TextBox)(main, "txtEncrypted").Text)   ' initCntrl empties it
+        End Sub
+
 #End Region
 
 #Region " issue 5: files, clipboard, tray, command line "

@@ -44,7 +44,7 @@ Public Module TestUtil
         tm.Interval = 100
         AddHandler tm.Tick,
             Sub()
-                For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                For Each f As Form In Application.OpenForms.Cast(Of Form)().Reverse().ToList()
                     If Not f.Modal OrElse f.GetType().Name.StartsWith("D_Background") Then Continue For
                     Dim msg As System.Reflection.FieldInfo = f.GetType().GetField("msgbox_text", System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.NonPublic)
                     If msg IsNot Nothing Then Messages.Add(CStr(msg.GetValue(f)))

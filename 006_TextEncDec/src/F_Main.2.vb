@@ -264,6 +264,11 @@ Partial Public Class F_Main
         _config.SAVE_TEXT = txtNormal.Text.Trim
         _config.SetText()
         Dim _key As D_SelectKey = New D_SelectKey
+        _key.StartPosition = FormStartPosition.CenterParent
+        _key.ShowDialog(Me)
+        '鍵選択後の再読み込み、画面書き換え
+        Call initData()
+        Call initCntrl()
     End Sub
 
     Private Sub btnEditConfig_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEditConfig.Click
