@@ -67,9 +67,11 @@ Partial Public Class D_EditConfig
                         Dim decBytes As Byte() = Nothing
                         Dim gm As New C_GrpKeyManager
                         gm.LICENSEKEY = _config.LICENSEKEY
+                        byteList.Clear()
                         For Each encStr As String In strList
                             If encStr <> "" Then
                                 Dim byteStr As Byte() = Convert.FromBase64String(encStr)
+                                decBytes = Nothing
                                 For Each r As DataRow In gm.GRRPKEYLIST.Tables(0).Rows
                                     gm.GetGrpKeyId(CStr(r(2)))
                                     rsa.FromXmlString(gm.GrpPrivateKey)
@@ -79,6 +81,7 @@ Partial Public Class D_EditConfig
 
                                     End Try
                                 Next
+                                If decBytes Is Nothing Then Exit For
                                 byteList.Add(decBytes)
                             End If
 

@@ -160,9 +160,11 @@ Partial Public Class F_Main
                         '秘密鍵生成と復号化
                         _grpKey = New C_GrpKeyManager
                         _grpKey.LICENSEKEY = _config.LICENSEKEY
+                        decList.Clear()
                         For Each dat As String In encdat
                             If dat <> "" Then
                                 bytS = Convert.FromBase64String(dat)
+                                bytD = Nothing
                                 'バイト配列化に成功したら、復号化
                                 For Each row As DataRow In _grpKey.GRRPKEYLIST.Tables(0).Rows
                                     'キーリスト探索
@@ -175,6 +177,7 @@ Partial Public Class F_Main
                                     Catch ex2 As Exception
                                     End Try
                                 Next
+                                If bytD Is Nothing Then Exit For
                                 decList.Add(bytD)
                             End If
                         Next
