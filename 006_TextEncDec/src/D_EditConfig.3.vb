@@ -80,15 +80,16 @@ Partial Public Class D_EditConfig
                     Next
                 Catch decEx As Exception
                     ' Each group key is tried on each block, and decrypt failures are ignored. The
-                    ' message below appears only if no key decrypted any block.
+                    ' message below appears when a block fits no key.
                     If _config.IS_AUTOKEYSELECT = True Then
                         Dim dec() As Byte = Nothing
                         Dim comLst As New C_GrpKeyManager
                         comLst.LICENSEKEY = _config.LICENSEKEY
-
+                        arr.Clear()
                         For Each s In t
                             If s <> "" Then
                                 BK = Convert.FromBase64String(s)
+                                dec = Nothing
 
                                 '各グループキーを起動呼び出ししてないと、キーファイルにないため、TAbleを使います。
                                 For Each gdRow As DataRow In comLst.GRRPKEYLIST.Tables(0).Rows
@@ -100,6 +101,7 @@ Partial Public Class D_EditConfig
                                     Catch
                                     End Try
                                 Next
+                                If dec Is Nothing Then Exit For
                                 arr.Add(CType(dec, Byte()))
                             End If
                         Next
@@ -188,8 +190,9 @@ Partial Public Class D_EditConfig
                     Case Keys.Escape
                         '編集破棄
                         dt = dgvFixKeyList.DataSource
-                        ' Only the selected row is reverted, back to its last accepted values.
-                        dt.Rows(dgvFixKeyList.CurrentRow.Index).RejectChanges()
+                        ' Only the selected row is reverted, back to its last accepted values. The grid
+                        ' shows the table's default view, so a sorted grid row is found through it.
+                        dt.DefaultView(dgvFixKeyList.CurrentRow.Index).Row.RejectChanges()
                 End Select
             End If
         Catch ex As Exception
