@@ -327,7 +327,7 @@ Public Class C_Crypter
                     If _config.IS_DECOMPRESS AndAlso Path.GetExtension(dstFile) = ".zip" Then
                         If _config.SELECTARCNAME <> "" Then
                             Dim notreadyPasswd As String = ""
-                            If Not GarvaNex.Common.C_ZipUtil.UnZip(dstFile, dstFile.Replace(Path.GetFileName(dstFile), ""), objCauseInfo, "", notreadyPasswd) Then
+                            If Not GarvaNex.Common.C_ZipUtil.UnZip(dstFile, Path.GetDirectoryName(dstFile), objCauseInfo, "", notreadyPasswd) Then
                                 MessageBox.Show("復号処理を中止しました。" & vbCrLf & _
                                                 "(解凍中止)", _
                                                 "処理確認", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
@@ -338,7 +338,7 @@ Public Class C_Crypter
                             End If
 
                         Else
-                            If Not GarvaNex.Common.C_ZipUtil.UnZip(dstFile, dstFile.Replace(Path.GetFileName(dstFile), ""), "") Then
+                            If Not GarvaNex.Common.C_ZipUtil.UnZip(dstFile, Path.GetDirectoryName(dstFile), "") Then
                                 MessageBox.Show("復号処理を中止しました。" & vbCrLf & _
                                                 "(解凍中止)", _
                                                 "処理確認", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
@@ -350,14 +350,14 @@ Public Class C_Crypter
                             Dim lst As ArrayList = GarvaNex.Common.C_ZipUtil.ReadZipList(dstFile)
                             For Each packedFile As GarvaNex.Common.C_FileAtributeInZipFile In lst
                                 Dim arcPath As String = packedFile.FileName.Split("/")(0)
-                                If _FileDropList.Contains(Path.Combine(dstFile.Replace(Path.GetFileName(dstFile), ""), arcPath)) Then Continue For
-                                _FileDropList.Add(Path.Combine(dstFile.Replace(Path.GetFileName(dstFile), ""), arcPath))
+                                If _FileDropList.Contains(Path.Combine(Path.GetDirectoryName(dstFile), arcPath)) Then Continue For
+                                _FileDropList.Add(Path.Combine(Path.GetDirectoryName(dstFile), arcPath))
                             Next
                         End If
                         File.Delete(dstFile)
                     Else
                         If _FileDropList IsNot Nothing Then
-                            _FileDropList.Add(dstFile.Replace(".enc", ""))
+                            _FileDropList.Add(dstFile)
                         End If
                     End If
 
