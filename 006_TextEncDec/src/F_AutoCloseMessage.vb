@@ -1,14 +1,15 @@
 Imports System.Windows.Forms
 Public Class F_AutoCloseMessage
+    Private _durationTime As Integer = 2000
     Public WriteOnly Property DURATION_TIME() As Integer
         Set(ByVal value As Integer)
-            tmSleep.Interval = value
+            _durationTime = value
         End Set
     End Property
     Private Sub F_AutoCloseMessage_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Try
-            ' The notice closes about two seconds after it loads.
-            tmSleep.Interval = 2000
+            ' The notice closes DURATION_TIME milliseconds (two seconds unless set) after it loads.
+            tmSleep.Interval = _durationTime
 
             tmSleep.Start()
 
