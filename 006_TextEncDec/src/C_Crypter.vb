@@ -163,18 +163,19 @@ Public Class C_Crypter
                                 Dim grpKeyMgr As New C_GrpKeyManager
                                 grpKeyMgr.LICENSEKEY = _config.LICENSEKEY ''addition.
                                 Dim ousFingerprint As String = ""
-
+                                ''グループ鍵は別のプロバイダで試し、呼び出し元の鍵を次のファイルに残す
+                                Dim grpRsa As New System.Security.Cryptography.RSACryptoServiceProvider()
 
                                 For Each dtRow As DataRow In grpKeyMgr.GRRPKEYLIST.Tables(0).Rows
                                     grpKeyMgr.GetGrpKeyId(dtRow(2))
-                                    rsa.FromXmlString(grpKeyMgr.GrpPrivateKey)
+                                    grpRsa.FromXmlString(grpKeyMgr.GrpPrivateKey)
 
                                     frmKeyListView.Dispose()
                                     frmKeyListView = New D_BackgroundDecoding
                                     frmKeyListView.ObjectName = strEnc.Last
                                     frmKeyListView.CUTLIST = Nothing
                                     frmKeyListView.SRCLIST = CutData
-                                    frmKeyListView.EncodeProvider = rsa
+                                    frmKeyListView.EncodeProvider = grpRsa
                                     frmKeyListView.ShowInTaskbar = False
                                     frmKeyListView.Owner = _owner
 
@@ -326,7 +327,7 @@ Public Class C_Crypter
                     If _config.IS_DECOMPRESS AndAlso Path.GetExtension(dstFile) = ".zip" Then
                         If _config.SELECTARCNAME <> "" Then
                             Dim notreadyPasswd As String = ""
-                            If Not GarvaNex.Common.C_ZipUtil.UnZip(dstFile, dstFile.Replace(Path.GetFileName(dstFile), ""), objCauseInfo, "", notreadyPasswd) Then
+                            If Not GarvaNex.Common.C_ZipUtil.UnZip(dstFile, Path.GetDirectoryName(dstFile), objCauseInfo, "", notreadyPasswd) Then
                                 MessageBox.Show("復号処理を中止しました。" & vbCrLf & _
                                                 "(解凍中止)", _
                                                 "処理確認", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
@@ -337,7 +338,7 @@ Public Class C_Crypter
                             End If
 
                         Else
-                            If Not GarvaNex.Common.C_ZipUtil.UnZip(dstFile, dstFile.Replace(Path.GetFileName(dstFile), ""), "") Then
+                            If Not GarvaNex.Common.C_ZipUtil.UnZip(dstFile, Path.GetDirectoryName(dstFile), "") Then
                                 MessageBox.Show("復号処理を中止しました。" & vbCrLf & _
                                                 "(解凍中止)", _
                                                 "処理確認", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
@@ -349,14 +350,14 @@ Public Class C_Crypter
                             Dim lst As ArrayList = GarvaNex.Common.C_ZipUtil.ReadZipList(dstFile)
                             For Each packedFile As GarvaNex.Common.C_FileAtributeInZipFile In lst
                                 Dim arcPath As String = packedFile.FileName.Split("/")(0)
-                                If _FileDropList.Contains(Path.Combine(dstFile.Replace(Path.GetFileName(dstFile), ""), arcPath)) Then Continue For
-                                _FileDropList.Add(Path.Combine(dstFile.Replace(Path.GetFileName(dstFile), ""), arcPath))
+                                If _FileDropList.Contains(Path.Combine(Path.GetDirectoryName(dstFile), arcPath)) Then Continue For
+                                _FileDropList.Add(Path.Combine(Path.GetDirectoryName(dstFile), arcPath))
                             Next
                         End If
                         File.Delete(dstFile)
                     Else
                         If _FileDropList IsNot Nothing Then
-                            _FileDropList.Add(dstFile.Replace(".enc", ""))
+                            _FileDropList.Add(dstFile)
                         End If
                     End If
 
