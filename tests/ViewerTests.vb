@@ -219,7 +219,9 @@ Namespace Global.TextEncDec
         Public Sub AZipOfTheSameNameFromAnotherFolderListsItsOwnEntries()
             For Each name As String In {"one", "two"}
                 Directory.CreateDirectory(Path.Combine(_root, name))
-                Xunit.Assert.True(C_ZipUtil.Zip({Path.Combine(_src, If(name = "one", "a.txt", "b.txt"))}, Path.Combine(_root, name, "same.zip"), True, _src & Path.DirectorySeparatorChar))
+                Dim zip As String = Path.Combine(_root, name, "same.zip")
+                Xunit.Assert.True(C_ZipUtil.Zip({Path.Combine(_src, If(name = "one", "a.txt", "b.txt"))}, zip, True, _src & Path.DirectorySeparatorChar))
+                File.WriteAllBytes(zip & ".enc", C_EncDec.EncryptBinary(File.ReadAllBytes(zip), PASS, C_EncDec.EDMODE.AES))
             Next
             Dim v As F_EncZipViewer = OpenViewer()
             BrowseTo(v, Path.Combine(_root, "one"))
@@ -229,6 +231,13 @@ Namespace Global.TextEncDec
             BrowseTo(v, Path.Combine(_root, "two"))
             DoubleClick(v, Path.Combine(_root, "two", "same.zip"))
             Xunit.Assert.Equal({"b.txt"}, ListTexts(v, 0))
+
+            ' The same for an .enc of that name, decrypted into the temp folder.
+            For Each name As String In {"one", "two"}
+                BrowseTo(v, Path.Combine(_root, name))
+                DoubleClick(v, Path.Combine(_root, name, "same.zip.enc"))
+                Xunit.Assert.Equal({If(name = "one", "a.txt", "b.txt")}, ListTexts(v, 0))
+            Next
         End Sub
 
         <Xunit.Fact>

@@ -364,11 +364,12 @@ Public Class C_Crypter
                     If _config.IS_DELETESOURCEFILE Then File.Delete(strFile)
                 Else
                     dstFile = Path.Combine(_config.TEMPDIRPATH, EncFileName(EncFileName.Length - 1).Substring(0, EncFileName(EncFileName.Length - 1).Length - 4))
-                    If Not File.Exists(dstFile) Then
-                        File.WriteAllBytes(dstFile, decSR)
-                        Dim tmp As New FileInfo(dstFile)
-                        tmp.Attributes = FileAttributes.Hidden
-                    End If
+                    ' Written each time, so that an .enc of the same name from another folder
+                    ' replaces the earlier copy, which is hidden and so is unhidden first.
+                    If File.Exists(dstFile) Then File.SetAttributes(dstFile, FileAttributes.Normal)
+                    File.WriteAllBytes(dstFile, decSR)
+                    Dim tmp As New FileInfo(dstFile)
+                    tmp.Attributes = FileAttributes.Hidden
                 End If
                 lngCount += 1
             Next

@@ -648,7 +648,7 @@ Partial Public Class F_Main
                     frm.StartPosition = FormStartPosition.CenterScreen
                 End If
                 frm.ShowDialog(Me)
-                ' A failed worker leaves CUTLIST Nothing even when the dialog ends OK.
+                ' A failed worker ends the dialog with Abort and leaves CUTLIST Nothing.
                 If frm.DialogResult <> Windows.Forms.DialogResult.OK OrElse frm.CUTLIST Is Nothing Then
                     frm.Dispose()
                     MessageBox.Show("暗号化を中止しました。" & vbCrLf & Path.GetFileName(dstFile), "処理確認", MessageBoxButtons.OK, MessageBoxIcon.Warning)
