@@ -11,7 +11,7 @@ Public Class D_BackgroudProgress
         Me.Close()
     End Sub
 
-    Private Sub D_BackgroudEncoding_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub D_BackgroudProgress_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.pgbProc.Minimum = 0
         Me.pgbProc.Maximum = 100
         Me.pgbProc.Value = 0
