@@ -157,7 +157,7 @@ Public Class ExTextBox
         '数値編集の場合(数値にならない入力はそのまま)
         If Me.IsNumOnly = True AndAlso IsNumeric(Null2Zero(Me.TextValue)) Then
             '数値の表示を整える
-            Me.uconTextBox.Text = CStr(CDec(Null2Zero(Me.TextValue)).ToString(Me.TextFormat))
+            Me.uconTextBox.Text = CDec(Null2Zero(Me.TextValue)).ToString(Me.TextFormat)
         End If
     End Sub
 
@@ -168,7 +168,7 @@ Public Class ExTextBox
     Private Sub ExTextBox_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles uconTextBox.GotFocus
         If Me.IsNumOnly = True AndAlso IsNumeric(Null2Zero(Me.uconTextBox.Text)) Then
             '数値からのゼロ埋めを削除します
-            Me.uconTextBox.Text = CStr(CDec(Null2Zero(Me.uconTextBox.Text)).ToString)
+            Me.uconTextBox.Text = CDec(Null2Zero(Me.uconTextBox.Text)).ToString
         End If
     End Sub
 #End Region
