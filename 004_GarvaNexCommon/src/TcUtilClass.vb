@@ -394,28 +394,28 @@ Public Class TcUtilClass
         ''' <param name="newSize">新しいサイズ</param>
         ''' <returns>新しいサイズの ByteArray</returns>
         Private Shared Function ResizeBytesArray(bytes As Byte(), newSize As Integer) As Byte()
-            Dim shorter As Byte() = New Byte(newSize - 1) {}
+            Dim newBytes As Byte() = New Byte(newSize - 1) {}
             Dim i As Integer
             Dim j As Integer
             Dim k As Integer
             If bytes.Length <= newSize Then
 
                 For i = 0 To bytes.Length - 1
-                    shorter(i) = bytes(i)
+                    newBytes(i) = bytes(i)
                 Next
             Else
 
                 j = 0
                 For k = 0 To bytes.Length - 1
-                    shorter(j) = shorter(j) Xor bytes(k)
+                    newBytes(j) = newBytes(j) Xor bytes(k)
                     j = j + 1
 
-                    If j >= shorter.Length Then
+                    If j >= newBytes.Length Then
                         j = 0
                     End If
                 Next
             End If
-            Return shorter
+            Return newBytes
         End Function
 
     End Class
