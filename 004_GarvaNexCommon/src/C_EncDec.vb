@@ -36,15 +36,15 @@ Public Class C_EncDec
                     Dim aes As AesCryptoServiceProvider = New AesCryptoServiceProvider()
                     aes.Key = ResizeBytesArray(keysBytes, aes.Key.Length)
                     aes.IV = ResizeBytesArray(keysBytes, aes.IV.Length)
-                    Dim DecData As ICryptoTransform = aes.CreateEncryptor()
-                    CryptStream = New CryptoStream(memory, DecData, CryptoStreamMode.Write)
+                    Dim EncTrans As ICryptoTransform = aes.CreateEncryptor()
+                    CryptStream = New CryptoStream(memory, EncTrans, CryptoStreamMode.Write)
 
                 Case EDMODE.DES
                     Dim DES As New DESCryptoServiceProvider()
                     DES.Key = ResizeBytesArray(keysBytes, DES.Key.Length)
                     DES.IV = ResizeBytesArray(keysBytes, DES.IV.Length)
-                    Dim DecData As ICryptoTransform = DES.CreateEncryptor()
-                    CryptStream = New CryptoStream(memory, DecData, CryptoStreamMode.Write)
+                    Dim EncTrans As ICryptoTransform = DES.CreateEncryptor()
+                    CryptStream = New CryptoStream(memory, EncTrans, CryptoStreamMode.Write)
 
                 Case EDMODE.DPAPI
                     Dim encData As Byte() = System.Security.Cryptography.ProtectedData.Protect(strBytes, keysBytes, System.Security.Cryptography.DataProtectionScope.CurrentUser)
@@ -54,8 +54,8 @@ Public Class C_EncDec
                     Dim TripleDES As New TripleDESCryptoServiceProvider()
                     TripleDES.Key = ResizeBytesArray(keysBytes, TripleDES.Key.Length)
                     TripleDES.IV = ResizeBytesArray(keysBytes, TripleDES.IV.Length)
-                    Dim DecData As ICryptoTransform = TripleDES.CreateEncryptor()
-                    CryptStream = New CryptoStream(memory, DecData, CryptoStreamMode.Write)
+                    Dim EncTrans As ICryptoTransform = TripleDES.CreateEncryptor()
+                    CryptStream = New CryptoStream(memory, EncTrans, CryptoStreamMode.Write)
 
             End Select
 
@@ -121,7 +121,7 @@ Public Class C_EncDec
             Dim rd As StreamReader = New StreamReader(cStream, System.Text.Encoding.UTF8)
 
             'ReadToEnd
-            Dim EncStr As String = rd.ReadToEnd()
+            Dim DecStr As String = rd.ReadToEnd()
 
             'Close
             rd.Close()
@@ -129,7 +129,7 @@ Public Class C_EncDec
             mStream.Close()
 
             '結果を返す
-            Return EncStr
+            Return DecStr
 
         Catch ex As Exception
             Throw ex
@@ -158,15 +158,15 @@ Public Class C_EncDec
                     Dim aes As AesCryptoServiceProvider = New AesCryptoServiceProvider()
                     aes.Key = ResizeBytesArray(keysBytes, aes.Key.Length)
                     aes.IV = ResizeBytesArray(keysBytes, aes.IV.Length)
-                    Dim DecData As ICryptoTransform = aes.CreateEncryptor()
-                    CryptStream = New CryptoStream(memory, DecData, CryptoStreamMode.Write)
+                    Dim EncTrans As ICryptoTransform = aes.CreateEncryptor()
+                    CryptStream = New CryptoStream(memory, EncTrans, CryptoStreamMode.Write)
 
                 Case EDMODE.DES
                     Dim DES As New DESCryptoServiceProvider()
                     DES.Key = ResizeBytesArray(keysBytes, DES.Key.Length)
                     DES.IV = ResizeBytesArray(keysBytes, DES.IV.Length)
-                    Dim DecData As ICryptoTransform = DES.CreateEncryptor()
-                    CryptStream = New CryptoStream(memory, DecData, CryptoStreamMode.Write)
+                    Dim EncTrans As ICryptoTransform = DES.CreateEncryptor()
+                    CryptStream = New CryptoStream(memory, EncTrans, CryptoStreamMode.Write)
 
                 Case EDMODE.DPAPI
                     Dim encData As Byte() = System.Security.Cryptography.ProtectedData.Protect(srcBytes, keysBytes, System.Security.Cryptography.DataProtectionScope.CurrentUser)
@@ -176,8 +176,8 @@ Public Class C_EncDec
                     Dim TripleDES As New TripleDESCryptoServiceProvider()
                     TripleDES.Key = ResizeBytesArray(keysBytes, TripleDES.Key.Length)
                     TripleDES.IV = ResizeBytesArray(keysBytes, TripleDES.IV.Length)
-                    Dim DecData As ICryptoTransform = TripleDES.CreateEncryptor()
-                    CryptStream = New CryptoStream(memory, DecData, CryptoStreamMode.Write)
+                    Dim EncTrans As ICryptoTransform = TripleDES.CreateEncryptor()
+                    CryptStream = New CryptoStream(memory, EncTrans, CryptoStreamMode.Write)
 
             End Select
 
