@@ -51,9 +51,7 @@ Public Class C_Encrypter
     ''' <remarks></remarks>
     Private Function IF_EncString_EncString(ByVal src As String) As String Implements IF_EncString.EncString
 
-        Dim ret As String = BaseEncString(src, EncMode, EncKey)
-
-        Return ret
+        Return BaseEncString(src, EncMode, EncKey)
 
     End Function
 
@@ -67,9 +65,7 @@ Public Class C_Encrypter
     ''' <remarks></remarks>
     Public Function EncString(ByVal src As String, ByVal mode As EncModeType, Optional ByVal key As String = DEFAULTKEY) As String Implements IF_EncString.EncString
 
-        Dim ret As String = BaseEncString(src, mode, key)
-
-        Return ret
+        Return BaseEncString(src, mode, key)
 
     End Function
 
