@@ -104,7 +104,7 @@ Public Class C_ValueConverter
     Public Shared Function Null2Bool(ByVal obj As Object) As Boolean
 
         If obj Is Nothing Then Return False
-        If DBNull.Value.Equals(CType(obj, Object)) Then Return False
+        If DBNull.Value.Equals(obj) Then Return False
         ' Whitespace-only text counts as False.
         If CType(obj, String).Trim() = "" Then Return False
 
@@ -121,7 +121,7 @@ Public Class C_ValueConverter
     Public Shared Function Bool2Value(ByVal obj As Object) As Integer
 
         If obj Is Nothing Then Return 0
-        If DBNull.Value.Equals(CType(obj, Object)) Then Return 0
+        If DBNull.Value.Equals(obj) Then Return 0
         ' Only a value equal to zero gives 0. Text such as "False" is not numeric and gives 1.
         If IsNumeric(obj) AndAlso CInt(obj) = 0 Then Return 0
         Return 1
@@ -135,7 +135,7 @@ Public Class C_ValueConverter
     Public Shared Function Bool2String(ByVal obj As Object) As String
 
         If obj Is Nothing Then Return Boolean.FalseString
-        If DBNull.Value.Equals(CType(obj, Object)) Then Return Boolean.FalseString
+        If DBNull.Value.Equals(obj) Then Return Boolean.FalseString
         If CType(obj, String).Trim() = "" Then Return Boolean.FalseString
 
         ' Only "True" or "False" parse, in any case. Anything else throws FormatException, and the
