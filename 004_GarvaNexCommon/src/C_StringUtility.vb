@@ -202,7 +202,6 @@ Public Class C_StringUtility
                                 , Optional ByVal fixLength As Integer = 0) As Generic.List(Of Byte())
         Dim ddl As New D_StringUtility_CutByteByPatern
         Try
-            Dim CutList As New ArrayList
             Dim ret As New Generic.List(Of Byte())
             ' A source no longer than the pattern skips the dialog and comes back as a one-element
             ' list holding the same array.
