@@ -1,5 +1,4 @@
 Imports System.Data.SqlClient
-Imports System.Data.Sql
 Imports System.Data.SqlServerCe
 Imports System.Data.OleDb
 
