@@ -45,8 +45,7 @@ Public Class C_TableManager
     ''' </summary>
     Public Function NewField(Optional ByVal name As String = "", Optional ByVal type As C_NewField.TYPE = C_NewField.TYPE.INT, Optional ByVal len As Integer = 1, Optional ByVal dlen As Integer = 0, Optional ByVal ispkey As Boolean = False, Optional ByVal isuniq As Boolean = False, Optional ByVal isnotnull As Boolean = False) As C_NewField
         Try
-            Dim nf As New C_NewField(name, type, len, dlen, ispkey, isuniq, isnotnull)
-            Return nf
+            Return New C_NewField(name, type, len, dlen, ispkey, isuniq, isnotnull)
         Catch ex As Exception
             Return Nothing
         End Try

@@ -386,8 +386,7 @@ Public Class TcDbClass
                     If constrIn <> "" Then
                         constr = constrIn
                     Else
-                        Dim ext As New Exception("DBパス不明")
-                        Throw ext
+                        Throw New Exception("DBパス不明")
                     End If
                     _connection = New SqlConnection(constrIn)
                     If tblName <> "" Then
@@ -408,8 +407,7 @@ Public Class TcDbClass
                         ' flags.
                         constr = GetConstr(type)
                     Else
-                        Dim ext As New Exception("DBパス不明")
-                        Throw ext
+                        Throw New Exception("DBパス不明")
                     End If
                     _connectionCe = New SqlCeConnection(constr)
                     If tblName <> "" Then
@@ -428,8 +426,7 @@ Public Class TcDbClass
                     ElseIf _pFileFillPath <> "" Then
                         constr = GetConstr(FILETYPE.OLEDB_XLS)
                     Else
-                        Dim ext As New Exception("DBパス不明")
-                        Throw ext
+                        Throw New Exception("DBパス不明")
                     End If
                     _connectionXls = New OleDbConnection(constr)
                     If tblName <> "" Then
@@ -451,8 +448,7 @@ Public Class TcDbClass
                     ElseIf _pFileFillPath <> "" Then
                         constr = GetConstr(FILETYPE.OLEDB_CSV)
                     Else
-                        Dim ext As New Exception("DBパス不明")
-                        Throw ext
+                        Throw New Exception("DBパス不明")
                     End If
                     _connectionCsv = New OleDbConnection(constr)
                     If tblName <> "" Then
@@ -632,7 +628,6 @@ Public Class TcDbClass
         ' integer as text, or an empty string at the Integer.MaxValue limit or on an error. Both
         ' names go into the SQL text as given. The connection for type is closed on every exit.
         Dim ds As New DataSet
-        Dim rtnStr As String
         Dim intNext As Integer = 0
         Dim sql As String = "SELECT " & fieldName & " FROM " & tableName & " ORDER BY " & fieldName
         Try
@@ -671,8 +666,7 @@ Public Class TcDbClass
                     If intNext >= CType(drw(0), Integer) Then
                         intNext += 1
                     Else
-                        rtnStr = intNext.ToString
-                        Return rtnStr
+                        Return intNext.ToString
                     End If
                 Next
                 'For busユーザーIDの処理
@@ -680,20 +674,16 @@ Public Class TcDbClass
                     ' 2147483646 is Integer.MaxValue minus one, so only a run that reaches
                     ' 2147483647 lands here. For example, a last value of 2147483646 pushes the
                     ' count to 2147483647, and the caller gets an empty string instead of an ID.
-                    rtnStr = ""
-                    Return rtnStr
+                    Return ""
                 Else
-                    rtnStr = intNext.ToString
-                    Return rtnStr
+                    Return intNext.ToString
                 End If
             Else
                 If Not ds Is Nothing Then
                     ' Reached when the table has no rows, so the first ID handed out is "0".
-                    rtnStr = "0"
-                    Return rtnStr
+                    Return "0"
                 Else
-                    rtnStr = ""
-                    Return rtnStr
+                    Return ""
                 End If
             End If
         Catch ex As Exception
