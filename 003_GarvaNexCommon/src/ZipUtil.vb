@@ -25,11 +25,11 @@ Public Class C_ZipUtil
             End If
 
 
-            Dim GetRunning As IntPtr = GetProcAddress(LibHandle, ARCHIVER_PROCEDURE_NAME & "GetRunning")
-            If GetRunning = IntPtr.Zero Then Return False
-            Dim GetDllVersion As ExecuteGetRunning = DirectCast(Marshal.GetDelegateForFunctionPointer(GetRunning, GetType(ExecuteGetRunning)), ExecuteGetRunning)
+            Dim GetRunningAdr As IntPtr = GetProcAddress(LibHandle, ARCHIVER_PROCEDURE_NAME & "GetRunning")
+            If GetRunningAdr = IntPtr.Zero Then Return False
+            Dim GetRunning As ExecuteGetRunning = DirectCast(Marshal.GetDelegateForFunctionPointer(GetRunningAdr, GetType(ExecuteGetRunning)), ExecuteGetRunning)
             ' Any nonzero result stops the call before a command is built.
-            If GetDllVersion() <> 0 Then Return False
+            If GetRunning() <> 0 Then Return False
 
             Dim strFiles As String = ""
 
@@ -109,10 +109,10 @@ Public Class C_ZipUtil
                 defOpt = "-p" & arcInfo.defPassword & " "
             End If
 
-            Dim GetRunning As IntPtr = GetProcAddress(LibHandle, ARCHIVER_PROCEDURE_NAME & "GetRunning")
-            If GetRunning = IntPtr.Zero Then Return False
-            Dim GetDllVersion As ExecuteGetRunning = DirectCast(Marshal.GetDelegateForFunctionPointer(GetRunning, GetType(ExecuteGetRunning)), ExecuteGetRunning)
-            If GetDllVersion() <> 0 Then Return False
+            Dim GetRunningAdr As IntPtr = GetProcAddress(LibHandle, ARCHIVER_PROCEDURE_NAME & "GetRunning")
+            If GetRunningAdr = IntPtr.Zero Then Return False
+            Dim GetRunning As ExecuteGetRunning = DirectCast(Marshal.GetDelegateForFunctionPointer(GetRunningAdr, GetType(ExecuteGetRunning)), ExecuteGetRunning)
+            If GetRunning() <> 0 Then Return False
 
             Dim res As Integer = 0
             Try
@@ -225,11 +225,11 @@ Public Class C_ZipUtil
                 defOpt = "-p" & arcinfo.defPassword & " "
             End If
 
-            Dim GetRunning As IntPtr = GetProcAddress(LibHandle, ARCHIVER_PROCEDURE_NAME & "GetRunning")
-            If GetRunning = IntPtr.Zero Then Throw New Exception("API取得エラー")
-            Dim GetDllVersion As ExecuteGetRunning = _
-                DirectCast(Marshal.GetDelegateForFunctionPointer(GetRunning, GetType(ExecuteGetRunning)), ExecuteGetRunning)
-            If GetDllVersion() <> 0 Then Throw New Exception("無効な拡張子")
+            Dim GetRunningAdr As IntPtr = GetProcAddress(LibHandle, ARCHIVER_PROCEDURE_NAME & "GetRunning")
+            If GetRunningAdr = IntPtr.Zero Then Throw New Exception("API取得エラー")
+            Dim GetRunning As ExecuteGetRunning = _
+                DirectCast(Marshal.GetDelegateForFunctionPointer(GetRunningAdr, GetType(ExecuteGetRunning)), ExecuteGetRunning)
+            If GetRunning() <> 0 Then Throw New Exception("無効な拡張子")
 
             Dim GetFileCountAdr As IntPtr = GetProcAddress(LibHandle, ARCHIVER_PROCEDURE_NAME & "GetFileCount")
             If GetFileCountAdr = IntPtr.Zero Then Throw New Exception("API取得エラー(2)")
@@ -485,9 +485,9 @@ Public Class C_ZipUtil
             End If
 
 
-            Dim GetFileSpec As IntPtr = GetProcAddress(LibHandle, ARCHIVER_PROCEDURE_NAME & "GetFileCount")
-            If GetFileSpec = IntPtr.Zero Then Return 0
-            Dim GetFileCount As ExecuteFileCount = DirectCast(Marshal.GetDelegateForFunctionPointer(GetFileSpec, GetType(ExecuteFileCount)), ExecuteFileCount)
+            Dim GetFileCountAdr As IntPtr = GetProcAddress(LibHandle, ARCHIVER_PROCEDURE_NAME & "GetFileCount")
+            If GetFileCountAdr = IntPtr.Zero Then Return 0
+            Dim GetFileCount As ExecuteFileCount = DirectCast(Marshal.GetDelegateForFunctionPointer(GetFileCountAdr, GetType(ExecuteFileCount)), ExecuteFileCount)
 
             Dim res As Integer = 0
 
