@@ -549,7 +549,7 @@ Public Class C_ZipUtil
 
         ' Ticks are 100 ns, so dividing by 10000 gives milliseconds. The "/" operator yields a
         ' Double that is rounded back to Long.
-        Return (CType(a - TICKS_AT_EPOCH, Long) / 10000)
+        Return ((a - TICKS_AT_EPOCH) / 10000)
 
     End Function
 
@@ -559,7 +559,7 @@ Public Class C_ZipUtil
 
         ' This is the inverse of toEpochTime; for example, 1000 ms adds 10,000,000 ticks to the
         ' epoch, and the result is shown in local time.
-        Dim obj As New DateTime((epo * CType(10000, Long)) + TICKS_AT_EPOCH)
+        Dim obj As New DateTime((epo * 10000) + TICKS_AT_EPOCH)
 
         Return obj.ToLocalTime()
     End Function
