@@ -489,11 +489,7 @@ Public Class C_ZipUtil
             If GetFileCountAdr = IntPtr.Zero Then Return 0
             Dim GetFileCount As ExecuteFileCount = DirectCast(Marshal.GetDelegateForFunctionPointer(GetFileCountAdr, GetType(ExecuteFileCount)), ExecuteFileCount)
 
-            Dim res As Integer = 0
-
-            res = GetFileCount.Invoke(zFile)
-
-            Return res
+            Return GetFileCount.Invoke(zFile)
 
         Catch ex As Exception
             Return -1
@@ -559,9 +555,7 @@ Public Class C_ZipUtil
 
         ' This is the inverse of toEpochTime; for example, 1000 ms adds 10,000,000 ticks to the
         ' epoch, and the result is shown in local time.
-        Dim obj As New DateTime((epo * 10000) + TICKS_AT_EPOCH)
-
-        Return obj.ToLocalTime()
+        Return New DateTime((epo * 10000) + TICKS_AT_EPOCH).ToLocalTime()
     End Function
 
     ''' <summary>
