@@ -1,8 +1,3 @@
-Imports System.Object
-
-Imports System.IO
-Imports System.IO.Path
-Imports java.io
 Imports java.util.zip
 
 
