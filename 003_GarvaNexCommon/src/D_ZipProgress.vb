@@ -119,8 +119,6 @@ Public Class D_ZipProgress
         Dim zos As java.util.zip.ZipOutputStream = Nothing
         Dim fis As java.io.FileInputStream = Nothing
 
-        ' CRC32 作成 
-        Dim crc As CRC32 = Nothing
         Try
 
             '///////////////////////////////////////////////////////////////////////////////

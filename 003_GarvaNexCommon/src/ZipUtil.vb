@@ -503,7 +503,6 @@ Public Class C_ZipUtil
     Public Shared Function CountFileInZipList(ByVal zFile As String) As Integer
         Dim fi As New FileInputStream(zFile)
         Dim zis As New ZipInputStream(fi)
-        Dim dirbuf As New ArrayList
         Dim res As Integer = 0
         Try
             While True
