@@ -66,7 +66,7 @@ Public Class D_UnZipProgress
     ''' <summary>
     ''' ロード
     ''' </summary>
-    Private Sub D_Progress_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub D_UnZipProgress_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             bgwThread.WorkerReportsProgress = True
             bgwThread.WorkerSupportsCancellation = True

@@ -98,7 +98,7 @@ Public Class D_ZipProgress
         Me.Close()
     End Sub
 
-    Private Sub D_Progress_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub D_ZipProgress_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             bgwThread.WorkerReportsProgress = True
             bgwThread.WorkerSupportsCancellation = True
