@@ -295,10 +295,10 @@ Public Class C_ZipUtil
 
 
             If res = 0 Then
-                Dim inhl As ArrayList = GetFileSpec(ret)
-                If inhl Is Nothing Then Return Nothing
+                Dim listLines As ArrayList = GetFileSpec(ret)
+                If listLines Is Nothing Then Return Nothing
 
-                For Each sr As String In inhl
+                For Each sr As String In listLines
                     Dim inDat As New C_FileAtributeInZipFile
                     ' Listing lines are read by fixed columns: the timestamp is in characters 0 to
                     ' 18, the size in 26 to 37 and the name from 53 on, so a shorter line throws
@@ -426,18 +426,18 @@ Public Class C_ZipUtil
 
         Try
             While True
-                Dim ftmp As ZipEntry = zis.getNextEntry()
+                Dim entry As ZipEntry = zis.getNextEntry()
                 Dim inDat As New C_FileAtributeInZipFile
-                If ftmp Is Nothing Then
+                If entry Is Nothing Then
                     Exit While
                 End If
-                If ftmp.isDirectory = False Then
+                If entry.isDirectory = False Then
 
-                    inDat.FileName = ftmp.getName()
+                    inDat.FileName = entry.getName()
 
-                    inDat.LastWriteDateTime = fromEpochTime(ftmp.getTime())
+                    inDat.LastWriteDateTime = fromEpochTime(entry.getTime())
                     ' ZipEntry.getSize returns -1 when the header does not record the size.
-                    inDat.Size = ftmp.getSize()
+                    inDat.Size = entry.getSize()
 
                     dirbuf.Add(inDat)
                 End If
@@ -506,11 +506,11 @@ Public Class C_ZipUtil
         Dim res As Integer = 0
         Try
             While True
-                Dim ftmp As ZipEntry = zis.getNextEntry()
-                If ftmp Is Nothing Then
+                Dim entry As ZipEntry = zis.getNextEntry()
+                If entry Is Nothing Then
                     Exit While
                 End If
-                If ftmp.isDirectory = False Then
+                If entry.isDirectory = False Then
                     res += 1
                 End If
             End While
@@ -540,11 +540,11 @@ Public Class C_ZipUtil
     ' New Epoch Time
     Public Shared Function toEpochTime(ByVal dt As DateTime) As Long
         Dim TICKS_AT_EPOCH As Long = 621355968000000000L
-        Dim a As Long = dt.ToUniversalTime().Ticks
+        Dim utcTicks As Long = dt.ToUniversalTime().Ticks
 
         ' Ticks are 100 ns, so dividing by 10000 gives milliseconds. The "/" operator yields a
         ' Double that is rounded back to Long.
-        Return ((a - TICKS_AT_EPOCH) / 10000)
+        Return ((utcTicks - TICKS_AT_EPOCH) / 10000)
 
     End Function
 
