@@ -1,8 +1,3 @@
-Imports System.Object
-
-Imports System.IO
-Imports System.IO.Path
-Imports java.io
 Imports java.util.zip
 
 
@@ -103,7 +98,7 @@ Public Class D_ZipProgress
         Me.Close()
     End Sub
 
-    Private Sub D_Progress_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub D_ZipProgress_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             bgwThread.WorkerReportsProgress = True
             bgwThread.WorkerSupportsCancellation = True
@@ -124,8 +119,6 @@ Public Class D_ZipProgress
         Dim zos As java.util.zip.ZipOutputStream = Nothing
         Dim fis As java.io.FileInputStream = Nothing
 
-        ' CRC32 作成 
-        Dim crc As CRC32 = Nothing
         Try
 
             '///////////////////////////////////////////////////////////////////////////////

@@ -25,11 +25,11 @@ Public Class C_ZipUtil
             End If
 
 
-            Dim GetRunning As IntPtr = GetProcAddress(LibHandle, ARCHIVER_PROCEDURE_NAME & "GetRunning")
-            If GetRunning = IntPtr.Zero Then Return False
-            Dim GetDllVersion As ExecuteGetRunning = DirectCast(Marshal.GetDelegateForFunctionPointer(GetRunning, GetType(ExecuteGetRunning)), ExecuteGetRunning)
+            Dim GetRunningAdr As IntPtr = GetProcAddress(LibHandle, ARCHIVER_PROCEDURE_NAME & "GetRunning")
+            If GetRunningAdr = IntPtr.Zero Then Return False
+            Dim GetRunning As ExecuteGetRunning = DirectCast(Marshal.GetDelegateForFunctionPointer(GetRunningAdr, GetType(ExecuteGetRunning)), ExecuteGetRunning)
             ' Any nonzero result stops the call before a command is built.
-            If GetDllVersion() <> 0 Then Return False
+            If GetRunning() <> 0 Then Return False
 
             Dim strFiles As String = ""
 
@@ -109,10 +109,10 @@ Public Class C_ZipUtil
                 defOpt = "-p" & arcInfo.defPassword & " "
             End If
 
-            Dim GetRunning As IntPtr = GetProcAddress(LibHandle, ARCHIVER_PROCEDURE_NAME & "GetRunning")
-            If GetRunning = IntPtr.Zero Then Return False
-            Dim GetDllVersion As ExecuteGetRunning = DirectCast(Marshal.GetDelegateForFunctionPointer(GetRunning, GetType(ExecuteGetRunning)), ExecuteGetRunning)
-            If GetDllVersion() <> 0 Then Return False
+            Dim GetRunningAdr As IntPtr = GetProcAddress(LibHandle, ARCHIVER_PROCEDURE_NAME & "GetRunning")
+            If GetRunningAdr = IntPtr.Zero Then Return False
+            Dim GetRunning As ExecuteGetRunning = DirectCast(Marshal.GetDelegateForFunctionPointer(GetRunningAdr, GetType(ExecuteGetRunning)), ExecuteGetRunning)
+            If GetRunning() <> 0 Then Return False
 
             Dim res As Integer = 0
             Try
@@ -225,11 +225,11 @@ Public Class C_ZipUtil
                 defOpt = "-p" & arcinfo.defPassword & " "
             End If
 
-            Dim GetRunning As IntPtr = GetProcAddress(LibHandle, ARCHIVER_PROCEDURE_NAME & "GetRunning")
-            If GetRunning = IntPtr.Zero Then Throw New Exception("API取得エラー")
-            Dim GetDllVersion As ExecuteGetRunning = _
-                DirectCast(Marshal.GetDelegateForFunctionPointer(GetRunning, GetType(ExecuteGetRunning)), ExecuteGetRunning)
-            If GetDllVersion() <> 0 Then Throw New Exception("無効な拡張子")
+            Dim GetRunningAdr As IntPtr = GetProcAddress(LibHandle, ARCHIVER_PROCEDURE_NAME & "GetRunning")
+            If GetRunningAdr = IntPtr.Zero Then Throw New Exception("API取得エラー")
+            Dim GetRunning As ExecuteGetRunning = _
+                DirectCast(Marshal.GetDelegateForFunctionPointer(GetRunningAdr, GetType(ExecuteGetRunning)), ExecuteGetRunning)
+            If GetRunning() <> 0 Then Throw New Exception("無効な拡張子")
 
             Dim GetFileCountAdr As IntPtr = GetProcAddress(LibHandle, ARCHIVER_PROCEDURE_NAME & "GetFileCount")
             If GetFileCountAdr = IntPtr.Zero Then Throw New Exception("API取得エラー(2)")
@@ -295,10 +295,10 @@ Public Class C_ZipUtil
 
 
             If res = 0 Then
-                Dim inhl As ArrayList = GetFileSpec(ret)
-                If inhl Is Nothing Then Return Nothing
+                Dim listLines As ArrayList = GetFileSpec(ret)
+                If listLines Is Nothing Then Return Nothing
 
-                For Each sr As String In inhl
+                For Each sr As String In listLines
                     Dim inDat As New C_FileAtributeInZipFile
                     ' Listing lines are read by fixed columns: the timestamp is in characters 0 to
                     ' 18, the size in 26 to 37 and the name from 53 on, so a shorter line throws
@@ -426,18 +426,18 @@ Public Class C_ZipUtil
 
         Try
             While True
-                Dim ftmp As ZipEntry = zis.getNextEntry()
+                Dim entry As ZipEntry = zis.getNextEntry()
                 Dim inDat As New C_FileAtributeInZipFile
-                If ftmp Is Nothing Then
+                If entry Is Nothing Then
                     Exit While
                 End If
-                If ftmp.isDirectory = False Then
+                If entry.isDirectory = False Then
 
-                    inDat.FileName = ftmp.getName()
+                    inDat.FileName = entry.getName()
 
-                    inDat.LastWriteDateTime = fromEpochTime(ftmp.getTime())
+                    inDat.LastWriteDateTime = fromEpochTime(entry.getTime())
                     ' ZipEntry.getSize returns -1 when the header does not record the size.
-                    inDat.Size = ftmp.getSize()
+                    inDat.Size = entry.getSize()
 
                     dirbuf.Add(inDat)
                 End If
@@ -485,15 +485,11 @@ Public Class C_ZipUtil
             End If
 
 
-            Dim GetFileSpec As IntPtr = GetProcAddress(LibHandle, ARCHIVER_PROCEDURE_NAME & "GetFileCount")
-            If GetFileSpec = IntPtr.Zero Then Return 0
-            Dim GetFileCount As ExecuteFileCount = DirectCast(Marshal.GetDelegateForFunctionPointer(GetFileSpec, GetType(ExecuteFileCount)), ExecuteFileCount)
+            Dim GetFileCountAdr As IntPtr = GetProcAddress(LibHandle, ARCHIVER_PROCEDURE_NAME & "GetFileCount")
+            If GetFileCountAdr = IntPtr.Zero Then Return 0
+            Dim GetFileCount As ExecuteFileCount = DirectCast(Marshal.GetDelegateForFunctionPointer(GetFileCountAdr, GetType(ExecuteFileCount)), ExecuteFileCount)
 
-            Dim res As Integer = 0
-
-            res = GetFileCount.Invoke(zFile)
-
-            Return res
+            Return GetFileCount.Invoke(zFile)
 
         Catch ex As Exception
             Return -1
@@ -507,15 +503,14 @@ Public Class C_ZipUtil
     Public Shared Function CountFileInZipList(ByVal zFile As String) As Integer
         Dim fi As New FileInputStream(zFile)
         Dim zis As New ZipInputStream(fi)
-        Dim dirbuf As New ArrayList
         Dim res As Integer = 0
         Try
             While True
-                Dim ftmp As ZipEntry = zis.getNextEntry()
-                If ftmp Is Nothing Then
+                Dim entry As ZipEntry = zis.getNextEntry()
+                If entry Is Nothing Then
                     Exit While
                 End If
-                If ftmp.isDirectory = False Then
+                If entry.isDirectory = False Then
                     res += 1
                 End If
             End While
@@ -545,11 +540,11 @@ Public Class C_ZipUtil
     ' New Epoch Time
     Public Shared Function toEpochTime(ByVal dt As DateTime) As Long
         Dim TICKS_AT_EPOCH As Long = 621355968000000000L
-        Dim a As Long = dt.ToUniversalTime().Ticks
+        Dim utcTicks As Long = dt.ToUniversalTime().Ticks
 
         ' Ticks are 100 ns, so dividing by 10000 gives milliseconds. The "/" operator yields a
         ' Double that is rounded back to Long.
-        Return (CType(a - TICKS_AT_EPOCH, Long) / 10000)
+        Return ((utcTicks - TICKS_AT_EPOCH) / 10000)
 
     End Function
 
@@ -559,9 +554,7 @@ Public Class C_ZipUtil
 
         ' This is the inverse of toEpochTime; for example, 1000 ms adds 10,000,000 ticks to the
         ' epoch, and the result is shown in local time.
-        Dim obj As New DateTime((epo * CType(10000, Long)) + TICKS_AT_EPOCH)
-
-        Return obj.ToLocalTime()
+        Return New DateTime((epo * 10000) + TICKS_AT_EPOCH).ToLocalTime()
     End Function
 
     ''' <summary>
