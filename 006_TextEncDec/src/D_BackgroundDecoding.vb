@@ -107,7 +107,7 @@ Public Class D_BackgroundDecoding
         Me.Close()
 
     End Sub
-    Private Sub D_BackgroudEncoding_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub D_BackgroundDecoding_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         _config = New C_config
         _IsMulti = False
         _UseThreadNum = 1
