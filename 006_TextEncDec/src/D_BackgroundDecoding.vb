@@ -334,7 +334,6 @@ Public Class D_BackgroundDecoding
             Dim start As Integer
             Dim finish As Integer
 
-            Dim b As Byte()
             ' Only started when _UseThreadNum is 4, so this is the third quarter.
             start = CInt(_srcList.Count * 2 / _UseThreadNum)
             finish = CInt(_srcList.Count * 3 / _UseThreadNum) - 1
@@ -363,8 +362,7 @@ Public Class D_BackgroundDecoding
 
                     Exit Sub
                 End If
-                b = rsa.Decrypt(_srcList(i), True)
-                _cutList3.Add(b)
+                _cutList3.Add(rsa.Decrypt(_srcList(i), True))
                 Progress = CInt(counter / _srcList.Count * 100)
                 If Not preProgress = Progress Then
                     worker.ReportProgress(Progress)
@@ -396,7 +394,6 @@ Public Class D_BackgroundDecoding
             Dim start As Integer
             Dim finish As Integer
 
-            Dim b As Byte()
             ' Only started when _UseThreadNum is 4. The last block is taken as the end so no
             ' rounding can drop the tail.
             start = CInt(_srcList.Count * 3 / _UseThreadNum)
@@ -429,8 +426,7 @@ Public Class D_BackgroundDecoding
 
                     Exit Sub
                 End If
-                b = rsa.Decrypt(_srcList(i), True)
-                _cutList4.Add(b)
+                _cutList4.Add(rsa.Decrypt(_srcList(i), True))
                 Progress = CInt(counter / _srcList.Count * 100)
                 If Not preProgress = Progress Then
                     worker.ReportProgress(Progress)
