@@ -73,7 +73,6 @@ Public Class C_Crypter
                             Optional ByVal isEveryTimePassword As Boolean = False, _
                             Optional ByVal mode As VIEW_MODE = VIEW_MODE.OUTPUT, Optional ByVal edmethod As ED_METHODTYPE = ED_METHODTYPE.NONE) As Boolean
         Try
-            Dim wkDfl As New Collections.ArrayList
             Dim stDate As Date = Now
             Dim lngCount As Integer = 0
             Dim objCauseInfo As New GarvaNex.Common.C_ZipUtil.ArciveInfo
@@ -159,10 +158,8 @@ Public Class C_Crypter
                         Else
                             isSuccess = False
                             If _config.IS_AUTOKEYSELECT Then
-                                Dim objDec As Byte() = Nothing
                                 Dim grpKeyMgr As New C_GrpKeyManager
                                 grpKeyMgr.LICENSEKEY = _config.LICENSEKEY ''addition.
-                                Dim ousFingerprint As String = ""
                                 ''グループ鍵は別のプロバイダで試し、呼び出し元の鍵を次のファイルに残す
                                 Dim grpRsa As New System.Security.Cryptography.RSACryptoServiceProvider()
 
