@@ -253,7 +253,7 @@ Public Class C_Crypter
 
                             Dim fl As New C_FixPassList
 
-                            fl.AddFixPassword(Password, "FD:" & Path.GetFileName(Path.GetFileName(strFile)) & "_" & _config.ED_METHOD.ToString)
+                            fl.AddFixPassword(Password, "FD:" & Path.GetFileName(strFile) & "_" & _config.ED_METHOD.ToString)
 
                         Catch ex As Exception
                             '復号失敗した場合に固定パスをプールから取り出す
