@@ -75,18 +75,18 @@ Public Class C_Crypter
         Try
             Dim stDate As Date = Now
             Dim lngCount As Integer = 0
-            Dim objCauseInfo As New GarvaNex.Common.C_ZipUtil.ArciveInfo
+            Dim arcInfo As New GarvaNex.Common.C_ZipUtil.ArciveInfo
 
 
             Dim decMethod As C_config.FILEEDMODE
             Dim objArcList As New C_ArcList
-            Dim Arclist As New C_ArcPassList
-            objCauseInfo.password = Arclist.GetPasswords()
+            Dim arcPassList As New C_ArcPassList
+            arcInfo.password = arcPassList.GetPasswords()
 
-            objCauseInfo.path = _config.SELECTARCNAME
+            arcInfo.path = _config.SELECTARCNAME
 
-            objCauseInfo.apiName = objArcList.GetAPIName(_config.SELECTARCNAME)
-            objCauseInfo.defPassword = _config.ARCPASSWORD
+            arcInfo.apiName = objArcList.GetAPIName(_config.SELECTARCNAME)
+            arcInfo.defPassword = _config.ARCPASSWORD
 
 
             For Each strFile As String In fileName
@@ -324,14 +324,14 @@ Public Class C_Crypter
                     If _config.IS_DECOMPRESS AndAlso Path.GetExtension(dstFile) = ".zip" Then
                         If _config.SELECTARCNAME <> "" Then
                             Dim notreadyPasswd As String = ""
-                            If Not GarvaNex.Common.C_ZipUtil.UnZip(dstFile, Path.GetDirectoryName(dstFile), objCauseInfo, "", notreadyPasswd) Then
+                            If Not GarvaNex.Common.C_ZipUtil.UnZip(dstFile, Path.GetDirectoryName(dstFile), arcInfo, "", notreadyPasswd) Then
                                 MessageBox.Show("復号処理を中止しました。" & vbCrLf & _
                                                 "(解凍中止)", _
                                                 "処理確認", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
                                 Return False
                             End If
                             If notreadyPasswd <> "" Then
-                                Arclist.AddFixPassword(notreadyPasswd, "AU:" & Path.GetFileName(dstFile))
+                                arcPassList.AddFixPassword(notreadyPasswd, "AU:" & Path.GetFileName(dstFile))
                             End If
 
                         Else
