@@ -111,8 +111,8 @@ Public Class C_Crypter
                 Dim decSR As Byte() = Nothing
                 Select Case _CryptType
                     Case CRYPTTYPEID.PUBLICKEY
-                        Dim MaxIllegalNum As Integer = C_CryptUtility.GetRGBLengthOAEPPadding(rsa.KeySize, C_CryptUtility.PADDING_TYPE.SHA1)
-                        Dim CutData As List(Of Byte()) = C_StringUtility.CutByteByPatern(SR, Encoding.UTF8.GetBytes("_THIS_IS_SEPARATE_"), strEnc.Last, MaxIllegalNum)
+                        Dim maxBlockLength As Integer = C_CryptUtility.GetRGBLengthOAEPPadding(rsa.KeySize, C_CryptUtility.PADDING_TYPE.SHA1)
+                        Dim CutData As List(Of Byte()) = C_StringUtility.CutByteByPatern(SR, Encoding.UTF8.GetBytes("_THIS_IS_SEPARATE_"), strEnc.Last, maxBlockLength)
                         If CutData Is Nothing Then ''分割置き換え文字等なし
                             MessageBox.Show("復号処理を中止しました" & vbCrLf & _
                                              "(未対応フォーマット)", _
@@ -124,7 +124,7 @@ Public Class C_Crypter
                             Try
                                 Dim tmpDec As Byte()
                                 tmpDec = C_EncDec.DecryptBinary(SR, M_common.DEF_PASS_RSA, C_EncDec.EDMODE.AES)
-                                CutData = C_StringUtility.CutByteByPatern(tmpDec, Encoding.UTF8.GetBytes("_THIS_IS_SEPARATE_"), strEnc.Last, MaxIllegalNum)
+                                CutData = C_StringUtility.CutByteByPatern(tmpDec, Encoding.UTF8.GetBytes("_THIS_IS_SEPARATE_"), strEnc.Last, maxBlockLength)
                                 If CutData Is Nothing Then ''分割置き換え文字等なし
                                     MessageBox.Show("復号処理を中止しました" & vbCrLf & _
                                                     "(フォーマット異常)", _
