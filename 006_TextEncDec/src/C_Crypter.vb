@@ -137,23 +137,23 @@ Public Class C_Crypter
                             End Try
                         End If
 
-                        Dim frmKeyListView As New D_BackgroundDecoding
-                        frmKeyListView.ObjectName = strEnc.Last
-                        frmKeyListView.CUTLIST = Nothing
-                        frmKeyListView.SRCLIST = CutData
-                        frmKeyListView.EncodeProvider = rsa
-                        frmKeyListView.ShowInTaskbar = False
-                        frmKeyListView.Owner = _owner
+                        Dim frmDecoding As New D_BackgroundDecoding
+                        frmDecoding.ObjectName = strEnc.Last
+                        frmDecoding.CUTLIST = Nothing
+                        frmDecoding.SRCLIST = CutData
+                        frmDecoding.EncodeProvider = rsa
+                        frmDecoding.ShowInTaskbar = False
+                        frmDecoding.Owner = _owner
 
                         If _owner.WindowState = FormWindowState.Normal Then
-                            frmKeyListView.StartPosition = FormStartPosition.CenterParent
+                            frmDecoding.StartPosition = FormStartPosition.CenterParent
                         Else
-                            frmKeyListView.StartPosition = FormStartPosition.CenterScreen
+                            frmDecoding.StartPosition = FormStartPosition.CenterScreen
                         End If
-                        frmKeyListView.ShowDialog(_owner)
+                        frmDecoding.ShowDialog(_owner)
 
                         Dim isSuccess As Boolean
-                        If frmKeyListView.DialogResult = Windows.Forms.DialogResult.OK And frmKeyListView.CUTLIST IsNot Nothing Then ''成功
+                        If frmDecoding.DialogResult = Windows.Forms.DialogResult.OK And frmDecoding.CUTLIST IsNot Nothing Then ''成功
                             isSuccess = True
                         Else
                             isSuccess = False
@@ -167,53 +167,53 @@ Public Class C_Crypter
                                     grpKeyMgr.GetGrpKeyId(dtRow(2))
                                     grpRsa.FromXmlString(grpKeyMgr.GrpPrivateKey)
 
-                                    frmKeyListView.Dispose()
-                                    frmKeyListView = New D_BackgroundDecoding
-                                    frmKeyListView.ObjectName = strEnc.Last
-                                    frmKeyListView.CUTLIST = Nothing
-                                    frmKeyListView.SRCLIST = CutData
-                                    frmKeyListView.EncodeProvider = grpRsa
-                                    frmKeyListView.ShowInTaskbar = False
-                                    frmKeyListView.Owner = _owner
+                                    frmDecoding.Dispose()
+                                    frmDecoding = New D_BackgroundDecoding
+                                    frmDecoding.ObjectName = strEnc.Last
+                                    frmDecoding.CUTLIST = Nothing
+                                    frmDecoding.SRCLIST = CutData
+                                    frmDecoding.EncodeProvider = grpRsa
+                                    frmDecoding.ShowInTaskbar = False
+                                    frmDecoding.Owner = _owner
 
                                     If _owner.WindowState = FormWindowState.Normal Then
-                                        frmKeyListView.StartPosition = FormStartPosition.CenterParent
+                                        frmDecoding.StartPosition = FormStartPosition.CenterParent
                                     Else
-                                        frmKeyListView.StartPosition = FormStartPosition.CenterScreen
+                                        frmDecoding.StartPosition = FormStartPosition.CenterScreen
                                     End If
-                                    frmKeyListView.ShowDialog(_owner)
-                                    If frmKeyListView.DialogResult = Windows.Forms.DialogResult.OK And frmKeyListView.CUTLIST IsNot Nothing Then ''成功
+                                    frmDecoding.ShowDialog(_owner)
+                                    If frmDecoding.DialogResult = Windows.Forms.DialogResult.OK And frmDecoding.CUTLIST IsNot Nothing Then ''成功
                                         isSuccess = True
                                         Exit For
                                     Else
-                                        If frmKeyListView.DialogResult = Windows.Forms.DialogResult.Cancel Then
+                                        If frmDecoding.DialogResult = Windows.Forms.DialogResult.Cancel Then
                                             MessageBox.Show("復号処理を中止しました" & vbCrLf & _
                                                             "(キャンセル)", _
                                                             "処理確認", MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                                            frmKeyListView.Dispose()
+                                            frmDecoding.Dispose()
                                             Return False ''終了
                                         End If
 
                                     End If
                                 Next
-                                If frmKeyListView.DialogResult <> DialogResult.OK Then
+                                If frmDecoding.DialogResult <> DialogResult.OK Then
                                     MessageBox.Show("復号処理を中止しました" & vbCrLf & _
                                                         "(データ異常AKS)", _
                                                         "処理確認", MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                                    frmKeyListView.Dispose()
+                                    frmDecoding.Dispose()
                                     Return False
                                 End If
                             Else
                                 MessageBox.Show("復号処理を中止しました" & vbCrLf & _
                                                         "(データ異常２)", _
                                                         "処理確認", MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                                frmKeyListView.Dispose()
+                                frmDecoding.Dispose()
                                 Return False
                             End If
                         End If
 
                         If isSuccess Then
-                            decSR = C_StringUtility.JoinByte(frmKeyListView.CUTLIST)
+                            decSR = C_StringUtility.JoinByte(frmDecoding.CUTLIST)
                         Else
                             MessageBox.Show("該当鍵がありません", "処理確認", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                             Return False
