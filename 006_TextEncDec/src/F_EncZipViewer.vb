@@ -1547,7 +1547,7 @@ Public Class F_EncZipViewer
         If srcSz < 0 Then
             Return "-"
         Else
-            Return CStr(IIf(srcSz >= 1048576, (CDbl(srcSz / 1024 / 1024).ToString("#,##0") & "MB"), IIf(srcSz >= 1024, (CDbl(srcSz / 1024).ToString("#,##0") & "KB"), srcSz.ToString("#,##0"))))
+            Return CStr(IIf(srcSz >= 1048576, ((srcSz / 1024 / 1024).ToString("#,##0") & "MB"), IIf(srcSz >= 1024, ((srcSz / 1024).ToString("#,##0") & "KB"), srcSz.ToString("#,##0"))))
         End If
 
     End Function
