@@ -317,8 +317,6 @@ Public Class F_EncZipViewer
                             Case C_ViewerCash.CASHEXIST.OK
 
                                 Dim s As ExComboBox.ListData = New ExComboBox.ListData
-                                Dim v As ListView.ListViewItemCollection = Nothing
-                                _NodeCash.GetNowList(v)
                                 s.ItemDisplay = sZipFile
 
                                 s.ItemValue = _NodeCash.CashIndex
@@ -435,8 +433,6 @@ Public Class F_EncZipViewer
                 Case C_ViewerCash.CASHEXIST.OK
 
                     Dim s As ExComboBox.ListData = New ExComboBox.ListData
-                    Dim v As ListView.ListViewItemCollection = Nothing
-                    _NodeCash.GetNowList(v)
                     s.ItemDisplay = e.Node.FullPath
 
                     s.ItemValue = _NodeCash.CashIndex
