@@ -1354,7 +1354,7 @@ Public Class F_EncZipViewer
 
     End Sub
 #End Region
-#Region "changeConfig"
+#Region "UpdateConfig()"
     ''' <summary>
     ''' Only _config is reloaded. The key list license and the key button states set in the
     ''' constructor are not recalculated.
