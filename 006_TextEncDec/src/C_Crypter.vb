@@ -73,21 +73,20 @@ Public Class C_Crypter
                             Optional ByVal isEveryTimePassword As Boolean = False, _
                             Optional ByVal mode As VIEW_MODE = VIEW_MODE.OUTPUT, Optional ByVal edmethod As ED_METHODTYPE = ED_METHODTYPE.NONE) As Boolean
         Try
-            Dim wkDfl As New Collections.ArrayList
             Dim stDate As Date = Now
             Dim lngCount As Integer = 0
-            Dim objCauseInfo As New GarvaNex.Common.C_ZipUtil.ArciveInfo
+            Dim arcInfo As New GarvaNex.Common.C_ZipUtil.ArciveInfo
 
 
             Dim decMethod As C_config.FILEEDMODE
             Dim objArcList As New C_ArcList
-            Dim Arclist As New C_ArcPassList
-            objCauseInfo.password = Arclist.GetPasswords()
+            Dim arcPassList As New C_ArcPassList
+            arcInfo.password = arcPassList.GetPasswords()
 
-            objCauseInfo.path = _config.SELECTARCNAME
+            arcInfo.path = _config.SELECTARCNAME
 
-            objCauseInfo.apiName = objArcList.GetAPIName(_config.SELECTARCNAME)
-            objCauseInfo.defPassword = _config.ARCPASSWORD
+            arcInfo.apiName = objArcList.GetAPIName(_config.SELECTARCNAME)
+            arcInfo.defPassword = _config.ARCPASSWORD
 
 
             For Each strFile As String In fileName
@@ -112,8 +111,8 @@ Public Class C_Crypter
                 Dim decSR As Byte() = Nothing
                 Select Case _CryptType
                     Case CRYPTTYPEID.PUBLICKEY
-                        Dim MaxIllegalNum As Integer = C_CryptUtility.GetRGBLengthOAEPPadding(rsa.KeySize, C_CryptUtility.PADDING_TYPE.SHA1)
-                        Dim CutData As List(Of Byte()) = C_StringUtility.CutByteByPatern(SR, Encoding.UTF8.GetBytes("_THIS_IS_SEPARATE_"), strEnc.Last, MaxIllegalNum)
+                        Dim maxBlockLength As Integer = C_CryptUtility.GetRGBLengthOAEPPadding(rsa.KeySize, C_CryptUtility.PADDING_TYPE.SHA1)
+                        Dim CutData As List(Of Byte()) = C_StringUtility.CutByteByPatern(SR, Encoding.UTF8.GetBytes("_THIS_IS_SEPARATE_"), strEnc.Last, maxBlockLength)
                         If CutData Is Nothing Then ''分割置き換え文字等なし
                             MessageBox.Show("復号処理を中止しました" & vbCrLf & _
                                              "(未対応フォーマット)", _
@@ -125,7 +124,7 @@ Public Class C_Crypter
                             Try
                                 Dim tmpDec As Byte()
                                 tmpDec = C_EncDec.DecryptBinary(SR, M_common.DEF_PASS_RSA, C_EncDec.EDMODE.AES)
-                                CutData = C_StringUtility.CutByteByPatern(tmpDec, Encoding.UTF8.GetBytes("_THIS_IS_SEPARATE_"), strEnc.Last, MaxIllegalNum)
+                                CutData = C_StringUtility.CutByteByPatern(tmpDec, Encoding.UTF8.GetBytes("_THIS_IS_SEPARATE_"), strEnc.Last, maxBlockLength)
                                 If CutData Is Nothing Then ''分割置き換え文字等なし
                                     MessageBox.Show("復号処理を中止しました" & vbCrLf & _
                                                     "(フォーマット異常)", _
@@ -138,31 +137,29 @@ Public Class C_Crypter
                             End Try
                         End If
 
-                        Dim frmKeyListView As New D_BackgroundDecoding
-                        frmKeyListView.ObjectName = strEnc.Last
-                        frmKeyListView.CUTLIST = Nothing
-                        frmKeyListView.SRCLIST = CutData
-                        frmKeyListView.EncodeProvider = rsa
-                        frmKeyListView.ShowInTaskbar = False
-                        frmKeyListView.Owner = _owner
+                        Dim frmDecoding As New D_BackgroundDecoding
+                        frmDecoding.ObjectName = strEnc.Last
+                        frmDecoding.CUTLIST = Nothing
+                        frmDecoding.SRCLIST = CutData
+                        frmDecoding.EncodeProvider = rsa
+                        frmDecoding.ShowInTaskbar = False
+                        frmDecoding.Owner = _owner
 
                         If _owner.WindowState = FormWindowState.Normal Then
-                            frmKeyListView.StartPosition = FormStartPosition.CenterParent
+                            frmDecoding.StartPosition = FormStartPosition.CenterParent
                         Else
-                            frmKeyListView.StartPosition = FormStartPosition.CenterScreen
+                            frmDecoding.StartPosition = FormStartPosition.CenterScreen
                         End If
-                        frmKeyListView.ShowDialog(_owner)
+                        frmDecoding.ShowDialog(_owner)
 
                         Dim isSuccess As Boolean
-                        If frmKeyListView.DialogResult = Windows.Forms.DialogResult.OK And frmKeyListView.CUTLIST IsNot Nothing Then ''成功
+                        If frmDecoding.DialogResult = Windows.Forms.DialogResult.OK And frmDecoding.CUTLIST IsNot Nothing Then ''成功
                             isSuccess = True
                         Else
                             isSuccess = False
                             If _config.IS_AUTOKEYSELECT Then
-                                Dim objDec As Byte() = Nothing
                                 Dim grpKeyMgr As New C_GrpKeyManager
                                 grpKeyMgr.LICENSEKEY = _config.LICENSEKEY ''addition.
-                                Dim ousFingerprint As String = ""
                                 ''グループ鍵は別のプロバイダで試し、呼び出し元の鍵を次のファイルに残す
                                 Dim grpRsa As New System.Security.Cryptography.RSACryptoServiceProvider()
 
@@ -170,53 +167,53 @@ Public Class C_Crypter
                                     grpKeyMgr.GetGrpKeyId(dtRow(2))
                                     grpRsa.FromXmlString(grpKeyMgr.GrpPrivateKey)
 
-                                    frmKeyListView.Dispose()
-                                    frmKeyListView = New D_BackgroundDecoding
-                                    frmKeyListView.ObjectName = strEnc.Last
-                                    frmKeyListView.CUTLIST = Nothing
-                                    frmKeyListView.SRCLIST = CutData
-                                    frmKeyListView.EncodeProvider = grpRsa
-                                    frmKeyListView.ShowInTaskbar = False
-                                    frmKeyListView.Owner = _owner
+                                    frmDecoding.Dispose()
+                                    frmDecoding = New D_BackgroundDecoding
+                                    frmDecoding.ObjectName = strEnc.Last
+                                    frmDecoding.CUTLIST = Nothing
+                                    frmDecoding.SRCLIST = CutData
+                                    frmDecoding.EncodeProvider = grpRsa
+                                    frmDecoding.ShowInTaskbar = False
+                                    frmDecoding.Owner = _owner
 
                                     If _owner.WindowState = FormWindowState.Normal Then
-                                        frmKeyListView.StartPosition = FormStartPosition.CenterParent
+                                        frmDecoding.StartPosition = FormStartPosition.CenterParent
                                     Else
-                                        frmKeyListView.StartPosition = FormStartPosition.CenterScreen
+                                        frmDecoding.StartPosition = FormStartPosition.CenterScreen
                                     End If
-                                    frmKeyListView.ShowDialog(_owner)
-                                    If frmKeyListView.DialogResult = Windows.Forms.DialogResult.OK And frmKeyListView.CUTLIST IsNot Nothing Then ''成功
+                                    frmDecoding.ShowDialog(_owner)
+                                    If frmDecoding.DialogResult = Windows.Forms.DialogResult.OK And frmDecoding.CUTLIST IsNot Nothing Then ''成功
                                         isSuccess = True
                                         Exit For
                                     Else
-                                        If frmKeyListView.DialogResult = Windows.Forms.DialogResult.Cancel Then
+                                        If frmDecoding.DialogResult = Windows.Forms.DialogResult.Cancel Then
                                             MessageBox.Show("復号処理を中止しました" & vbCrLf & _
                                                             "(キャンセル)", _
                                                             "処理確認", MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                                            frmKeyListView.Dispose()
+                                            frmDecoding.Dispose()
                                             Return False ''終了
                                         End If
 
                                     End If
                                 Next
-                                If frmKeyListView.DialogResult <> DialogResult.OK Then
+                                If frmDecoding.DialogResult <> DialogResult.OK Then
                                     MessageBox.Show("復号処理を中止しました" & vbCrLf & _
                                                         "(データ異常AKS)", _
                                                         "処理確認", MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                                    frmKeyListView.Dispose()
+                                    frmDecoding.Dispose()
                                     Return False
                                 End If
                             Else
                                 MessageBox.Show("復号処理を中止しました" & vbCrLf & _
                                                         "(データ異常２)", _
                                                         "処理確認", MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                                frmKeyListView.Dispose()
+                                frmDecoding.Dispose()
                                 Return False
                             End If
                         End If
 
                         If isSuccess Then
-                            decSR = C_StringUtility.JoinByte(frmKeyListView.CUTLIST)
+                            decSR = C_StringUtility.JoinByte(frmDecoding.CUTLIST)
                         Else
                             MessageBox.Show("該当鍵がありません", "処理確認", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                             Return False
@@ -256,7 +253,7 @@ Public Class C_Crypter
 
                             Dim fl As New C_FixPassList
 
-                            fl.AddFixPassword(Password, "FD:" & Path.GetFileName(Path.GetFileName(strFile)) & "_" & _config.ED_METHOD.ToString)
+                            fl.AddFixPassword(Password, "FD:" & Path.GetFileName(strFile) & "_" & _config.ED_METHOD.ToString)
 
                         Catch ex As Exception
                             '復号失敗した場合に固定パスをプールから取り出す
@@ -327,14 +324,14 @@ Public Class C_Crypter
                     If _config.IS_DECOMPRESS AndAlso Path.GetExtension(dstFile) = ".zip" Then
                         If _config.SELECTARCNAME <> "" Then
                             Dim notreadyPasswd As String = ""
-                            If Not GarvaNex.Common.C_ZipUtil.UnZip(dstFile, Path.GetDirectoryName(dstFile), objCauseInfo, "", notreadyPasswd) Then
+                            If Not GarvaNex.Common.C_ZipUtil.UnZip(dstFile, Path.GetDirectoryName(dstFile), arcInfo, "", notreadyPasswd) Then
                                 MessageBox.Show("復号処理を中止しました。" & vbCrLf & _
                                                 "(解凍中止)", _
                                                 "処理確認", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
                                 Return False
                             End If
                             If notreadyPasswd <> "" Then
-                                Arclist.AddFixPassword(notreadyPasswd, "AU:" & Path.GetFileName(dstFile))
+                                arcPassList.AddFixPassword(notreadyPasswd, "AU:" & Path.GetFileName(dstFile))
                             End If
 
                         Else

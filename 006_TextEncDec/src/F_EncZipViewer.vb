@@ -317,8 +317,6 @@ Public Class F_EncZipViewer
                             Case C_ViewerCash.CASHEXIST.OK
 
                                 Dim s As ExComboBox.ListData = New ExComboBox.ListData
-                                Dim v As ListView.ListViewItemCollection = Nothing
-                                _NodeCash.GetNowList(v)
                                 s.ItemDisplay = sZipFile
 
                                 s.ItemValue = _NodeCash.CashIndex
@@ -435,8 +433,6 @@ Public Class F_EncZipViewer
                 Case C_ViewerCash.CASHEXIST.OK
 
                     Dim s As ExComboBox.ListData = New ExComboBox.ListData
-                    Dim v As ListView.ListViewItemCollection = Nothing
-                    _NodeCash.GetNowList(v)
                     s.ItemDisplay = e.Node.FullPath
 
                     s.ItemValue = _NodeCash.CashIndex
@@ -1358,7 +1354,7 @@ Public Class F_EncZipViewer
 
     End Sub
 #End Region
-#Region "changeConfig"
+#Region "UpdateConfig()"
     ''' <summary>
     ''' Only _config is reloaded. The key list license and the key button states set in the
     ''' constructor are not recalculated.
@@ -1547,7 +1543,7 @@ Public Class F_EncZipViewer
         If srcSz < 0 Then
             Return "-"
         Else
-            Return CStr(IIf(srcSz >= 1048576, (CDbl(srcSz / 1024 / 1024).ToString("#,##0") & "MB"), IIf(srcSz >= 1024, (CDbl(srcSz / 1024).ToString("#,##0") & "KB"), srcSz.ToString("#,##0"))))
+            Return CStr(IIf(srcSz >= 1048576, ((srcSz / 1024 / 1024).ToString("#,##0") & "MB"), IIf(srcSz >= 1024, ((srcSz / 1024).ToString("#,##0") & "KB"), srcSz.ToString("#,##0"))))
         End If
 
     End Function
