@@ -1,8 +1,6 @@
 Imports System.Linq
 Imports System.Text
 
-Imports GarvaNex.models
-
 Imports GarvaNex.Common.TcUserControl
 Imports GarvaNex.Common
 
