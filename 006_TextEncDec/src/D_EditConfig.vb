@@ -144,7 +144,7 @@ Partial Public Class D_EditConfig
 
 
 #Region "プライベート"
-    Private Sub dgvArcPassListt_CellBeginEdit(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellCancelEventArgs) Handles dgvArcPassList.CellBeginEdit
+    Private Sub dgvArcPassList_CellBeginEdit(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellCancelEventArgs) Handles dgvArcPassList.CellBeginEdit
         If e.ColumnIndex = 1 Then
             e.Cancel = True
 
