@@ -149,12 +149,12 @@ Public Class C_GrpKeyManager
                         ' The key is tried with the secret plus license key first, then with the
                         ' secret alone. The outer catch repeats the secret-only attempt through
                         ' the fully qualified name.
-                        _grp_prvKey = common.C_EncDec.DecryptString(CStr(Common.C_StringConverter.Null2Space(result.Tables(0).Rows(0).Item(1))), SECRET_PASSWORD & _licenseKey)
+                        _grp_prvKey = common.C_EncDec.DecryptString(Common.C_StringConverter.Null2Space(result.Tables(0).Rows(0).Item(1)), SECRET_PASSWORD & _licenseKey)
                     Catch ex As Exception
-                        _grp_prvKey = common.C_EncDec.DecryptString(CStr(Common.C_StringConverter.Null2Space(result.Tables(0).Rows(0).Item(1))), SECRET_PASSWORD)
+                        _grp_prvKey = common.C_EncDec.DecryptString(Common.C_StringConverter.Null2Space(result.Tables(0).Rows(0).Item(1)), SECRET_PASSWORD)
                     End Try
                 Catch ex As Exception
-                    _grp_prvKey = GarvaNex.Common.C_EncDec.DecryptString(CStr(GarvaNex.Common.C_StringConverter.Null2Space(result.Tables(0).Rows(0).Item(1))), SECRET_PASSWORD)
+                    _grp_prvKey = GarvaNex.Common.C_EncDec.DecryptString(GarvaNex.Common.C_StringConverter.Null2Space(result.Tables(0).Rows(0).Item(1)), SECRET_PASSWORD)
                 End Try
             Else
                 ' No match leaves SELECTEDID at -1 and the key empty; callers test the empty key.
@@ -178,12 +178,12 @@ Public Class C_GrpKeyManager
                 'ライセンスキーがあれば複合して行う
                 Try
                     Try
-                        _grp_prvKey = common.C_EncDec.DecryptString(CStr(Common.C_StringConverter.Null2Space(result.Tables(0).Rows(0).Item(1))), SECRET_PASSWORD & _licenseKey)
+                        _grp_prvKey = common.C_EncDec.DecryptString(Common.C_StringConverter.Null2Space(result.Tables(0).Rows(0).Item(1)), SECRET_PASSWORD & _licenseKey)
                     Catch ex As Exception
-                        _grp_prvKey = common.C_EncDec.DecryptString(CStr(Common.C_StringConverter.Null2Space(result.Tables(0).Rows(0).Item(1))), SECRET_PASSWORD)
+                        _grp_prvKey = common.C_EncDec.DecryptString(Common.C_StringConverter.Null2Space(result.Tables(0).Rows(0).Item(1)), SECRET_PASSWORD)
                     End Try
                 Catch ex As Exception
-                    _grp_prvKey = GarvaNex.Common.C_EncDec.DecryptString(CStr(GarvaNex.Common.C_StringConverter.Null2Space(result.Tables(0).Rows(0).Item(1))), SECRET_PASSWORD)
+                    _grp_prvKey = GarvaNex.Common.C_EncDec.DecryptString(GarvaNex.Common.C_StringConverter.Null2Space(result.Tables(0).Rows(0).Item(1)), SECRET_PASSWORD)
                 End Try
             Else
                 _id = -1

@@ -247,12 +247,12 @@ Public Class C_keylist
                     ' Three attempts are made: secret plus license key, secret alone, then secret
                     ' alone through the fully qualified name. If the last one fails, the exception
                     ' goes to the caller.
-                    Return common.C_EncDec.DecryptString(CStr(common.C_StringConverter.Null2Space(set_key.Tables(0).Rows(0).Item(0))), SECRET_PASSWORD & _licenseKey)
+                    Return common.C_EncDec.DecryptString(common.C_StringConverter.Null2Space(set_key.Tables(0).Rows(0).Item(0)), SECRET_PASSWORD & _licenseKey)
                 Catch ex As Exception
                     Try
-                        Return common.C_EncDec.DecryptString(CStr(common.C_StringConverter.Null2Space(set_key.Tables(0).Rows(0).Item(0))), SECRET_PASSWORD)
+                        Return common.C_EncDec.DecryptString(common.C_StringConverter.Null2Space(set_key.Tables(0).Rows(0).Item(0)), SECRET_PASSWORD)
                     Catch ex2 As Exception
-                        Return GarvaNex.Common.C_EncDec.DecryptString(CStr(GarvaNex.Common.C_StringConverter.Null2Space(set_key.Tables(0).Rows(0).Item(0))), SECRET_PASSWORD)
+                        Return GarvaNex.Common.C_EncDec.DecryptString(GarvaNex.Common.C_StringConverter.Null2Space(set_key.Tables(0).Rows(0).Item(0)), SECRET_PASSWORD)
                     End Try
                 End Try
             End If
