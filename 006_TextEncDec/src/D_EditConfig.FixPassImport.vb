@@ -12,13 +12,13 @@ Partial Public Class D_EditConfig
     Private Sub btnInportFixPass_Click(sender As Object, e As EventArgs) Handles btnInportFixPass.Click
         Try
             '鍵選択用ダイアログを表示
-            Dim fm2F As New D_GroupKeySelect(False)
+            Dim dgsk As New D_GroupKeySelect(False)
 
-            fm2F.StartPosition = FormStartPosition.CenterParent
-            fm2F.ShowDialog(Me)
+            dgsk.StartPosition = FormStartPosition.CenterParent
+            dgsk.ShowDialog(Me)
 
             '操作権限なしなら終了
-            If fm2F.DialogResult <> Windows.Forms.DialogResult.OK Then
+            If dgsk.DialogResult <> Windows.Forms.DialogResult.OK Then
                 Exit Sub
             End If
 
@@ -36,14 +36,14 @@ Partial Public Class D_EditConfig
                 Dim BK() As Byte
                 Dim arr As ArrayList
                 Dim RSA As New System.Security.Cryptography.RSACryptoServiceProvider(_config.CRYPTKEYLENGTH)
-                If fm2F.cbxIsUsePersonalKey.Checked Then
+                If dgsk.cbxIsUsePersonalKey.Checked Then
                     '個人キー使用の場合
 
                     RSA.FromXmlString(_config.STR_PER_PRVKEY)
 
                 Else
                     ' The group's stored private key, decrypted with or without the licence key.
-                    RSA.FromXmlString(_grpMan.EasyDecrypt(CStr(fm2F.ecmbGroupKey.SelectedValue)))
+                    RSA.FromXmlString(_grpMan.EasyDecrypt(CStr(dgsk.ecmbGroupKey.SelectedValue)))
                 End If
                 Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
 
@@ -83,8 +83,8 @@ Partial Public Class D_EditConfig
                     ' message below appears when a block fits no key.
                     If _config.IS_AUTOKEYSELECT = True Then
                         Dim dec() As Byte = Nothing
-                        Dim comLst As New C_GrpKeyManager
-                        comLst.LICENSEKEY = _config.LICENSEKEY
+                        Dim gm As New C_GrpKeyManager
+                        gm.LICENSEKEY = _config.LICENSEKEY
                         arr.Clear()
                         For Each s In t
                             If s <> "" Then
@@ -92,10 +92,10 @@ Partial Public Class D_EditConfig
                                 dec = Nothing
 
                                 '各グループキーを起動呼び出ししてないと、キーファイルにないため、TAbleを使います。
-                                For Each gdRow As DataRow In comLst.GRRPKEYLIST.Tables(0).Rows
+                                For Each gdRow As DataRow In gm.GRRPKEYLIST.Tables(0).Rows
                                     '一旦、鍵IDを取得して、すべてのPvtキーを特定する（なにもやっていないようで、そういうことではない
-                                    comLst.GetGrpKeyId(CStr(gdRow.Item(2)))
-                                    RSA.FromXmlString(comLst.GrpPrivateKey)
+                                    gm.GetGrpKeyId(CStr(gdRow.Item(2)))
+                                    RSA.FromXmlString(gm.GrpPrivateKey)
                                     Try
                                         dec = RSA.Decrypt(BK, True)
                                     Catch
@@ -129,15 +129,15 @@ Partial Public Class D_EditConfig
                 clStr = System.Text.Encoding.UTF8.GetString(clData)
 
                 ''固定パスワードListに書込
-                Dim F2F As New F_AutoCloseMessage()
+                Dim msg As New F_AutoCloseMessage()
                 Dim FixKey As New C_FixPassList()
                 ' The decoded text must contain the separator. Without it, index (1) throws and
                 ' the outer handler shows the failure message.
                 If Not FixKey.AddFixPassword(Split(clStr, "_THIS_IS_PSEPARATE_")(0), Split(clStr, "_THIS_IS_PSEPARATE_")(1)) Then
                     ''読込失敗の場合
-                    F2F.StartPosition = FormStartPosition.CenterParent
-                    F2F.lblMessage.Text = "登録済パスワードにつき" & vbCrLf & "取り込みませんでした。"
-                    F2F.ShowDialog(Me)
+                    msg.StartPosition = FormStartPosition.CenterParent
+                    msg.lblMessage.Text = "登録済パスワードにつき" & vbCrLf & "取り込みませんでした。"
+                    msg.ShowDialog(Me)
 
                     ' This exit skips the cursor reset below; the Finally block restores it.
                     Exit Sub
@@ -145,9 +145,9 @@ Partial Public Class D_EditConfig
 
                 Me.Cursor = System.Windows.Forms.Cursors.Default
                 '終了メッセージ
-                F2F.StartPosition = FormStartPosition.CenterParent
-                F2F.lblMessage.Text = "パスワード取込完了。"
-                F2F.ShowDialog(Me)
+                msg.StartPosition = FormStartPosition.CenterParent
+                msg.lblMessage.Text = "パスワード取込完了。"
+                msg.ShowDialog(Me)
 
                 ' A fresh list is loaded so the grid shows the newly added entry.
                 Dim clFixList As New C_FixPassList()
