@@ -75,7 +75,7 @@ Partial Public Class D_EditConfig
                             ' The second argument selects OAEP padding. Each block is decrypted
                             ' separately and the results are joined in order below.
                             Dim r() As Byte = RSA.Decrypt(BK, True)
-                            arr.Add(CType(r, Byte()))
+                            arr.Add(r)
                         End If
                     Next
                 Catch decEx As Exception
@@ -102,7 +102,7 @@ Partial Public Class D_EditConfig
                                     End Try
                                 Next
                                 If dec Is Nothing Then Exit For
-                                arr.Add(CType(dec, Byte()))
+                                arr.Add(dec)
                             End If
                         Next
                         If dec Is Nothing Then
