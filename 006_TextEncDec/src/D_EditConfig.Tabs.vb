@@ -298,10 +298,10 @@ Partial Public Class D_EditConfig
             End If
 
             Dim oldarc As C_ArcList
-            Dim nsharc As C_ArcList
+            Dim newarc As C_ArcList
             oldarc = New C_ArcList(txtDBFile.Text.Trim)
-            nsharc = New C_ArcList
-            If Not nsharc.CopyAllData(oldarc.ROWS) Then
+            newarc = New C_ArcList
+            If Not newarc.CopyAllData(oldarc.ROWS) Then
                 Throw New Exception("データベース障害(3)")
             End If
 
