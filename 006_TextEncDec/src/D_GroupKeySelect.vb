@@ -28,7 +28,7 @@ Public Class D_GroupKeySelect
             ' No rows means no group exists, so encryption cannot proceed and the constructor
             ' throws.
             If (Not _ds Is Nothing) AndAlso (_ds.Tables(0).Rows.Count > 0) Then
-                Dim nortanArray As New ArrayList
+                Dim listItems As New ArrayList
                 'データを再集約して表示リストにセット
                 For Each row As DataRow In _ds.Tables(0).Rows
                     Dim objData As New GarvaNex.Common.TcUserControl.ExComboBox.ListData
@@ -36,9 +36,9 @@ Public Class D_GroupKeySelect
                     ' column order in T_PASSLIST matters.
                     objData.ItemDisplay = row(1)
                     objData.ItemValue = CStr(row(2))
-                    nortanArray.Add(objData)
+                    listItems.Add(objData)
                 Next
-                ecmbGroupKey.ItemList = nortanArray
+                ecmbGroupKey.ItemList = listItems
             Else
                 '取得できない
                 Throw New Exception("DBエラー")
@@ -52,15 +52,15 @@ Public Class D_GroupKeySelect
             ' The inner join leaves out groups without a key row and repeats a group once per key.
             _ds = db.SelectData("SELECT pl_comment, gk_key_private FROM T_PASSLIST INNER JOIN T_GRPKEY ON gk_pl_id=pl_id")
             If (Not _ds Is Nothing) AndAlso (_ds.Tables(0).Rows.Count > 0) Then
-                Dim nortanArray As New ArrayList
+                Dim listItems As New ArrayList
                 'データを再集約して表示リストにセット
                 For Each row As DataRow In _ds.Tables(0).Rows
                     Dim objData As New GarvaNex.Common.TcUserControl.ExComboBox.ListData
                     objData.ItemDisplay = row(0)
                     objData.ItemValue = CStr(row(1))
-                    nortanArray.Add(objData)
+                    listItems.Add(objData)
                 Next
-                ecmbGroupKey.ItemList = nortanArray
+                ecmbGroupKey.ItemList = listItems
             Else
                 '取得できない
                 Throw New Exception("DBエラー")
