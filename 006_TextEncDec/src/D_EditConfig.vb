@@ -502,24 +502,24 @@ Partial Public Class D_EditConfig
             keyynow.LICENSEKEY = _config.LICENSEKEY
             Dim keyOld As New C_keylist(txtDBFile.Text.Trim())
 
-            For Each [oR] As DataRow In keyOld.LISTDATASET.Tables(0).Rows
+            For Each oldkeydr As DataRow In keyOld.LISTDATASET.Tables(0).Rows
                 Dim r() As DataRow
 
-                r = keyynow.LISTDATASET.Tables(0).Select("pl_public_key LIKE '" & C_StringConverter.Null2Space([oR]("pl_public_key")) & "'")
+                r = keyynow.LISTDATASET.Tables(0).Select("pl_public_key LIKE '" & C_StringConverter.Null2Space(oldkeydr("pl_public_key")) & "'")
 
                 If r.Length <= 0 Then
-                    keyynow.InsertKey(CStr([oR]("pl_comment")), CStr([oR]("pl_public_key")), "")
+                    keyynow.InsertKey(CStr(oldkeydr("pl_comment")), CStr(oldkeydr("pl_public_key")), "")
                 End If
             Next
             Dim gmOld As New C_GrpKeyManager(txtDBFile.Text.Trim())
 
-            For Each [oR] As DataRow In gmOld.GRRPKEYLIST.Tables(0).Rows
+            For Each oldgrpdr As DataRow In gmOld.GRRPKEYLIST.Tables(0).Rows
                 Dim r() As DataRow
 
-                r = _grpMan.GRRPKEYLIST.Tables(0).Select("gk_key_private LIKE '" & C_StringConverter.Null2Space([oR]("gk_key_private")) & "'")
+                r = _grpMan.GRRPKEYLIST.Tables(0).Select("gk_key_private LIKE '" & C_StringConverter.Null2Space(oldgrpdr("gk_key_private")) & "'")
 
                 If r.Length <= 0 Then
-                    _grpMan.InsertGKey(CStr([oR]("gk_key_private")), CInt([oR]("gk_pl_id")))
+                    _grpMan.InsertGKey(CStr(oldgrpdr("gk_key_private")), CInt(oldgrpdr("gk_pl_id")))
                 End If
             Next
 
@@ -559,24 +559,24 @@ Partial Public Class D_EditConfig
             keyynow.LICENSEKEY = _config.LICENSEKEY
             Dim keyOld As New C_keylist(txtDBFile.Text.Trim())
 
-            For Each [oR] As DataRow In keyOld.LISTDATASET.Tables(0).Rows
+            For Each oldkeydr As DataRow In keyOld.LISTDATASET.Tables(0).Rows
                 Dim r() As DataRow
 
-                r = keyynow.LISTDATASET.Tables(0).Select("pl_public_key LIKE '" & C_StringConverter.Null2Space([oR]("pl_public_key")) & "'")
+                r = keyynow.LISTDATASET.Tables(0).Select("pl_public_key LIKE '" & C_StringConverter.Null2Space(oldkeydr("pl_public_key")) & "'")
 
                 If r.Length <= 0 Then
-                    keyynow.InsertKey(CStr([oR]("pl_comment")), CStr([oR]("pl_public_key")), "")
+                    keyynow.InsertKey(CStr(oldkeydr("pl_comment")), CStr(oldkeydr("pl_public_key")), "")
                 End If
             Next
             Dim gmOld As New C_GrpKeyManager(txtDBFile.Text.Trim())
 
-            For Each [oR] As DataRow In gmOld.GRRPKEYLIST.Tables(0).Rows
+            For Each oldgrpdr As DataRow In gmOld.GRRPKEYLIST.Tables(0).Rows
                 Dim r() As DataRow
 
-                r = _grpMan.GRRPKEYLIST.Tables(0).Select("gk_key_private LIKE '" & C_StringConverter.Null2Space([oR]("gk_key_private")) & "'")
+                r = _grpMan.GRRPKEYLIST.Tables(0).Select("gk_key_private LIKE '" & C_StringConverter.Null2Space(oldgrpdr("gk_key_private")) & "'")
 
                 If r.Length <= 0 Then
-                    _grpMan.InsertGKey(CStr([oR]("gk_key_private")), CInt([oR]("gk_pl_id")))
+                    _grpMan.InsertGKey(CStr(oldgrpdr("gk_key_private")), CInt(oldgrpdr("gk_pl_id")))
                 End If
             Next
 
