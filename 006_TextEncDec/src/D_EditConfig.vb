@@ -498,17 +498,17 @@ Partial Public Class D_EditConfig
             _config.THREADMODE = oldConfig.THREADMODE
             _config.SetConfigToTable()
 
-            Dim keyynow As New C_keylist()
-            keyynow.LICENSEKEY = _config.LICENSEKEY
+            Dim keyNow As New C_keylist()
+            keyNow.LICENSEKEY = _config.LICENSEKEY
             Dim keyOld As New C_keylist(txtDBFile.Text.Trim())
 
             For Each oldkeydr As DataRow In keyOld.LISTDATASET.Tables(0).Rows
                 Dim r() As DataRow
 
-                r = keyynow.LISTDATASET.Tables(0).Select("pl_public_key LIKE '" & C_StringConverter.Null2Space(oldkeydr("pl_public_key")) & "'")
+                r = keyNow.LISTDATASET.Tables(0).Select("pl_public_key LIKE '" & C_StringConverter.Null2Space(oldkeydr("pl_public_key")) & "'")
 
                 If r.Length <= 0 Then
-                    keyynow.InsertKey(CStr(oldkeydr("pl_comment")), CStr(oldkeydr("pl_public_key")), "")
+                    keyNow.InsertKey(CStr(oldkeydr("pl_comment")), CStr(oldkeydr("pl_public_key")), "")
                 End If
             Next
             Dim gmOld As New C_GrpKeyManager(txtDBFile.Text.Trim())
@@ -555,17 +555,17 @@ Partial Public Class D_EditConfig
 
             _config.SetConfigToTable()
 
-            Dim keyynow As New C_keylist()
-            keyynow.LICENSEKEY = _config.LICENSEKEY
+            Dim keyNow As New C_keylist()
+            keyNow.LICENSEKEY = _config.LICENSEKEY
             Dim keyOld As New C_keylist(txtDBFile.Text.Trim())
 
             For Each oldkeydr As DataRow In keyOld.LISTDATASET.Tables(0).Rows
                 Dim r() As DataRow
 
-                r = keyynow.LISTDATASET.Tables(0).Select("pl_public_key LIKE '" & C_StringConverter.Null2Space(oldkeydr("pl_public_key")) & "'")
+                r = keyNow.LISTDATASET.Tables(0).Select("pl_public_key LIKE '" & C_StringConverter.Null2Space(oldkeydr("pl_public_key")) & "'")
 
                 If r.Length <= 0 Then
-                    keyynow.InsertKey(CStr(oldkeydr("pl_comment")), CStr(oldkeydr("pl_public_key")), "")
+                    keyNow.InsertKey(CStr(oldkeydr("pl_comment")), CStr(oldkeydr("pl_public_key")), "")
                 End If
             Next
             Dim gmOld As New C_GrpKeyManager(txtDBFile.Text.Trim())
