@@ -367,7 +367,7 @@ Public Class C_ArcPassList
             newrow(0) = _dbc.GetNewId("T_ARCPASSLIST", "AP_ID")
             newrow(1) = GarvaNex.common.C_EncDec.EncryptString(pass, DEF_PASS, GarvaNex.common.C_EncDec.EDMODE.AES)
             ' An empty comment becomes the current time as 14 digits, yyyyMMddHHmmss.
-            newrow(2) = IIf(coment = "", Date.Now.ToString(("yyyyMMddHHmmss")), coment)
+            newrow(2) = IIf(coment = "", Date.Now.ToString("yyyyMMddHHmmss"), coment)
             _ds.Tables(0).Rows.Add(newrow)
             _da.Update(_ds)
             _ds.AcceptChanges()
