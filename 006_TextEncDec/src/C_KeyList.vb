@@ -278,7 +278,7 @@ Public Class C_keylist
             Dim id As String = CType(row(0).Item(0), String)
             Dim dbc As New GarvaNex.Common.TcDbClassLite(CONNECTION_STRING, "T_GRPKEY")
             Dim rs As DataSet = _
-                dbc.SelectData("SELECT * FROM T_GRPKEY WHERE " & "gk_pl_id" & "='" & Replace(id, "'", "''") & "'")
+                dbc.SelectData("SELECT * FROM T_GRPKEY WHERE gk_pl_id='" & Replace(id, "'", "''") & "'")
             If rs IsNot Nothing AndAlso rs.Tables(0).Rows.Count > 0 Then
                 Return True
             End If
