@@ -29,7 +29,7 @@ Partial Public Class D_EditConfig
             ''改行、スペースを除去する()
             tmpStr = tmpStr.Replace(vbCrLf, "")
             tmpStr = tmpStr.Replace(" ", "")
-            tmpStr = tmpStr.Replace(Chr(9), "")
+            tmpStr = tmpStr.Replace(vbTab, "")
             tmpStr = tmpStr.Replace(ChrW(&H3000), "")
 
             If tmpStr.Length > 0 Then
