@@ -1,6 +1,5 @@
 Imports System.IO
 Imports GarvaNex.Common
-Imports TcSecurity.Security
 
 Public Class C_Security
     Dim _config As New C_config

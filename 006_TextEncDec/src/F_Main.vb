@@ -3,27 +3,6 @@ Imports System.Security
 Imports System.Security.Cryptography
 Imports System.Security.Cryptography.X509Certificates
 
-Imports TcSecurity.Crypt
-Imports TcSecurity.SHA
-Imports TcSecurity.RSA
-Imports TcSecurity.Base
-Imports TcSecurity.Digest
-Imports TcSecurity.Signature
-
-Imports TcDbClassLite
-Imports TcDbClassLite.Tc_Tables
-
-Imports TcUtil.Util
-
-Imports SystemCommon.C_common
-Imports SystemCommon.C_enum
-Imports SystemCommon.C_struct
-
-Imports TcUtilClass.FileUtil
-
-Imports GarvaNexUserControlLib
-
-
 Partial Public Class F_Main
     Inherits System.Windows.Forms.Form
 
