@@ -132,11 +132,11 @@ Partial Public Class F_Main
         ' This is modal and blocks until the version window closes.
         _F_Version.ShowDialog(Me)
     End Sub
-    Private Sub テキストを暗号化ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmMainEdit_ENC.Click
+    Private Sub tsmMainEdit_ENC_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmMainEdit_ENC.Click
         btnEnc.PerformClick()
     End Sub
 
-    Private Sub テキストを復号化ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmMainEdit_DEC.Click
+    Private Sub tsmMainEdit_DEC_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmMainEdit_DEC.Click
         btnDec.PerformClick()
     End Sub
     ''' <summary>クイックボタンの押下</summary>
