@@ -75,22 +75,22 @@ Partial Public Class F_Main
     ''' <summary>暗号/圧縮フォルダーを監視</summary>
     Private Sub btnOpenView_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOpenView.Click
 
-        Dim _F_EncZipViewer As F_EncZipViewer = New F_EncZipViewer
+        Dim frm As F_EncZipViewer = New F_EncZipViewer
         ' The checks run in this order, so only the first checked option among public, personal
         ' and group counts. If none of the three is checked, the common key is used.
         If rdoPublic.Checked = True Then
-            _F_EncZipViewer.DEC_INDICATER = F_EncZipViewer.DEC_IND.PUBLICKEY
+            frm.DEC_INDICATER = F_EncZipViewer.DEC_IND.PUBLICKEY
         ElseIf rdoPersonal.Checked = True Then
-            _F_EncZipViewer.DEC_INDICATER = F_EncZipViewer.DEC_IND.PERSONALKEY
+            frm.DEC_INDICATER = F_EncZipViewer.DEC_IND.PERSONALKEY
         ElseIf rdoGroup.Checked = True Then
-            _F_EncZipViewer.DEC_INDICATER = F_EncZipViewer.DEC_IND.GROUPKEY
+            frm.DEC_INDICATER = F_EncZipViewer.DEC_IND.GROUPKEY
         Else
-            _F_EncZipViewer.DEC_INDICATER = F_EncZipViewer.DEC_IND.COMMONKEY
+            frm.DEC_INDICATER = F_EncZipViewer.DEC_IND.COMMONKEY
         End If
-        _F_EncZipViewer.StartPosition = FormStartPosition.CenterParent
+        frm.StartPosition = FormStartPosition.CenterParent
         ' The window is shown without blocking, with this form as owner. Each click opens a new
         ' viewer, so several can be open at once.
-        _F_EncZipViewer.Show(Me)
+        frm.Show(Me)
     End Sub
 
     Private Sub tsmMainFile_Config_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmMainFile_Config.Click
