@@ -27,22 +27,22 @@ Public Class C_Security
         ''キー変数に空文字を設定
         Dim strKey As String = ""
         ''パスワード入力画面クラスインスタンス
-        Dim password As New D_RequestPassword
+        Dim dlg As New D_RequestPassword
         ''ファイル存在確認でパス分割して入力値に設定
         If File.Exists(fileName) Then
-            password.FILENAME = Path.GetFileName(fileName)
+            dlg.FILENAME = Path.GetFileName(fileName)
         Else
-            password.FILENAME = fileName
+            dlg.FILENAME = fileName
         End If
         ''中央に表示
-        password.StartPosition = FormStartPosition.CenterScreen
+        dlg.StartPosition = FormStartPosition.CenterScreen
 
         If isEvryTime Then
             ''毎回入力の場合
-            password.ShowDialog(frmOwner)
-            If password.DialogResult = Windows.Forms.DialogResult.OK Then
+            dlg.ShowDialog(frmOwner)
+            If dlg.DialogResult = Windows.Forms.DialogResult.OK Then
                 ''OKが押下された場合のみパスぇ得取得
-                Return password.PASSWORD
+                Return dlg.PASSWORD
             Else
                 Return Nothing
             End If
@@ -52,10 +52,10 @@ Public Class C_Security
                 Return _config.ED_FIXEDPASSWORD
             Else
                 ''固定パスワード未設定の場合
-                password.ShowDialog(frmOwner)
-                If password.DialogResult = Windows.Forms.DialogResult.OK Then
+                dlg.ShowDialog(frmOwner)
+                If dlg.DialogResult = Windows.Forms.DialogResult.OK Then
                     ''OKが押下された場合のみパスぇ得取得
-                    Return password.PASSWORD
+                    Return dlg.PASSWORD
                 Else
                     Return Nothing
                 End If
