@@ -22,10 +22,6 @@ Public Class C_Security
         If owner Is Nothing Then
             Return ""
         End If
-        ''オーナー取得
-        Dim frmOwner As Form = owner
-        ''キー変数に空文字を設定
-        Dim strKey As String = ""
         ''パスワード入力画面クラスインスタンス
         Dim dlg As New D_RequestPassword
         ''ファイル存在確認でパス分割して入力値に設定
@@ -39,7 +35,7 @@ Public Class C_Security
 
         If isEvryTime Then
             ''毎回入力の場合
-            dlg.ShowDialog(frmOwner)
+            dlg.ShowDialog(owner)
             If dlg.DialogResult = Windows.Forms.DialogResult.OK Then
                 ''OKが押下された場合のみパスぇ得取得
                 Return dlg.PASSWORD
@@ -52,7 +48,7 @@ Public Class C_Security
                 Return _config.ED_FIXEDPASSWORD
             Else
                 ''固定パスワード未設定の場合
-                dlg.ShowDialog(frmOwner)
+                dlg.ShowDialog(owner)
                 If dlg.DialogResult = Windows.Forms.DialogResult.OK Then
                     ''OKが押下された場合のみパスぇ得取得
                     Return dlg.PASSWORD
