@@ -35,17 +35,7 @@ Partial Public Class F_Main
                 Else
                     'リストの公開鍵を使う 
                     Dim tmpLic As String = C_StringConverter.Null2Space(_config.LICENSEKEY)
-                    Try
-                        Dim pk As String
-                        Try
-                            pk = _keyList.SELECTED_KEY
-                        Catch ex As Exception
-                            Throw ex
-                        End Try
-                        CRP.FromXmlString(pk)
-                    Catch ex As Exception
-                        Throw ex
-                    End Try
+                    CRP.FromXmlString(_keyList.SELECTED_KEY)
                 End If
                 '暗号化
                 '入力値をバイト列に変換
