@@ -121,10 +121,7 @@ Partial Public Class F_Main
                 If encdat.Count = 1 Then
                     '二重AES解除を試みる
                     Try
-                        Dim decSB As StringBuilder = New StringBuilder
-                        decSB.Length = 0
-                        decSB.Append(C_EncDec.DecryptString(txtEncrypted.Text.Trim, M_common.DEF_PASS_RSA, C_EncDec.EDMODE.AES))
-                        encdat = Split(decSB.ToString, "_THIS_IS_SEPARATE_")
+                        encdat = Split(C_EncDec.DecryptString(txtEncrypted.Text.Trim, M_common.DEF_PASS_RSA, C_EncDec.EDMODE.AES), "_THIS_IS_SEPARATE_")
                     Catch ex As Exception
                     End Try
                 End If
