@@ -216,11 +216,11 @@ Partial Public Class F_Main
                     inputCryptMsg.lblMessage.Text = "復号化失敗。" & vbCrLf & "APSで復号します。"
                     inputCryptMsg.ShowDialog(Me)
                     'テキストフィールドで記憶したパスを使用する
-                    Dim BL_DATA As C_FixPassList = New C_FixPassList
+                    Dim fpl As C_FixPassList = New C_FixPassList
                     Dim dr As DataRow
                     '復号化成功フラグ
                     Dim IsDecOK As Boolean = False
-                    For Each dr In BL_DATA.TABLE.Rows
+                    For Each dr In fpl.TABLE.Rows
                         Try
                             If CStr(dr("FP_FIXPASSWORD")) = PW Then
                                 '一回目の検証は飛ばす
