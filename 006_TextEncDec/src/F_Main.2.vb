@@ -218,8 +218,6 @@ Partial Public Class F_Main
                     'テキストフィールドで記憶したパスを使用する
                     Dim fpl As C_FixPassList = New C_FixPassList
                     Dim dr As DataRow
-                    '復号化成功フラグ
-                    Dim IsDecOK As Boolean = False
                     For Each dr In fpl.TABLE.Rows
                         Try
                             If CStr(dr("FP_FIXPASSWORD")) = PW Then
