@@ -3,27 +3,6 @@ Imports System.Security
 Imports System.Security.Cryptography
 Imports System.Security.Cryptography.X509Certificates
 
-Imports TcSecurity.Crypt
-Imports TcSecurity.SHA
-Imports TcSecurity.RSA
-Imports TcSecurity.Base
-Imports TcSecurity.Digest
-Imports TcSecurity.Signature
-
-Imports TcDbClassLite
-Imports TcDbClassLite.Tc_Tables
-
-Imports TcUtil.Util
-
-Imports SystemCommon.C_common
-Imports SystemCommon.C_enum
-Imports SystemCommon.C_struct
-
-Imports TcUtilClass.FileUtil
-
-Imports GarvaNexUserControlLib
-
-
 Partial Public Class F_Main
     Inherits System.Windows.Forms.Form
 
@@ -50,11 +29,6 @@ Partial Public Class F_Main
 
     ''' <summary>クリップボード監視オブジェクト</summary>
     Private viewer As MyClipboardViewer = New MyClipboardViewer(Me)
-
-    Private _IsGroupKeyMode As Boolean
-
-    ''' <summary>クリップボード直接処理ファイル一時作業領域パス</summary>
-    Private _CBTempFolderPath As String
 
     ''' <summary>非表示のまま保つ(起動時にトレイへ隠した場合)</summary>
     Private _IsStayHidden As Boolean

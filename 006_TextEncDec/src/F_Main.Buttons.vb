@@ -35,17 +35,7 @@ Partial Public Class F_Main
                 Else
                     'リストの公開鍵を使う 
                     Dim tmpLic As String = C_StringConverter.Null2Space(_config.LICENSEKEY)
-                    Try
-                        Dim pk As String
-                        Try
-                            pk = _keyList.SELECTED_KEY
-                        Catch ex As Exception
-                            Throw ex
-                        End Try
-                        CRP.FromXmlString(pk)
-                    Catch ex As Exception
-                        Throw ex
-                    End Try
+                    CRP.FromXmlString(_keyList.SELECTED_KEY)
                 End If
                 '暗号化
                 '入力値をバイト列に変換
@@ -131,10 +121,7 @@ Partial Public Class F_Main
                 If encdat.Count = 1 Then
                     '二重AES解除を試みる
                     Try
-                        Dim decSB As StringBuilder = New StringBuilder
-                        decSB.Length = 0
-                        decSB.Append(C_EncDec.DecryptString(txtEncrypted.Text.Trim, M_common.DEF_PASS_RSA, C_EncDec.EDMODE.AES))
-                        encdat = Split(decSB.ToString, "_THIS_IS_SEPARATE_")
+                        encdat = Split(C_EncDec.DecryptString(txtEncrypted.Text.Trim, M_common.DEF_PASS_RSA, C_EncDec.EDMODE.AES), "_THIS_IS_SEPARATE_")
                     Catch ex As Exception
                     End Try
                 End If
@@ -229,11 +216,9 @@ Partial Public Class F_Main
                     inputCryptMsg.lblMessage.Text = "復号化失敗。" & vbCrLf & "APSで復号します。"
                     inputCryptMsg.ShowDialog(Me)
                     'テキストフィールドで記憶したパスを使用する
-                    Dim BL_DATA As C_FixPassList = New C_FixPassList
+                    Dim fpl As C_FixPassList = New C_FixPassList
                     Dim dr As DataRow
-                    '復号化成功フラグ
-                    Dim IsDecOK As Boolean = False
-                    For Each dr In BL_DATA.TABLE.Rows
+                    For Each dr In fpl.TABLE.Rows
                         Try
                             If CStr(dr("FP_FIXPASSWORD")) = PW Then
                                 '一回目の検証は飛ばす
