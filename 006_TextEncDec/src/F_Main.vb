@@ -30,6 +30,11 @@ Partial Public Class F_Main
     ''' <summary>クリップボード監視オブジェクト</summary>
     Private viewer As MyClipboardViewer = New MyClipboardViewer(Me)
 
+    Private _IsGroupKeyMode As Boolean
+
+    ''' <summary>クリップボード直接処理ファイル一時作業領域パス</summary>
+    Private _CBTempFolderPath As String
+
     ''' <summary>非表示のまま保つ(起動時にトレイへ隠した場合)</summary>
     Private _IsStayHidden As Boolean
 
